@@ -1,0 +1,71 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents panTop As System.Windows.Forms.Panel
+    Friend WithEvents picGarneliaLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents lblPageTitle As System.Windows.Forms.Label
+    Friend WithEvents pan2CustomDatabase As System.Windows.Forms.Panel
+
+    'Fussleiste
+    Friend WithEvents panBottom As Softwork.Controls.SWPan
+    Friend WithEvents cmpnCancel As Softwork.Controls.SWCmPn
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents cmpnOk As Softwork.Controls.SWCmPn
+    Friend WithEvents btnOk As System.Windows.Forms.Button
+    Friend WithEvents opt2ExistingDb As System.Windows.Forms.RadioButton
+    Friend WithEvents lbl2Title As System.Windows.Forms.Label
+    Friend WithEvents opt2EmptyDb As System.Windows.Forms.RadioButton
+    Friend WithEvents opt2GarneliaDb As System.Windows.Forms.RadioButton
+    Friend WithEvents lbl2GarneliaDb As System.Windows.Forms.Label
+    Friend WithEvents lbl2EmptyDb As System.Windows.Forms.Label
+    Friend WithEvents lbl2ExistingDb As System.Windows.Forms.Label
+    Friend WithEvents opt2EditDb As System.Windows.Forms.RadioButton
+    Friend WithEvents pan4ConnectGarneliaDb As Panel
+    Friend WithEvents lbl4Title As Label
+    Friend WithEvents txt4Server As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lbl4Server As Label
+    Friend WithEvents pan5ConnectOtherDb As Panel
+    Friend WithEvents btn4Check As Button
+    Friend WithEvents btn5Check As Button
+    Friend WithEvents lbl5Title As Label
+    Friend WithEvents txt5Database As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lbl5DatabaseTitle As Label
+    Friend WithEvents txt5Password As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lbl5PasswordTitle As Label
+    Friend WithEvents txt5Username As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lbl5UsernameTitle As Label
+    Friend WithEvents txt5InstanceName As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lbl5InstanceTitle As Label
+    Friend WithEvents txt5Servername As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lbl5ServernameTitle As Label
+    Friend WithEvents pan3Export As Panel
+    Friend WithEvents saveExportDialog As SaveFileDialog
+    Friend WithEvents pan6SuccessMessage As Panel
+    Friend WithEvents cmpn6Start As Softwork.Controls.SWCmPn
+    Friend WithEvents btn6Start As Button
+    Friend WithEvents openImportDialog As OpenFileDialog
+    Friend WithEvents pan9InstallLocalDb As Panel
+    Friend WithEvents lbl9PathTitle As Label
+    Friend WithEvents txt9Packages As TextBox
+    Friend WithEvents lbl9Title As Label
+    Friend WithEvents btn9SearchInstallPath As Button
+    Friend WithEvents txt9InstallPath As TextBox
+    Friend WithEvents folderBrowseInstallMedia As FolderBrowserDialog
+    Friend WithEvents pan10InstallLocalDbProgress As Panel
+    Friend WithEvents bgInstallLocalDb As System.ComponentModel.BackgroundWorker
+    Friend WithEvents prg10Install As ProgressBar
+    Friend WithEvents lbl10Title As Label
+    Friend WithEvents lbl10Status As Label
+    Friend WithEvents pic3Export As PictureBox
+    Friend WithEvents lbl3Description As Label
+    Friend WithEvents txt3ExportContent As TextBox
+    Friend WithEvents lbl3Title As Label
+    Friend WithEvents pan0InstallType As System.Windows.Forms.Panel
+    Friend WithEvents pic0ArrowRight1 As System.Windows.Forms.PictureBox
+    Friend WithEvents pic0ArrowLeft1 As System.Windows.Forms.PictureBox
+    Friend WithEvents btn0ConnectDatabase As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btn0InstallDatabase As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents lbl0Select As System.Windows.Forms.Label
+    Friend WithEvents lbl0ConnectDescription As System.Windows.Forms.Label
+    Friend WithEvents lbl0InstallDescription As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,5 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class DxTextEdit
+    Inherits DevExpress.XtraEditors.TextEdit
+
+End Class

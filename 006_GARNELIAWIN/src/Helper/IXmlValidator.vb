@@ -1,0 +1,5 @@
+Namespace Helper
+    Public Interface IXmlValidator
+        Sub Validate(rootNode As XElement)
+    End Interface
+End Namespace

@@ -1,0 +1,49 @@
+Partial Class MainForm
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
+
+    Friend WithEvents SlaveRuntimeOpenNewWindowsMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents OrdersMainViewMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents OrdersStopOrderMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents OrdersEditOrderMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents OrdersDeleteOrderMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RulesMainViewMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RulesAddRuleWizardMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RulesAddRuleExportMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RulesEditRuleMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RulesCopyRuleMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RulesDeleteRuleMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RulesActivateRuleMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RulesDeactivateRulesMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RoutingMainViewMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RoutingShowConnectionStateMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView01MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageGroup1 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents BehaviorManager1 As DevExpress.Utils.Behaviors.BehaviorManager
+    Friend WithEvents ProductivenessShowView02MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView03MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowMoreViewsSubMenuItem As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents ProductivenessAddSlaveMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessSelectBackgroundMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessFullscreenMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessReportingMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents SlaveRuntimeShowView01MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView04MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView05MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView06MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView07MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView08MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView09MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView10MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView11MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView12MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView13MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView14MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView15MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView16MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView17MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView18MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView19MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessShowView20MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents SlaveRuntimeShowView02MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents SlaveRuntimeShowView03MenuItem As DevExpress.XtraBars.BarButtonItem
+End Class

@@ -1,0 +1,57 @@
+Partial Class MainForm
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
+
+    Friend WithEvents MainFormRibbonControl As DevExpress.XtraBars.Ribbon.RibbonControl
+    Friend WithEvents ControlCenterRibbonPage As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents ControlCenterViewsRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RibbonStatusBar As DevExpress.XtraBars.Ribbon.RibbonStatusBar
+    Friend WithEvents ProductivenessRibbonPage As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents ProductivenessViewsRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents SlaveRuntimeRibbonPage As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents SlaveRuntimeViewsRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents OrdersRibbonPage As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents OrdersRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RulesRibbonPage As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents RulesRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RoutingRibbonPage As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents RoutingViewsRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents ControlCenterMiscellaneousRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents ProductivenessMiscellaneousRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents SlaveRuntimeMiscellaneousRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents OrdersMiscellaneousRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RulesMiscellaneousRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RoutingMiscellaneousRibbonGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents DeviceSetupMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents SettingsMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents SoftwareUpdateMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ManualMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ContactMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents InfoMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterMainViewMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView01MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView02MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView03MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowMoreViewsSubMenuItem As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents ControlCenterShowView04MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView05MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView06MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView07MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView08MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView09MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView10MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView11MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView12MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView13MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView14MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView15MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView16MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView17MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView18MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView19MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterShowView20MenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterAddSlaveMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterSelectBackgroundMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterFullscreenMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ControlCenterReportingMenuItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProductivenessView01MenuItem As DevExpress.XtraBars.BarButtonItem
+End Class

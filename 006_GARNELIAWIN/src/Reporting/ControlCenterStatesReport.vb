@@ -1,0 +1,5 @@
+Namespace Reporting
+Partial Public Class ControlCenterStatesReport
+End Class
+
+End Namespace

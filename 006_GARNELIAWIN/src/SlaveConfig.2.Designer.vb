@@ -1,0 +1,52 @@
+Partial Class SlaveConfig
+    Inherits System.Windows.Forms.UserControl
+
+     Friend WithEvents lblMacIdText As System.Windows.Forms.Label
+     Friend WithEvents tabSlaveConfig As System.Windows.Forms.TabControl
+     Friend WithEvents tabSolid As System.Windows.Forms.TabPage
+     Friend WithEvents TowerOn As GARNELIA.WIN.Controls.SignalTower
+     Friend WithEvents cboSlaveColor4 As System.Windows.Forms.ComboBox
+     Friend WithEvents cboSlaveColor1 As System.Windows.Forms.ComboBox
+     Friend WithEvents cboSlaveColor2 As System.Windows.Forms.ComboBox
+     Friend WithEvents cboSlaveColor3 As System.Windows.Forms.ComboBox
+     Friend WithEvents lblChannelColor As System.Windows.Forms.Label
+     Friend WithEvents lblChannelDesc1 As System.Windows.Forms.Label
+     Friend WithEvents lblChannel1_1 As System.Windows.Forms.Label
+     Friend WithEvents lblChannel2_1 As System.Windows.Forms.Label
+     Friend WithEvents lblChannel3_1 As System.Windows.Forms.Label
+     Friend WithEvents lblChannel4_1 As System.Windows.Forms.Label
+     Friend WithEvents cboSlaveState4 As System.Windows.Forms.ComboBox
+     Friend WithEvents cboSlaveState1 As System.Windows.Forms.ComboBox
+     Friend WithEvents cboSlaveState2 As System.Windows.Forms.ComboBox
+     Friend WithEvents cboSlaveState3 As System.Windows.Forms.ComboBox
+     Friend WithEvents tabBlink As System.Windows.Forms.TabPage
+     Friend WithEvents picBlinkInfo As System.Windows.Forms.PictureBox
+     Friend WithEvents chkChannelBlink1 As System.Windows.Forms.CheckBox
+     Friend WithEvents chkChannelBlink2 As System.Windows.Forms.CheckBox
+     Friend WithEvents chkChannelBlink3 As System.Windows.Forms.CheckBox
+     Friend WithEvents chkChannelBlink4 As System.Windows.Forms.CheckBox
+     Friend WithEvents lblChannelBlink As System.Windows.Forms.Label
+     Friend WithEvents ttBlinkInfo As System.Windows.Forms.ToolTip
+     Friend WithEvents lblChannelDesc2 As System.Windows.Forms.Label
+     Friend WithEvents lblChannel1_2 As System.Windows.Forms.Label
+     Friend WithEvents lblChannel2_2 As System.Windows.Forms.Label
+     Friend WithEvents lblChannel3_2 As System.Windows.Forms.Label
+     Friend WithEvents lblChannel4_2 As System.Windows.Forms.Label
+     Friend WithEvents cboSlaveBlink4 As System.Windows.Forms.ComboBox
+     Friend WithEvents cboSlaveBlink1 As System.Windows.Forms.ComboBox
+     Friend WithEvents cboSlaveBlink2 As System.Windows.Forms.ComboBox
+     Friend WithEvents cboSlaveBlink3 As System.Windows.Forms.ComboBox
+    Friend WithEvents tabDesign As TabPage
+    Friend WithEvents optDesignSingleLamp As RadioButton
+    Friend WithEvents optDesignTower As RadioButton
+    Friend WithEvents optDesignStandard As RadioButton
+    Friend WithEvents lblDesignTitle As Label
+    Friend WithEvents optDesignCounter As RadioButton
+    Friend WithEvents lblProductiveBlink As Label
+    Friend WithEvents cboStateProductiveBlink1 As ComboBox
+    Friend WithEvents cboStateProductiveBlink2 As ComboBox
+    Friend WithEvents cboStateProductiveBlink3 As ComboBox
+    Friend WithEvents cboStateProductiveBlink4 As ComboBox
+    Friend WithEvents lblSlavesOff As Label
+    Friend WithEvents lblConnectionError As Label
+End Class

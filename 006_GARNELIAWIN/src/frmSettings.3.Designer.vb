@@ -1,0 +1,57 @@
+Partial Class frmSettings
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnEnterPassword As System.Windows.Forms.Button
+    Friend WithEvents grdHideModule As DevExpress.XtraGrid.GridControl
+    Friend WithEvents viewHideModule As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents colHideModule As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colHideVisibility As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemCheckEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents colHideModify As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemCheckEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents RepositoryItemColorEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemColorEdit
+    Friend WithEvents lblModuleHiddenTitle As System.Windows.Forms.Label
+    Friend WithEvents cmpnDeletePassword As Softwork.Controls.SWCmPn
+    Friend WithEvents btnDeletePassword As System.Windows.Forms.Button
+    Friend WithEvents cmpnDBAssistent As Softwork.Controls.SWCmPn
+    Friend WithEvents btnDBAssistent As System.Windows.Forms.Button
+    Friend WithEvents tabReporting As System.Windows.Forms.TabPage
+    Friend WithEvents picCompanyLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents lblCompanyLogo As System.Windows.Forms.Label
+    Friend WithEvents txtCompanyName As System.Windows.Forms.TextBox
+    Friend WithEvents lblCompanyName As System.Windows.Forms.Label
+    Friend WithEvents btnResetReport As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnEditReport As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents grdReports As DevExpress.XtraGrid.GridControl
+    Friend WithEvents viewReports As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridColumn1 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents lblReports As System.Windows.Forms.Label
+    Friend WithEvents btnSelectLogo As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnResetLogo As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnDeleteDevice As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnReloadDevices As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents grdDevices As DevExpress.XtraGrid.GridControl
+    Friend WithEvents viewDevices As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents colDeviceName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colDeviceInfo As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmpnEditNotifyApp As Softwork.Controls.SWCmPn
+    Friend WithEvents btnStartWINtoApplication As System.Windows.Forms.Button
+    Friend WithEvents cmpnEditSmtp As Softwork.Controls.SWCmPn
+    Friend WithEvents btnEditSmtp As System.Windows.Forms.Button
+    Friend WithEvents Label2 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents PageCommonLanguageSelectComboBox As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents PageCommomAutostartModuleComboBox As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents PageCommonAutostartTimeComboBox As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents Page02Views As System.Windows.Forms.TabPage
+    Friend WithEvents Page02ViewGrid As DevExpress.XtraGrid.GridControl
+    Friend WithEvents Page02ViewGridView As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents Page02ViewNameColumn As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents Page02MoveViewDownButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Page02MoveViewUpButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Page02EditViewButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Page02AddViewButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Page02CopyViewButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Page02DeleteViewButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Page01AutostartViewListBox As DevExpress.XtraEditors.ListBoxControl
+End Class

@@ -1,0 +1,77 @@
+Imports Softwork.Controls
+
+Partial Class frmSetupAssistent
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents panTop As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents panBottom As Softwork.Controls.SWPan
+    Friend WithEvents cmpnNext As Softwork.Controls.SWCmPn
+    Friend WithEvents grpNext As System.Windows.Forms.Button
+    Friend WithEvents cmpnClose As Softwork.Controls.SWCmPn
+    Friend WithEvents grpClose As System.Windows.Forms.Button
+    Friend WithEvents panConfig2ScanMaster As System.Windows.Forms.Panel
+    Friend WithEvents lbl2MasterDeviceTitle As System.Windows.Forms.Label
+    Friend WithEvents btnSearchMaster As System.Windows.Forms.Button
+    Friend WithEvents lbl2Description As System.Windows.Forms.Label
+    Friend WithEvents lbl2Title As System.Windows.Forms.Label
+    Friend WithEvents panConfig3ConfigMaster As System.Windows.Forms.Panel
+    Friend WithEvents lbl3NameDesc As System.Windows.Forms.Label
+    Friend WithEvents lbl3Title As System.Windows.Forms.Label
+    Friend WithEvents txtMasterName As System.Windows.Forms.TextBox
+    Friend WithEvents lbl3Name As System.Windows.Forms.Label
+    Friend WithEvents lbl3Description As System.Windows.Forms.Label
+    Friend WithEvents panConfig4ScanSlave As System.Windows.Forms.Panel
+    Friend WithEvents lbl4SearchSlave As System.Windows.Forms.Label
+    Friend WithEvents btnSearchSlave As System.Windows.Forms.Button
+    Friend WithEvents lbl4Description As System.Windows.Forms.Label
+    Friend WithEvents lbl4Title As System.Windows.Forms.Label
+    Friend WithEvents lbl3Next As System.Windows.Forms.Label
+    Friend WithEvents panConfig5ConfigSlave As System.Windows.Forms.Panel
+    Friend WithEvents lbl5Title As System.Windows.Forms.Label
+    Friend WithEvents lbl5Master As System.Windows.Forms.Label
+    Friend WithEvents cboMasterForSlave As System.Windows.Forms.ComboBox
+    Friend WithEvents cboMasterChannel As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl3Channel As System.Windows.Forms.Label
+    Friend WithEvents lbl5Next As System.Windows.Forms.Label
+    Friend WithEvents panConfig6Finish As System.Windows.Forms.Panel
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents lbl6Title As System.Windows.Forms.Label
+    Friend WithEvents lbl6Description As System.Windows.Forms.Label
+    Friend WithEvents optSlaveConfig As System.Windows.Forms.RadioButton
+    Friend WithEvents optFinishConfig As System.Windows.Forms.RadioButton
+    Friend WithEvents lbl6Next As System.Windows.Forms.Label
+    Friend WithEvents optMasterConfig As System.Windows.Forms.RadioButton
+    Friend WithEvents txtSlaveScanStatus As System.Windows.Forms.TextBox
+    Friend WithEvents txtMasterScanStatus As System.Windows.Forms.TextBox
+    Friend WithEvents lbl2AutoscanTitle As System.Windows.Forms.Label
+    Friend WithEvents prgAutoScanMaster As System.Windows.Forms.ProgressBar
+    Friend WithEvents tmrAutoScanMaster As System.Windows.Forms.Timer
+    Friend WithEvents lbl4AutoscanSlave As System.Windows.Forms.Label
+    Friend WithEvents prgAutoScanSlave As System.Windows.Forms.ProgressBar
+    Friend WithEvents tmrAutoScanSlave As System.Windows.Forms.Timer
+    Friend WithEvents panConfig0PackageSelect As System.Windows.Forms.Panel
+    Friend WithEvents lbl0Title As System.Windows.Forms.Label
+    Friend WithEvents lbl5Description As System.Windows.Forms.Label
+    Friend WithEvents lbl4ChannelWarning As System.Windows.Forms.Label
+    Friend WithEvents lbl0Description As System.Windows.Forms.Label
+    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents panConfig7WINtelligentFinish As Panel
+    Friend WithEvents PictureBox5 As PictureBox
+    Friend WithEvents lbl7Description As Label
+    Friend WithEvents lbl7Title As Label
+    Friend WithEvents PictureBox6 As PictureBox
+    Friend WithEvents lbl7Slaves As Label
+    Friend WithEvents PictureBox7 As PictureBox
+    Friend WithEvents PictureBox8 As PictureBox
+    Friend WithEvents picMasterDeviceFound As PictureBox
+    Friend WithEvents picSlaveDeviceFound As PictureBox
+    Friend WithEvents panConfig8Start As Panel
+    Friend WithEvents btn8ConfigMaster As Button
+    Friend WithEvents cmpn8ConfigMaster As SWCmPn
+    Friend WithEvents btn8SwitchUSBEth As Button
+    Friend WithEvents cmpn8SwitchUSBEth As SWCmPn
+    Friend WithEvents lbl8Caption As Label
+End Class
