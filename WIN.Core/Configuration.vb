@@ -32,7 +32,7 @@ Public Class Configuration
     ''' <summary>The folder of the programs (all are built into one folder).</summary>
     Public Shared ReadOnly Property ApplicationDir As String
         Get
-            Return Path.GetDirectoryName(GetType(Configuration).Assembly.Location)
+            Return Path.GetDirectoryName(New Uri(GetType(Configuration).Assembly.CodeBase).LocalPath)
         End Get
     End Property
 
