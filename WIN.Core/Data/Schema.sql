@@ -23,10 +23,10 @@ CREATE TABLE [slaveDevice] ([id] INT IDENTITY(1,1) PRIMARY KEY, [macId] NVARCHAR
 CREATE TABLE [slaveState] ([id] INT IDENTITY(1,1) PRIMARY KEY, [name] NVARCHAR(100), [defColor] NVARCHAR(8),
     [defProductive] SMALLINT DEFAULT 4, [defSlavePos] SMALLINT DEFAULT 0, [internalState] SMALLINT DEFAULT 0);
 
-CREATE TABLE [slaveStateRef] ([slaveId] INT NOT NULL, [pos] INT NOT NULL, [blink] BIT NOT NULL, [stateId] INT,
+CREATE TABLE [slaveStateRef] ([slaveId] INT, [pos] INT, [blink] BIT, [stateId] INT,
     [color] NVARCHAR(8), [productive] INT DEFAULT 4, PRIMARY KEY ([slaveId], [pos], [blink]));
 
-CREATE TABLE [slaveDeviceTier] ([slaveId] INT NOT NULL, [pos] INT NOT NULL, [isControl] BIT DEFAULT 0,
+CREATE TABLE [slaveDeviceTier] ([slaveId] INT, [pos] INT, [isControl] BIT DEFAULT 0,
     PRIMARY KEY ([slaveId], [pos]));
 
 CREATE TABLE [slaveData] ([id] INT IDENTITY(1,1) PRIMARY KEY, [slaveId] INT, [datStart] DATETIME, [datEnd] DATETIME,
@@ -41,7 +41,7 @@ CREATE TABLE [configNotifySlaveState] ([slaveId] INT PRIMARY KEY, [notifyStatesT
 CREATE TABLE [view] ([id] INT IDENTITY(1,1) PRIMARY KEY, [name] NVARCHAR(100), [number] INT DEFAULT 0,
     [backgroundImage] NVARCHAR(260), [backgroundImageScale] INT DEFAULT 100);
 
-CREATE TABLE [viewSlaves] ([viewId] INT NOT NULL, [slaveId] INT NOT NULL, [x] INT DEFAULT -1, [y] INT DEFAULT -1,
+CREATE TABLE [viewSlaves] ([viewId] INT, [slaveId] INT, [x] INT DEFAULT -1, [y] INT DEFAULT -1,
     [displayMode] INT DEFAULT 0, [productiveStyle] INT, [productiveSize] INT DEFAULT 0, PRIMARY KEY ([viewId], [slaveId]));
 
 CREATE TABLE [markerTemplate] ([id] INT IDENTITY(1,1) PRIMARY KEY, [name] NVARCHAR(100), [text] NVARCHAR(255),
@@ -75,7 +75,7 @@ CREATE TABLE [slaveShift] ([id] INT IDENTITY(1,1) PRIMARY KEY, [slaveId] INT, [s
 -- The expressions are kept as the service writes them (its XML or JSON of ControlRuleExpression).
 CREATE TABLE [controlRule] ([id] INT IDENTITY(1,1) PRIMARY KEY, [name] NVARCHAR(100), [enabled] BIT DEFAULT 1,
     [preferBlink] BIT DEFAULT 0, [solidExpression] NTEXT, [blinkExpression] NTEXT);
-CREATE TABLE [controlRuleSwitchTier] ([ruleId] INT NOT NULL, [slaveId] INT NOT NULL, [pos] INT NOT NULL,
+CREATE TABLE [controlRuleSwitchTier] ([ruleId] INT, [slaveId] INT, [pos] INT,
     PRIMARY KEY ([ruleId], [slaveId], [pos]));
 
 CREATE VIEW [OrderView] AS SELECT [order].[id], [order].[number], [order].[reference], [order].[description], [order].[slaveId],

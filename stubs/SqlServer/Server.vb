@@ -59,7 +59,7 @@ Public NotInheritable Class Server
 
     ''' <summary>An adapter whose INSERT, UPDATE and DELETE find the rows by their key.</summary>
     Public Shared Function CreateDataAdapter(selectCommand As DbCommand) As DbDataAdapter
-        Dim da As New SqliteDataAdapter(DirectCast(selectCommand, SqliteCommand)) With {.MissingSchemaAction = MissingSchemaAction.AddWithKey}
+        Dim da As New SqliteDataAdapter(DirectCast(selectCommand, SqliteCommand))
         Dim builder As New SqliteCommandBuilder(da) With {.ConflictOption = ConflictOption.OverwriteChanges}
         Return da
     End Function
