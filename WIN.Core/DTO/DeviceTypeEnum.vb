@@ -1,0 +1,20 @@
+''' <summary>The kinds of devices. Several product names stand for the same device kind.</summary>
+Public Enum DeviceTypeEnum
+    CENTRAL = 1
+    CELL = 2
+    GATEWAY = 3
+    REPEATER = 4
+    EXTENDEDCELL = 5
+    EXTENDEDGATEWAY = 6
+    EXTENDEDREPEATER = 7
+    WIN_Profi_Net = CENTRAL
+    WIN_R = CELL
+    NetController = GATEWAY
+End Enum
+
+''' <summary>The radio approval region a device is built for.</summary>
+Public Enum DeviceCountry
+    Unknown = 0
+    Europe = 1
+    USA = 2
+End Enum
