@@ -26,11 +26,11 @@ Partial Friend NotInheritable Class DevDiagToolBox
 
         Dim results As New List(Of MemberCompareResult)
 
-        ' Only value-type properties are compared directly. Properties of any other type are
+        ' Value-type and String properties are compared directly. Properties of any other type are
         ' handed back into this function with T = Object, and their own properties are compared in
         ' turn.
         For Each p As Reflection.PropertyInfo In GetType(T).GetProperties(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
-            If Not p.PropertyType.IsValueType Then
+            If Not p.PropertyType.IsValueType AndAlso p.PropertyType IsNot GetType(String) Then
                 results.AddRange(CompareDeviceV3Config(Of Object)(p.GetValue(A), p.GetValue(B)))
             Else
 
@@ -65,8 +65,8 @@ Partial Friend NotInheritable Class DevDiagToolBox
 
         Console.WriteLine("Completed. Found following differences:")
         Dim maxLengthName As Integer = results.Max(Function(x) x.NameProp.Length)
-        Dim maxLengthA As Integer = results.Max(Function(x) x.ValuePropA?.Length).Value
-        Dim maxLengthB As Integer = results.Max(Function(x) x.ValuePropB?.Length).Value
+        Dim maxLengthA As Integer = results.Max(Function(x) x.ValuePropA?.Length).GetValueOrDefault()
+        Dim maxLengthB As Integer = results.Max(Function(x) x.ValuePropB?.Length).GetValueOrDefault()
 
         ' Each column is widened to at least its header text. PadRight never truncates, so longer
         ' values simply widen the column. For example, a longest name of "NetId" (5) keeps width

@@ -12,6 +12,7 @@ Module MainModule
     ''' The order matters: configuration and the log are set up before any device access, so the
     ''' scans and menu actions can write to the log.
     ''' </summary>
+    <STAThread>
     Sub Main()
 
         Configuration.Initialize(ConfigurationMode.Service)
