@@ -7,9 +7,10 @@ Public Enum DeviceTypeEnum
     EXTENDEDCELL = 5
     EXTENDEDGATEWAY = 6
     EXTENDEDREPEATER = 7
-    WIN_Profi_Net = CENTRAL
-    WIN_R = CELL
-    NetController = GATEWAY
+    ' Product names of the kinds above; left out of XML, which takes one name per value.
+    <Xml.Serialization.XmlIgnore> WIN_Profi_Net = CENTRAL
+    <Xml.Serialization.XmlIgnore> WIN_R = CELL
+    <Xml.Serialization.XmlIgnore> NetController = GATEWAY
 End Enum
 
 ''' <summary>The radio approval region a device is built for.</summary>
