@@ -148,7 +148,7 @@ Namespace DevExpress.XtraEditors
         End Property
 
         Friend Sub AddButton(button As EditorButton)
-            Dim push As New Button With {.Text = "...", .Width = 24, .Dock = DockStyle.Right, .Cursor = Cursors.Default}
+            Dim push As New Button With {.Text = "...", .Width = 24, .Dock = DockStyle.Right, .Cursor = Cursors.Default, .Font = New Font(Font.FontFamily, 6.0F)}
             AddHandler push.Click, Sub() PerformClick(button)
             Controls.Add(push)
         End Sub

@@ -410,7 +410,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
                     c = New DataGridViewCheckBoxColumn()
                 ElseIf GetType(Image).IsAssignableFrom(type) Then
                     c = New DataGridViewImageColumn()
-                    c.DefaultCellStyle.NullValue = Nothing
+                    c.DefaultCellStyle.NullValue = New Bitmap(1, 1)
                 Else
                     c = New DataGridViewTextBoxColumn()
                 End If
@@ -427,10 +427,11 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 grid.Columns.Add(c)
             Next
             For Each i As Integer In If(shown.Count > 0, mIndex, New List(Of Integer))
-                grid.Rows.Add(shown.Select(Function(column) FindProperty(column)?.GetValue(mList(i))).ToArray())
+                grid.Rows.Add(shown.Select(Function(column, k) If(FindProperty(column)?.GetValue(mList(i)), grid.Columns(k).DefaultCellStyle.NullValue)).ToArray())
             Next
-            mFocused = GridControl.InvalidRowHandle
-            SetFocus(If(mIndex.Count > 0, 0, GridControl.InvalidRowHandle))
+            If mIndex.Count > 0 OrElse mFocused <> GridControl.InvalidRowHandle Then
+                SetFocus(If(mIndex.Count > 0, 0, GridControl.InvalidRowHandle))
+            End If
         End Sub
     End Class
 
