@@ -213,10 +213,13 @@ Namespace DevExpress.XtraBars
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 
-        ''' <summary>Builds the sub-menus and one strip per bar docked at the top.</summary>
+        ''' <summary>Builds the sub-menus and one strip per bar docked at the top; dock controls without a strip take no room.</summary>
         Public Sub EndInit() Implements ISupportInitialize.EndInit
             For Each item As BarSubItem In Items.OfType(Of BarSubItem)()
                 LinkPersistInfo.Fill(item.LinksPersistInfo, DirectCast(item.Tool, ToolStripMenuItem).DropDownItems)
+            Next
+            For Each dock As BarDockControl In DockControls
+                dock.Size = Size.Empty
             Next
             For Each bar As Bar In Bars.Where(Function(b) b.DockStyle = BarDockStyle.Top)
                 Dim strip As ToolStrip = If(bar Is MainMenu, New MenuStrip, New ToolStrip)

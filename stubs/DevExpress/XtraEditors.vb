@@ -52,6 +52,7 @@ Namespace DevExpress.XtraEditors
 
         Public Sub New()
             ImageOptions = New ImageOptions(Sub(img) Image = img)
+            TextImageRelation = TextImageRelation.ImageBeforeText
         End Sub
 
         Public ReadOnly Property Appearance As New AppearanceObject

@@ -379,7 +379,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         End Sub
 
         ''' <summary>Reads the rows from the data source again and builds the grid's columns and rows.</summary>
-        Friend Sub RefreshData()
+        Public Sub RefreshData()
             If GridControl Is Nothing Then Return
             Dim source As Object = GridControl.DataSource
             mList = If(TryCast(ListBindingHelper.GetList(source), IList), New Object() {})
