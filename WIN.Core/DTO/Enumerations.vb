@@ -1,0 +1,40 @@
+Namespace DTO
+
+    ''' <summary>Which kinds of slaves GetAllSlavesConfig returns.</summary>
+    <Flags>
+    Public Enum DeviceTypeFilter
+        Tastercode = 1
+        WinControl = 2
+        PneuTec = 4
+    End Enum
+
+    ''' <summary>The state of one lamp (tier) of a slave.</summary>
+    Public Enum SlaveTierState
+        Off = 0
+        [On] = 1
+        Blink = 2
+    End Enum
+
+    ''' <summary>The state a tier of a WIN slave control is switched to; same values as SlaveTierState.</summary>
+    Public Enum SlaveControlTierState
+        Off = 0
+        [On] = 1
+        Blink = 2
+    End Enum
+
+    ''' <summary>[order].[orderState].</summary>
+    Public Enum OrderState
+        Stopped = 0
+        Working = 2
+    End Enum
+
+    ''' <summary>[order].[waitMode]: what starts a waiting order.</summary>
+    Public Enum OrderWaitForStartMode
+        None = 0
+        ''' <summary>The first counter signal of its slave.</summary>
+        Counter = 1
+        ''' <summary>A tier of its slave with the order-signal colour turning on.</summary>
+        OrderSignal = 2
+    End Enum
+
+End Namespace
