@@ -11,6 +11,9 @@ Public Enum DeviceTypeEnum
     <Xml.Serialization.XmlIgnore> WIN_Profi_Net = CENTRAL
     <Xml.Serialization.XmlIgnore> WIN_R = CELL
     <Xml.Serialization.XmlIgnore> NetController = GATEWAY
+    ' Slaves: a signal tower, and one whose tiers the WIN service switches.
+    Slave = 10
+    SlaveWinControl = 11
 End Enum
 
 ''' <summary>The radio approval region a device is built for.</summary>
