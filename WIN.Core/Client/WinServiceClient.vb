@@ -7,7 +7,7 @@ Namespace Client
     ''' The calls of the WIN service. Each call is a method of the same name on the server; a call
     ''' returns the server's answer or throws the exception that the server threw.
     ''' </summary>
-    Public Class WinServiceClient
+    Partial Public Class WinServiceClient
         Inherits ServiceClientBase
 
         ''' <summary>Connects to the server and port that the connect file names.</summary>

@@ -9,7 +9,7 @@ Imports GARNELIA.WIN.DTO
 ''' A session's calls. Slaves, rules and orders are rows of the database; lamp states and counters
 ''' are those of the simulated devices.
 ''' </summary>
-Public Class WinService
+Partial Public Class WinService
 
     ''' <summary>[colorList] "Auftragssignal": a tier of this colour signals the start of an order.</summary>
     Private Const ORDER_SIGNAL_COLOR As String = "3D008E"
