@@ -48,162 +48,139 @@ Namespace My.Resources
         
         Friend ReadOnly Property Add_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("Add_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Add_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property cancel_22x22() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("cancel_22x22", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("cancel_22x22", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property Copy_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("Copy_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Copy_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property Delete_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("Delete_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Delete_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property Edit_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("Edit_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Edit_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property Exit_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("Exit_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Exit_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property exit_22x22() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("exit_22x22", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("exit_22x22", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property Export_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("Export_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Export_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property Handbuch_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("Handbuch_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Handbuch_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property help_24x24() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("help_24x24", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("help_24x24", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property Import_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("Import_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Import_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property Info_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("Info_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Info_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property next_22x22() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("next_22x22", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("next_22x22", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property ok_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("ok_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("ok_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property ok_22x22() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("ok_22x22", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("ok_22x22", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property previous_22x22() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("previous_22x22", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("previous_22x22", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property Refresh_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("Refresh_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Refresh_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property Settings_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("Settings_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Settings_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property SlaveState_Active_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("SlaveState_Active_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("SlaveState_Active_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property SlaveState_Unknown_10x10() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("SlaveState_Unknown_10x10", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("SlaveState_Unknown_10x10", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property start_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("start_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("start_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property stop_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("stop_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("stop_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property TaskList_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("TaskList_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("TaskList_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -215,43 +192,37 @@ Namespace My.Resources
         
         Friend ReadOnly Property TaskState_Error_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("TaskState_Error_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("TaskState_Error_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property TaskState_Running_16x16() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("TaskState_Running_16x16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("TaskState_Running_16x16", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property TaskState_Unknown_10x10() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("TaskState_Unknown_10x10", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("TaskState_Unknown_10x10", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property WINtoApplication() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("WINtoApplication", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("WINtoApplication", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property WINtoApplication_Active() As System.Drawing.Icon
             Get
-                Dim obj As Object = ResourceManager.GetObject("WINtoApplication_Active", resourceCulture)
-                Return CType(obj,System.Drawing.Icon)
+                Return CType(ResourceManager.GetObject("WINtoApplication_Active", resourceCulture), System.Drawing.Icon)
             End Get
         End Property
         
         Friend ReadOnly Property WINtoApplication_Inactive() As System.Drawing.Icon
             Get
-                Dim obj As Object = ResourceManager.GetObject("WINtoApplication_Inactive", resourceCulture)
-                Return CType(obj,System.Drawing.Icon)
+                Return CType(ResourceManager.GetObject("WINtoApplication_Inactive", resourceCulture), System.Drawing.Icon)
             End Get
         End Property
     End Module
