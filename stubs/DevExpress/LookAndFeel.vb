@@ -2,9 +2,24 @@
 ' drawn; the calls are kept as no-ops and the settings keep their values.
 Namespace DevExpress.LookAndFeel
 
+    Public Enum LookAndFeelStyle
+        Flat
+        UltraFlat
+        Style3D
+        Office2003
+        Skin
+    End Enum
+
     Public Class UserLookAndFeel
         Public Shared ReadOnly Property [Default] As New UserLookAndFeel
         Public Property SkinName As String = "DevExpress Style"
+        Public Property Style As LookAndFeelStyle = LookAndFeelStyle.Skin
+        Public Property UseDefaultLookAndFeel As Boolean = True
+        Public Property UseWindowsXPTheme As Boolean
+
+        Public Sub SetSkinStyle(skinName As String)
+            Me.SkinName = skinName
+        End Sub
     End Class
 
 End Namespace
