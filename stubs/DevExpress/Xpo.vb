@@ -103,8 +103,6 @@ Namespace DevExpress.Xpo
         Inherits Component
         Implements IListSource, ISupportInitialize
 
-        Private mList As IList
-
         Public Sub New()
         End Sub
 
@@ -121,17 +119,7 @@ Namespace DevExpress.Xpo
         Public Property ObjectType As Type
         Public Property DisplayableProperties As String
 
-        Private mFilter As String = ""
-
-        Public Property FixedFilterString As String
-            Get
-                Return mFilter
-            End Get
-            Set(value As String)
-                mFilter = If(value, "")
-                mList = Nothing
-            End Set
-        End Property
+        Public Property FixedFilterString As String = ""
 
         Public ReadOnly Property ContainsListCollection As Boolean Implements IListSource.ContainsListCollection
             Get
@@ -140,21 +128,16 @@ Namespace DevExpress.Xpo
         End Property
 
         Public Sub Reload()
-            mList = Nothing
         End Sub
 
+        ''' <summary>Reads the rows afresh on each call.</summary>
         Public Function GetList() As IList Implements IListSource.GetList
-            If mList Is Nothing Then mList = Load()
-            Return mList
-        End Function
-
-        Private Function Load() As IList
             If ObjectType Is Nothing Then Return New Object() {}
             Dim list As IList = DirectCast(Activator.CreateInstance(GetType(List(Of )).MakeGenericType(ObjectType)), IList)
             If XpoDefault.ConnectionString = "" Then Return list
             Dim table As String = If(ObjectType.GetCustomAttribute(Of PersistentAttribute)()?.MapTo, ObjectType.Name)
             Dim args As New List(Of Object)
-            Dim where As String = Regex.Replace(mFilter, "#([^#]+)#",
+            Dim where As String = Regex.Replace(If(FixedFilterString, ""), "#([^#]+)#",
                 Function(m)
                     args.Add(Date.Parse(m.Groups(1).Value, CultureInfo.InvariantCulture))
                     Return "?"

@@ -197,6 +197,10 @@ Namespace DevExpress.XtraBars
             Return link
         End Function
 
+        Public Overloads Function Add(item As BarItem, beginGroup As Boolean, keyTip As String, dropDownKeyTip As String, userDefined As Boolean) As BarItemLink
+            Return Add(item, beginGroup)
+        End Function
+
         Public Sub AddRange(items As BarItem())
             For Each item As BarItem In items
                 Add(item)
@@ -641,6 +645,7 @@ Namespace DevExpress.XtraBars
     ''' <summary>A context menu strip showing the links; ShowPopup opens it at a screen point.</summary>
     Public Class PopupMenu
         Inherits Component
+        Implements ISupportInitialize
 
         Private ReadOnly mMenu As New ContextMenuStrip
 
@@ -689,6 +694,12 @@ Namespace DevExpress.XtraBars
 
         Public Sub HidePopup()
             mMenu.Close()
+        End Sub
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
 
         Protected Overrides Sub Dispose(disposing As Boolean)

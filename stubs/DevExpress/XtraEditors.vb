@@ -200,6 +200,13 @@ Namespace DevExpress.XtraEditors
     ''' <summary>A horizontal (or vertical) line.</summary>
     Public Class SeparatorControl
         Inherits Control
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Public Property LineColor As Color = SystemColors.ControlDark
         Public Property LineThickness As Integer = 1
@@ -1057,6 +1064,8 @@ Namespace DevExpress.XtraEditors
             Properties = New RepositoryItemCheckEdit(Me)
         End Sub
 
+        Private mRaisedState As CheckState
+
         Public ReadOnly Property Properties As RepositoryItemCheckEdit
         Public Property IsModified As Boolean
 
@@ -1078,14 +1087,26 @@ Namespace DevExpress.XtraEditors
             MyBase.OnClick(e)
         End Sub
 
-        Protected Overrides Sub OnCheckStateChanged(e As EventArgs)
-            If Focused Then IsModified = True
-            MyBase.OnCheckStateChanged(e)
+        Protected Overrides Sub OnCheckedChanged(e As EventArgs)
+            MyBase.OnCheckedChanged(e)
             If Checked AndAlso Properties.RadioGroupIndex >= 0 AndAlso Parent IsNot Nothing Then
                 For Each other As CheckEdit In Parent.Controls.OfType(Of CheckEdit)()
                     If other IsNot Me AndAlso other.Properties.RadioGroupIndex = Properties.RadioGroupIndex Then other.Checked = False
                 Next
             End If
+            OnStateChanged()
+        End Sub
+
+        Protected Overrides Sub OnCheckStateChanged(e As EventArgs)
+            MyBase.OnCheckStateChanged(e)
+            OnStateChanged()
+        End Sub
+
+        ''' <summary>Raises the value events once per new check state (Windows Forms and Mono call the two overrides differently).</summary>
+        Private Sub OnStateChanged()
+            If CheckState = mRaisedState Then Return
+            mRaisedState = CheckState
+            If Focused Then IsModified = True
             RaiseEvent EditValueChanged(Me, EventArgs.Empty)
             Properties.RaiseChanged(Me)
         End Sub
@@ -1221,6 +1242,13 @@ Namespace DevExpress.XtraEditors
 
     Public Class ListBoxControl
         Inherits ListBox
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Public ReadOnly Property AppearanceSelected As New AppearanceObject
         Public ReadOnly Property Appearance As New AppearanceObject
@@ -1251,6 +1279,13 @@ Namespace DevExpress.XtraEditors
     ''' </summary>
     Public Class CheckedListBoxControl
         Inherits CheckedListBox
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Private mDataSource As Object
 
@@ -1774,7 +1809,7 @@ Namespace DevExpress.XtraEditors.Controls
             Me.Width = width
         End Sub
 
-        Public Sub New(fieldName As String, caption As String, width As Integer, formatType As FormatType, formatString As String, visible As Boolean, alignment As HorzAlignment)
+        Public Sub New(fieldName As String, caption As String, width As Integer, formatType As FormatType, formatString As String, visible As Boolean, alignment As HorzAlignment, sortOrder As Data.ColumnSortOrder, allowSort As DefaultBoolean)
             Me.New(fieldName, caption, width)
             Me.Visible = visible
         End Sub

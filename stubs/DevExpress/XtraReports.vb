@@ -245,8 +245,12 @@ Namespace DevExpress.XtraReports.UI
         Public Event AfterPrint As EventHandler
 
         Public Sub New()
-            Controls = New XRControlCollection(Me)
+            Controls = CreateControls()
         End Sub
+
+        Friend Overridable Function CreateControls() As XRControlCollection
+            Return New XRControlCollection(Me)
+        End Function
 
         Public Property Name As String = ""
         Public Overridable Property Text As String = ""
@@ -820,14 +824,19 @@ Namespace DevExpress.XtraReports.UI
 
         Public Event DataSourceRowChanged As DataSourceRowEventHandler
 
-        Public Sub New()
-            Bands = New BandCollection(Me)
-        End Sub
+        Friend Overrides Function CreateControls() As XRControlCollection
+            Return New BandCollection(Me)
+        End Function
 
         Public Property DataSource As Object
         Public Property DataMember As String = ""
         Public Property FilterString As String = ""
+
         Public ReadOnly Property Bands As BandCollection
+            Get
+                Return DirectCast(Controls, BandCollection)
+            End Get
+        End Property
         Public ReadOnly Property CalculatedFields As New CalculatedFieldCollection
 
         Public Overrides ReadOnly Property BandKind As BandKind
@@ -1308,7 +1317,7 @@ Namespace DevExpress.XtraReports.UserDesigner
             _Report = report
             mControls.Items.Clear()
             mControls.Items.Add(report)
-            For Each c As UI.XRControl In report.Bands.AsEnumerable().Concat(report.AllControls(Of UI.XRControl)().Where(Function(x) Not TypeOf x Is UI.Band))
+            For Each c As UI.XRControl In report.AllControls(Of UI.XRControl)()
                 mControls.Items.Add(c)
             Next
         End Sub
@@ -1480,6 +1489,13 @@ Namespace DevExpress.XtraReports.UserDesigner
 
     Public Class XRDesignRibbonController
         Inherits Component
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Public Sub New()
         End Sub
