@@ -293,16 +293,6 @@ Namespace DevExpress.Data
         Descending
     End Enum
 
-    Public Enum UnboundColumnType
-        Bound
-        [Integer]
-        [Decimal]
-        [DateTime]
-        [String]
-        [Boolean]
-        [Object]
-    End Enum
-
     Public Class SelectionChangedEventArgs
         Inherits EventArgs
 

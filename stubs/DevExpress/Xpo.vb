@@ -117,7 +117,6 @@ Namespace DevExpress.Xpo
 
         Public Property Session As Session
         Public Property ObjectType As Type
-        Public Property DisplayableProperties As String
 
         Public Property FixedFilterString As String = ""
 

@@ -269,7 +269,6 @@ Namespace DevExpress.XtraBars.Ribbon
 
         Public Event ShowCustomizationMenu As EventHandler(Of RibbonCustomizationMenuEventArgs)
         Public Event CustomDrawItem As EventHandler(Of BarItemCustomDrawEventArgs)
-        Public Event SelectedPageChanged As EventHandler
 
         Public Sub New()
             Pages = New RibbonPageCollection(Me)
@@ -280,7 +279,6 @@ Namespace DevExpress.XtraBars.Ribbon
             mAppStrip.Visible = False
             Controls.Add(mTabs)
             Controls.Add(mAppStrip)
-            AddHandler mTabs.SelectedIndexChanged, Sub() RaiseEvent SelectedPageChanged(Me, EventArgs.Empty)
         End Sub
 
         Public ReadOnly Property Pages As RibbonPageCollection
@@ -388,8 +386,6 @@ Namespace DevExpress.XtraBars.Ribbon
         End Sub
 
         Public Property ShowRightPane As Boolean
-        Public Property RightPaneControlContainer As Control
-        Public Property BottomPaneControlContainer As Control
     End Class
 
     ''' <summary>A form whose ribbon items answer their shortcuts.</summary>
@@ -398,7 +394,6 @@ Namespace DevExpress.XtraBars.Ribbon
 
         Public Property Ribbon As RibbonControl
         Public Property StatusBar As RibbonStatusBar
-        Public Property AllowFormGlass As DefaultBoolean
 
         Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
             If Ribbon IsNot Nothing AndAlso Ribbon.Enabled AndAlso Ribbon.ProcessShortcut(keyData) Then Return True
@@ -560,10 +555,6 @@ Namespace DevExpress.XtraBars.Ribbon
 
         Public Function GetItemByValue(value As Object) As GalleryItem
             Return GetAllItems().FirstOrDefault(Function(i) Equals(i.Value, value))
-        End Function
-
-        Public Function GetCheckedItems() As List(Of GalleryItem)
-            Return GetAllItems().Where(Function(i) i.Checked).ToList()
         End Function
 
         Friend Sub Refresh()

@@ -499,15 +499,6 @@ Namespace DevExpress.XtraBars
             End Set
         End Property
 
-        Public Property BindableChecked As Boolean
-            Get
-                Return Checked
-            End Get
-            Set(value As Boolean)
-                Checked = value
-            End Set
-        End Property
-
         Friend Overrides Function CreateLink(beginGroup As Boolean) As BarItemLink
             Return New BarCheckItemLink(Me, beginGroup)
         End Function
@@ -553,7 +544,6 @@ Namespace DevExpress.XtraBars
 
         Public Property Edit As XtraEditors.Repository.RepositoryItem
         Public Property EditHeight As Integer
-        Public Property EditWidth As Integer
 
         Public Property EditValue As Object
             Get

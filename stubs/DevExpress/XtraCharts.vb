@@ -141,7 +141,6 @@ Namespace DevExpress.XtraCharts
 
         Public Property Text As String = ""
         Public Property Font As Font = Control.DefaultFont
-        Public Property TextColor As Color
         Public Property Visibility As DefaultBoolean
         Public Property Visible As Boolean = True
     End Class
@@ -216,20 +215,10 @@ Namespace DevExpress.XtraCharts
     Public Class ConstantLine
         Inherits ChartElement
 
-        Public Sub New()
-        End Sub
-
-        Public Sub New(name As String, axisValue As Object)
-            Me.Name = name
-            Me.AxisValue = axisValue
-        End Sub
-
         Public Property Name As String = ""
-        Public Property AxisValue As Object
         Public Property AxisValueSerializable As String
         Public Property Color As Color
         Public Property Visible As Boolean = True
-        Public Property ShowInLegend As Boolean = True
         Public Property LegendText As String
         Public Property LegendName As String
         Public ReadOnly Property LineStyle As New LineStyle
@@ -250,7 +239,6 @@ Namespace DevExpress.XtraCharts
         Public ReadOnly Property GridLines As New GridLines
         Public ReadOnly Property Tickmarks As New Tickmarks
         Public ReadOnly Property WholeRange As New WholeRange
-        Public ReadOnly Property VisualRange As New WholeRange
         Public ReadOnly Property AutoScaleBreaks As New ScaleBreakOptions
         Public ReadOnly Property ConstantLines As New ConstantLineCollection
         Public ReadOnly Property Title As New TextElement
@@ -264,7 +252,6 @@ Namespace DevExpress.XtraCharts
         Inherits Diagram
 
         Public ReadOnly Property Margins As New RectangleIndents
-        Public Property Dimension As Integer
     End Class
 
     Public Class XYDiagram
@@ -311,7 +298,6 @@ Namespace DevExpress.XtraCharts
     Public Class BarSeriesView
         Inherits SeriesViewBase
 
-        Public Property BarWidth As Double = 0.6
 
         Friend Overrides ReadOnly Property ViewType As ViewType
             Get
@@ -393,13 +379,6 @@ Namespace DevExpress.XtraCharts
         Public Property Values As Double() = New Double() {}
         Public Property Color As Color
         Public Property Tag As Object
-
-        Public ReadOnly Property NumericalArgument As Double
-            Get
-                Dim d As Double
-                Return If(Double.TryParse(Argument, d), d, 0)
-            End Get
-        End Property
     End Class
 
     Public Class SeriesPointCollection
@@ -416,7 +395,6 @@ Namespace DevExpress.XtraCharts
         Public Property ColorDataMember As String = ""
         Public ReadOnly Property ValueDataMembers As New ValueDataMemberCollection
         Public Property ArgumentScaleType As ScaleType = ScaleType.Auto
-        Public Property ValueScaleType As ScaleType = ScaleType.Numerical
         Public Property LabelsVisibility As DefaultBoolean = DefaultBoolean.Default
         Public Property Label As SeriesLabelBase = New SideBySideBarSeriesLabel
         Public Property LegendTextPattern As String = ""

@@ -154,20 +154,11 @@ Namespace DevExpress.XtraEditors
         Public Property LineVisible As Boolean
         Public Property ImageAlignToText As ImageAlignToText
         Public Property IndentBetweenImageAndText As Integer
-        Public Shadows Property AutoSizeMode As LabelAutoSizeMode
-        Public Property AllowHtmlString As Boolean
 
         Public Function CalcBestSize() As Size
             Return GetPreferredSize(Size.Empty)
         End Function
     End Class
-
-    Public Enum LabelAutoSizeMode
-        [Default]
-        None
-        Horizontal
-        Vertical
-    End Enum
 
     Public Class SimpleButton
         Inherits Button
@@ -189,7 +180,6 @@ Namespace DevExpress.XtraEditors
         Inherits SimpleButton
 
         Public Property DropDownControl As XtraBars.PopupMenu
-        Public Property ShowArrowButton As Boolean = True
 
         Protected Overrides Sub OnClick(e As EventArgs)
             MyBase.OnClick(e)
@@ -449,14 +439,6 @@ Namespace DevExpress.XtraEditors
             RaiseEvent EditValueChanging(Me, e)
             Return Not e.Cancel
         End Function
-
-        Public Function DoValidate() As Boolean
-            Return True
-        End Function
-
-        Public Sub SelectAll2()
-            SelectAll()
-        End Sub
     End Class
 
     Public Class TextEdit
@@ -528,7 +510,6 @@ Namespace DevExpress.XtraEditors
 
         Private mPopup As Popup.PopupBaseForm
 
-        Public Event QueryPopUp As CancelEventHandler
         Public Event Popup As EventHandler
         Public Event Closed As EventHandler
 
@@ -554,17 +535,8 @@ Namespace DevExpress.XtraEditors
             End Get
         End Property
 
-        Public ReadOnly Property IsPopupOpen As Boolean
-            Get
-                Return mPopup IsNot Nothing AndAlso mPopup.Visible
-            End Get
-        End Property
-
         Public Sub ShowPopup()
             If Properties.ReadOnly OrElse Not Enabled Then Return
-            Dim e As New CancelEventArgs
-            RaiseEvent QueryPopUp(Me, e)
-            If e.Cancel Then Return
             ClosePopup()
             mPopup = CreatePopupForm()
             mPopup.Location = PointToScreen(New Point(0, Height))
@@ -637,7 +609,6 @@ Namespace DevExpress.XtraEditors
         Private mIndex As Integer = -1
 
         Public Event SelectedIndexChanged As EventHandler
-        Public Event SelectedValueChanged As EventHandler
         Public Event DrawItem As ListBoxDrawItemEventHandler
 
         Protected Overrides Function CreateProperties() As RepositoryItem
@@ -689,7 +660,6 @@ Namespace DevExpress.XtraEditors
             If changed Then OnEditValueChanged()
             If mIndex <> oldIndex Then
                 RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
-                RaiseEvent SelectedValueChanged(Me, EventArgs.Empty)
             End If
         End Sub
 
@@ -757,14 +727,6 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
-        Public Sub CheckAll()
-            SetAll(CheckState.Checked)
-        End Sub
-
-        Public Sub SetEditValue(value As Object)
-            EditValue = value
-        End Sub
-
         Private Sub SetAll(state As CheckState)
             For Each item As CheckedListBoxItem In Properties.Items
                 item.CheckState = state
@@ -780,7 +742,7 @@ Namespace DevExpress.XtraEditors
 
         Protected Overrides Function CreatePopupControl() As Control
             Dim list As New CheckedListBox With {.Width = Math.Max(Width, 120), .CheckOnClick = True, .IntegralHeight = False}
-            If Properties.SelectAllItemVisible Then list.Items.Add(Properties.SelectAllItemCaption, Properties.Items.All(Function(i) i.CheckState = CheckState.Checked))
+            list.Items.Add(Properties.SelectAllItemCaption, Properties.Items.All(Function(i) i.CheckState = CheckState.Checked))
             Dim offset As Integer = list.Items.Count
             For Each item As CheckedListBoxItem In Properties.Items
                 list.Items.Add(item, item.CheckState)
@@ -1327,10 +1289,6 @@ Namespace DevExpress.XtraEditors
             Return Items(index)
         End Function
 
-        Public Function GetItemValue(index As Integer) As Object
-            Return Items(index).Value
-        End Function
-
         Protected Overrides Sub OnItemCheck(ice As Windows.Forms.ItemCheckEventArgs)
             MyBase.OnItemCheck(ice)
             If ice.Index < 0 OrElse ice.Index >= Items.Count Then Return
@@ -1406,7 +1364,6 @@ Namespace DevExpress.XtraEditors
     Public Class FormatConditionRuleValue
         Public Property Condition As FormatCondition
         Public Property Value1 As Object
-        Public Property Value2 As Object
         Public Property Expression As String
         Public ReadOnly Property Appearance As New AppearanceObject
     End Class
@@ -1526,22 +1483,9 @@ Namespace DevExpress.XtraEditors.TableLayout
 
     Public Class TemplatedItemElement
         Public Property FieldName As String
-        Public Property Text As String
-        Public Property ColumnIndex As Integer
-        Public Property RowIndex As Integer
         Public Property StretchHorizontal As Boolean
-        Public Property StretchVertical As Boolean
         Public ReadOnly Property ImageOptions As New TemplatedItemElementImageOptions
-        Public ReadOnly Property Appearance As New AppearanceObjects
         Public Property TextAlignment As TileItemContentAlignment
-        Public Property ImageAlignment As TileItemContentAlignment
-        Public Property ImageScaleMode As TileItemImageScaleMode
-    End Class
-
-    Public Class AppearanceObjects
-        Public ReadOnly Property Normal As New AppearanceObject
-        Public ReadOnly Property Hovered As New AppearanceObject
-        Public ReadOnly Property Selected As New AppearanceObject
     End Class
 
 End Namespace
@@ -1853,16 +1797,12 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property Name As String = ""
         Public ReadOnly Property Appearance As New AppearanceObject
         Public ReadOnly Property AppearanceReadOnly As New AppearanceObject
-        Public ReadOnly Property AppearanceFocused As New AppearanceObject
-        Public ReadOnly Property AppearanceDisabled As New AppearanceObject
         Public ReadOnly Property DisplayFormat As New FormatInfo
-        Public ReadOnly Property EditFormat As New FormatInfo
         Public ReadOnly Property LookAndFeel As New LookAndFeel.UserLookAndFeel
         Public Property BorderStyle As BorderStyles = BorderStyles.Default
         Public Property AllowNullInput As DefaultBoolean = DefaultBoolean.Default
         Public Property AllowFocused As Boolean = True
         Public Property AllowMouseWheel As Boolean = True
-        Public Property AutoHeight As Boolean = True
         Public Property NullText As String = ""
         Public Property EditValueChangedFiringMode As EditValueChangedFiringMode
         Public Property ContextMenuStrip As ContextMenuStrip
@@ -1908,7 +1848,6 @@ Namespace DevExpress.XtraEditors.Repository
         End Sub
 
         Public ReadOnly Property Mask As New MaskProperties
-        Public Property CharacterCasing As CharacterCasing
 
         Public Property MaxLength As Integer
             Get
@@ -1992,8 +1931,6 @@ Namespace DevExpress.XtraEditors.Repository
             MyBase.New(owner)
         End Sub
 
-        Public Property ShowDropDown As Integer
-        Public Property PopupSizeable As Boolean
         Public Property ImmediatePopup As Boolean
     End Class
 
@@ -2008,8 +1945,6 @@ Namespace DevExpress.XtraEditors.Repository
         End Sub
 
         Public ReadOnly Property Items As New ComboBoxItemCollection
-        Public Property DropDownRows As Integer = 7
-        Public Property Sorted As Boolean
     End Class
 
     Public Class RepositoryItemCheckedComboBoxEdit
@@ -2024,7 +1959,6 @@ Namespace DevExpress.XtraEditors.Repository
 
         Public ReadOnly Property Items As New List(Of CheckedListBoxItem)
         Public Property SelectAllItemCaption As String = "(Alle auswählen)"
-        Public Property SelectAllItemVisible As Boolean = True
         Public Property SeparatorChar As Char = ","c
     End Class
 
@@ -2143,8 +2077,6 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property FullFocusRect As Boolean
         Public Property GlyphAlignment As HorzAlignment
         Public Property NullStyle As StyleIndeterminate
-        Public Property ValueChecked As Object = True
-        Public Property ValueUnchecked As Object = False
 
         Public Property Caption As String
             Get
@@ -2225,7 +2157,6 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property AutoSearchColumnIndex As Integer
         Public Property ShowFooter As Boolean = True
         Public Property ShowHeader As Boolean = True
-        Public Property DropDownRows As Integer = 7
         Public ReadOnly Property Columns As New List(Of LookUpColumnInfo)
 
         Friend Function GetRows() As IList
@@ -2261,7 +2192,6 @@ Namespace DevExpress.XtraEditors.Repository
         End Sub
 
         Public Property ColorAlignment As HorzAlignment
-        Public Property ShowColorDialog As Boolean = True
     End Class
 
     Public Class RepositoryItemPictureEdit
@@ -2274,18 +2204,7 @@ Namespace DevExpress.XtraEditors.Repository
             MyBase.New(owner)
         End Sub
 
-        Public Property SizeMode As PictureSizeMode
-        Public Property ShowMenu As Boolean = True
     End Class
-
-    Public Enum PictureSizeMode
-        Clip
-        Stretch
-        Zoom
-        Squeeze
-        StretchHorizontal
-        StretchVertical
-    End Enum
 
     Public Class RepositoryItemProgressBar
         Inherits RepositoryItem
@@ -2338,7 +2257,6 @@ Namespace DevExpress.XtraEditors.Repository
             MyBase.New(owner)
         End Sub
 
-        Public Property MarqueeAnimationSpeed As Integer = 100
         Public Property Stopped As Boolean
     End Class
 
@@ -2380,7 +2298,6 @@ Namespace DevExpress.XtraWaitForm
         Public Property ShowDescription As Boolean = True
         Public Property ShowToolTips As Boolean
         Public Property WaitAnimationType As Animation.WaitingAnimatorType
-        Public Property AnimationToTextDistance As Integer
 
         Public Property Caption As String
             Get

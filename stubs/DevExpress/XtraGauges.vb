@@ -164,11 +164,8 @@ Namespace DevExpress.XtraGauges.Core.Model
         Implements IRange
 
         Public Property Name As String = "" Implements IRange.Name
-        Public Property StartValue As Single
         Public Property EndValue As Single
         Public Property ShapeOffset As Single
-        Public Property StartThickness As Single
-        Public Property EndThickness As Single
         Public ReadOnly Property AppearanceRange As New RangeAppearance
     End Class
 
@@ -222,7 +219,6 @@ Namespace DevExpress.XtraGauges.Win.Gauges.Circular
 
         Public Property ArcScale As ArcScaleComponent
         Public Property EndOffset As Single
-        Public Property StartOffset As Single
         Public Property ShapeType As NeedleShapeType
     End Class
 

@@ -45,7 +45,6 @@ Namespace DevExpress.XtraGrid
 
     Public Class GridLevelNode
         Public Property RelationName As String
-        Public Property LevelTemplate As BaseView
         Public ReadOnly Property Nodes As New GridLevelNodeCollection
     End Class
 
@@ -86,7 +85,6 @@ Namespace DevExpress.XtraGrid
         Public ReadOnly Property RepositoryItems As New List(Of RepositoryItem)
         Public ReadOnly Property LevelTree As New GridLevelTree
         Public Property MenuManager As Object
-        Public Property UseEmbeddedNavigator As Boolean
         Public ReadOnly Property LookAndFeel As New LookAndFeel.UserLookAndFeel
 
         Public Shadows Property DataSource As Object
@@ -107,9 +105,6 @@ Namespace DevExpress.XtraGrid
 
         Public Sub RefreshDataSource()
             If MainView IsNot Nothing Then MainView.RefreshData()
-        End Sub
-
-        Public Sub ForceInitialize()
         End Sub
 
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
@@ -208,7 +203,6 @@ Namespace DevExpress.XtraGrid.Columns
         Public Property AllowSort As DefaultBoolean = DefaultBoolean.Default
         Public Property [ReadOnly] As Boolean
         Public Property ShowCaption As Boolean = True
-        Public Property FixedWidth As Boolean
     End Class
 
     ''' <summary>A column shows the row property FieldName; it is shown while Visible (by default).</summary>
@@ -228,7 +222,6 @@ Namespace DevExpress.XtraGrid.Columns
         Public Property ToolTip As String
         Public Property Fixed As FixedStyle
         Public Property SortOrder As Data.ColumnSortOrder
-        Public Property UnboundType As Data.UnboundColumnType
         Public ReadOnly Property DisplayFormat As New FormatInfo
         Public ReadOnly Property AppearanceCell As New AppearanceObject
         Public ReadOnly Property AppearanceHeader As New AppearanceObject
@@ -262,18 +255,8 @@ Namespace DevExpress.XtraGrid.Columns
             Next
         End Sub
 
-        Public Function AddField(fieldName As String) As GridColumn
-            Dim column As New GridColumn With {.FieldName = fieldName, .Caption = fieldName}
-            Add(column)
-            Return column
-        End Function
-
         Public Function ColumnByFieldName(fieldName As String) As GridColumn
             Return FirstOrDefault(Function(c) String.Equals(c.FieldName, fieldName, StringComparison.OrdinalIgnoreCase))
-        End Function
-
-        Public Function ColumnByName(name As String) As GridColumn
-            Return FirstOrDefault(Function(c) c.Name = name)
         End Function
     End Class
 
@@ -495,7 +478,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public ReadOnly Property SelectedRow As New AppearanceObject
         Public ReadOnly Property ColumnFilterButton As New AppearanceObject
         Public ReadOnly Property Row As New AppearanceObject
-        Public ReadOnly Property HeaderPanel As New AppearanceObject
         Public ReadOnly Property Empty As New AppearanceObject
     End Class
 
@@ -508,7 +490,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Property EditingMode As GridEditingMode
         Public Property EditorShowMode As EditorShowMode
         Public Property FocusLeaveOnTab As Boolean
-        Public Property AutoPopulateColumns As Boolean = True
     End Class
 
     Public Class GridOptionsCustomization
@@ -519,7 +500,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Property AllowRowSizing As Boolean
         Public Property AllowSort As Boolean = True
         Public Property AllowMergedGrouping As DefaultBoolean = DefaultBoolean.Default
-        Public Property AllowColumnResizing As Boolean = True
     End Class
 
     Public Class GridOptionsMenu
@@ -550,8 +530,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Property ShowVerticalLines As DefaultBoolean = DefaultBoolean.Default
         Public Property ShowFilterPanelMode As ShowFilterPanelMode
         Public Property NewItemRowPosition As NewItemRowPosition
-        Public Property ShowAutoFilterRow As Boolean
-        Public Property RowAutoHeight As Boolean
     End Class
 
     Public Class OptionsColumnLayout
@@ -584,7 +562,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
         Public ReadOnly Property RowHandle As Integer
         Public ReadOnly Property Appearance As New AppearanceObject
-        Public Property HighPriority As Boolean
     End Class
 
     Public Delegate Sub RowStyleEventHandler(sender As Object, e As RowStyleEventArgs)
@@ -657,15 +634,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Columns = New GridColumnCollection(Me)
         End Sub
 
-        Public Sub New(grid As GridControl)
-            Me.New()
-            GridControl = grid
-        End Sub
-
         Public Property Name As String = ""
         Public Property GridControl As GridControl
         Public Property Tag As Object
-        Public Property ActiveFilterString As String = ""
         Public Property FocusedColumn As GridColumn
         Public ReadOnly Property Columns As GridColumnCollection
         Public ReadOnly Property FormatConditions As New List(Of StyleFormatCondition)
@@ -689,18 +660,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             End Get
         End Property
 
-        Public ReadOnly Property DataRowCount As Integer
-            Get
-                Return mIndex.Count
-            End Get
-        End Property
-
         Private Function IsDataRow(rowHandle As Integer) As Boolean
             Return rowHandle >= 0 AndAlso rowHandle < mIndex.Count
-        End Function
-
-        Public Function IsValidRowHandle(rowHandle As Integer) As Boolean
-            Return IsDataRow(rowHandle)
         End Function
 
         Public Function IsNewItemRow(rowHandle As Integer) As Boolean
@@ -767,15 +728,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return GetRow(mFocused)
         End Function
 
-        Public Function GetDataRow(rowHandle As Integer) As DataRow
-            Dim view As DataRowView = TryCast(GetRow(rowHandle), DataRowView)
-            Return If(view Is Nothing, TryCast(GetRow(rowHandle), DataRow), view.Row)
-        End Function
-
-        Public Function GetFocusedDataRow() As DataRow
-            Return GetDataRow(mFocused)
-        End Function
-
         Public Function GetRowHandle(dataSourceIndex As Integer) As Integer
             Dim handle As Integer = mIndex.IndexOf(dataSourceIndex)
             Return If(handle < 0, GridControl.InvalidRowHandle, handle)
@@ -794,22 +746,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return If(prop Is Nothing OrElse Not IsDataRow(rowHandle), Nothing, prop.GetValue(GetRow(rowHandle)))
         End Function
 
-        Public Function GetRowCellValue(rowHandle As Integer, fieldName As String) As Object
-            Return GetRowCellValue(rowHandle, Columns.ColumnByFieldName(fieldName))
-        End Function
-
-        Public Function GetFocusedRowCellValue(column As GridColumn) As Object
-            Return GetRowCellValue(mFocused, column)
-        End Function
-
-        Public Function GetFocusedRowCellValue(fieldName As String) As Object
-            Return GetRowCellValue(mFocused, fieldName)
-        End Function
-
-        Public Function GetRowCellDisplayText(rowHandle As Integer, column As GridColumn) As String
-            Return DisplayText(column, GetDataSourceRowIndex(rowHandle), GetRowCellValue(rowHandle, column))
-        End Function
-
         ''' <summary>Writes the value into the row object and the grid cell, then raises CellValueChanged.</summary>
         Public Sub SetRowCellValue(rowHandle As Integer, column As GridColumn, value As Object)
             Dim prop As PropertyDescriptor = FindProperty(column)
@@ -819,14 +755,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 If c.Tag Is column Then GridControl.Rows(rowHandle).Cells(c.Index).Value = CellValue(column, prop, mIndex(rowHandle))
             Next
             RaiseEvent CellValueChanged(Me, New CellValueChangedEventArgs(rowHandle, column, value))
-        End Sub
-
-        Public Sub SetRowCellValue(rowHandle As Integer, fieldName As String, value As Object)
-            SetRowCellValue(rowHandle, Columns.ColumnByFieldName(fieldName), value)
-        End Sub
-
-        Public Sub SetFocusedRowCellValue(column As GridColumn, value As Object)
-            SetRowCellValue(mFocused, column, value)
         End Sub
 
         Public Function CalcHitInfo(pt As Point) As GridHitInfo
@@ -851,24 +779,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return info
         End Function
 
-        Public Function CalcHitInfo(x As Integer, y As Integer) As GridHitInfo
-            Return CalcHitInfo(New Point(x, y))
-        End Function
-
-        Public Sub MoveFirst()
-            FocusedRowHandle = 0
-        End Sub
-
         Public Sub MoveLast()
             FocusedRowHandle = RowCount - 1
-        End Sub
-
-        Public Sub MoveNext()
-            FocusedRowHandle = mFocused + 1
-        End Sub
-
-        Public Sub MovePrev()
-            FocusedRowHandle = mFocused - 1
         End Sub
 
         Public ReadOnly Property SelectedRowsCount As Integer
@@ -882,16 +794,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return GridControl.SelectedRows.Cast(Of DataGridViewRow)().Select(Function(r) r.Index).Where(AddressOf IsDataRow).OrderBy(Function(i) i).ToArray()
         End Function
 
-        Public Sub SelectRow(rowHandle As Integer)
-            If IsDataRow(rowHandle) Then GridControl.Rows(rowHandle).Selected = True
-        End Sub
-
         Public Sub UnselectRow(rowHandle As Integer)
             If IsDataRow(rowHandle) Then GridControl.Rows(rowHandle).Selected = False
-        End Sub
-
-        Public Sub ClearSelection()
-            GridControl?.ClearSelection()
         End Sub
 
         ''' <summary>Removes the selected rows from the data source list and shows the rest.</summary>
@@ -900,12 +804,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             For Each i As Integer In GetSelectedRows().Select(Function(h) mIndex(h)).OrderByDescending(Function(k) k).ToList()
                 mList.RemoveAt(i)
             Next
-            RefreshData()
-        End Sub
-
-        Public Sub DeleteRow(rowHandle As Integer)
-            If Not IsDataRow(rowHandle) OrElse mList.IsFixedSize OrElse mList.IsReadOnly Then Return
-            mList.RemoveAt(mIndex(rowHandle))
             RefreshData()
         End Sub
 
@@ -919,10 +817,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             RefreshData()
         End Sub
 
-        Public Sub ClearColumnsFilter()
-            ResetAutoFilterConditions()
-        End Sub
-
         ''' <summary>Ends a cell edit; the value is in the row already.</summary>
         Public Function PostEditor() As Boolean
             If GridControl IsNot Nothing AndAlso GridControl.IsCurrentCellInEditMode Then GridControl.EndEdit()
@@ -933,32 +827,10 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return PostEditor()
         End Function
 
-        Public Sub CloseEditor()
-            PostEditor()
-        End Sub
-
-        Public Sub ShowEditor()
-            GridControl?.BeginEdit(True)
-        End Sub
-
         Public Sub BeginUpdate()
         End Sub
 
         Public Sub EndUpdate()
-        End Sub
-
-        Public Sub BeginDataUpdate()
-        End Sub
-
-        Public Sub EndDataUpdate()
-            RefreshData()
-        End Sub
-
-        Public Sub LayoutChanged()
-        End Sub
-
-        Public Sub RefreshRow(rowHandle As Integer)
-            RefreshData()
         End Sub
 
         Public Sub Invalidate()
@@ -967,12 +839,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
         Public Sub Focus()
             GridControl?.Focus()
-        End Sub
-
-        Public Sub BestFitColumns()
-        End Sub
-
-        Public Sub ExpandAllGroups()
         End Sub
 
         ''' <summary>Saves the columns' visible index and width, one "FieldName;index;width" line each.</summary>
@@ -1201,12 +1067,6 @@ Namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
                 Return HitTest <> GridHitTest.None
             End Get
         End Property
-
-        Public ReadOnly Property InDataRow As Boolean
-            Get
-                Return InRow AndAlso RowHandle >= 0
-            End Get
-        End Property
     End Class
 
 End Namespace
@@ -1240,12 +1100,6 @@ Namespace DevExpress.XtraGrid.Views.BandedGrid
 
     Public Class GridBandCollection
         Inherits List(Of GridBand)
-
-        Public Function AddBand(caption As String) As GridBand
-            Dim band As New GridBand With {.Caption = caption}
-            Add(band)
-            Return band
-        End Function
     End Class
 
     Public Class BandedGridColumnCollection
@@ -1273,20 +1127,10 @@ Namespace DevExpress.XtraGrid.Views.BandedGrid
         Inherits GridColumn
 
         Public Property OwnerBand As GridBand
-        Public Property RowIndex As Integer
-        Public Property ColVIndex As Integer
-        Public Property AutoFillDown As Boolean
     End Class
 
     Public Class BandedGridView
         Inherits GridView
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(grid As GridControl)
-            MyBase.New(grid)
-        End Sub
 
         Public ReadOnly Property Bands As New GridBandCollection
     End Class

@@ -67,7 +67,6 @@ Namespace DevExpress.XtraReports.UI
         Public Property UseBackColor As Boolean = True
         Public Property UseBorderColor As Boolean = True
         Public Property UseBorders As Boolean = True
-        Public Property UseBorderWidth As Boolean = True
         Public Property UseFont As Boolean = True
         Public Property UseForeColor As Boolean = True
         Public Property UsePadding As Boolean = True
@@ -77,8 +76,6 @@ Namespace DevExpress.XtraReports.UI
     Public Class XRControlScripts
         Public Property OnBeforePrint As String = ""
         Public Property OnAfterPrint As String = ""
-        Public Property OnDataSourceRowChanged As String = ""
-        Public Property OnPrintOnPage As String = ""
     End Class
 
     Public Class XRControlStyle
@@ -147,8 +144,6 @@ Namespace DevExpress.XtraReports.UI
         Public Property Mode As MultiColumnMode
         Public Property Layout As ColumnLayout
         Public Property ColumnCount As Integer = 1
-        Public Property ColumnWidth As Single
-        Public Property ColumnSpacing As Single
     End Class
 
     Public Class DataSourceRowEventArgs
@@ -270,19 +265,15 @@ Namespace DevExpress.XtraReports.UI
         Public Property Padding As PaddingInfo
         Public Property TextAlignment As XtraPrinting.TextAlignment = XtraPrinting.TextAlignment.TopLeft
         Public Property StyleName As String = ""
-        Public Property OddStyleName As String = ""
-        Public Property EvenStyleName As String = ""
         Public Property CanGrow As Boolean = True
         Public Property CanShrink As Boolean
         Public Property KeepTogether As Boolean
         Public Property WordWrap As Boolean = True
         Public Property Multiline As Boolean
         Public Property Dpi As Single = 100
-        Public Property AnchorVertical As Integer
         Public ReadOnly Property StylePriority As New StylePriority
         Public ReadOnly Property Scripts As New XRControlScripts
         Public ReadOnly Property DataBindings As New XRBindingCollection
-        Public ReadOnly Property FormattingRules As New List(Of FormattingRule)
         Public ReadOnly Property Controls As XRControlCollection
 
         Public Property Left As Integer
@@ -321,16 +312,6 @@ Namespace DevExpress.XtraReports.UI
             End Set
         End Property
 
-        Public Property LocationF As PointF
-            Get
-                Return New PointF(LeftF, TopF)
-            End Get
-            Set(value As PointF)
-                LeftF = value.X
-                TopF = value.Y
-            End Set
-        End Property
-
         Public Property LocationFloat As Utils.PointFloat
             Get
                 Return New Utils.PointFloat(LeftF, TopF)
@@ -356,7 +337,8 @@ Namespace DevExpress.XtraReports.UI
                 Return New RectangleF(LeftF, TopF, WidthF, HeightF)
             End Get
             Set(value As RectangleF)
-                LocationF = value.Location
+                LeftF = value.X
+                TopF = value.Y
                 SizeF = value.Size
             End Set
         End Property
@@ -522,7 +504,6 @@ Namespace DevExpress.XtraReports.UI
 
         Public Property PageInfo As PageInfo = PageInfo.NumberOfTotal
         Public Property Format As String = ""
-        Public Property StartPageNumber As Integer = 1
 
         Protected Friend Overrides Sub DrawContent(page As PageContext, bounds As RectangleF)
             page.Deferred.Add(Sub(number, total)
@@ -533,7 +514,7 @@ Namespace DevExpress.XtraReports.UI
                                       Case PageInfo.UserName
                                           value = Environment.UserName
                                       Case PageInfo.Number, PageInfo.NumberOfTotal, PageInfo.Total
-                                          Dim n As Integer = number + StartPageNumber - 1
+                                          Dim n As Integer = number
                                           value = If(Format = "", If(PageInfo = PageInfo.NumberOfTotal, n & " / " & total, n.ToString()), String.Format(Format, n, total))
                                       Case Else
                                           value = Text
@@ -549,7 +530,6 @@ Namespace DevExpress.XtraReports.UI
         Private mImageSource As ImageSource
 
         Public Property Image As Image
-        Public Property ImageUrl As String
         Public Property Sizing As ImageSizeMode
         Public Property ImageAlignment As ImageAlignment
 
@@ -591,7 +571,6 @@ Namespace DevExpress.XtraReports.UI
         Inherits XRControl
 
         Public Property ReportSource As XtraReport
-        Public Property ReportSourceUrl As String
 
         Friend Overrides Sub Draw(page As PageContext, origin As PointF)
             If ReportSource Is Nothing Then Return
@@ -712,7 +691,6 @@ Namespace DevExpress.XtraReports.UI
         End Sub
 
         Public ReadOnly Property SubBands As SubBandCollection
-        Public Property PageBreak As Integer
         Public MustOverride ReadOnly Property BandKind As BandKind
     End Class
 
@@ -830,7 +808,6 @@ Namespace DevExpress.XtraReports.UI
 
         Public Property DataSource As Object
         Public Property DataMember As String = ""
-        Public Property FilterString As String = ""
 
         Public ReadOnly Property Bands As BandCollection
             Get
@@ -845,12 +822,6 @@ Namespace DevExpress.XtraReports.UI
             End Get
         End Property
 
-        Public ReadOnly Property CurrentRowIndex As Integer
-            Get
-                Return mCurrent
-            End Get
-        End Property
-
         Public ReadOnly Property RowCount As Integer
             Get
                 Return mRows.Count
@@ -859,10 +830,6 @@ Namespace DevExpress.XtraReports.UI
 
         Public Function GetCurrentRow() As Object
             Return If(mCurrent >= 0 AndAlso mCurrent < mRows.Count, mRows(mCurrent), Nothing)
-        End Function
-
-        Public Function GetCurrentColumnValue(columnName As String) As Object
-            Return New XRBinding("Text", Nothing, columnName).GetValue(GetCurrentRow())
         End Function
 
         ''' <summary>The data source rows (a type as data source has none), in the detail band's sort order.</summary>
@@ -910,11 +877,6 @@ Namespace DevExpress.XtraReports.UI
         Public Property ScriptsSource As String = ""
         Public Property ScriptLanguage As ScriptLanguage
         Public Property ScriptReferencesString As String = ""
-        Public Property ShowPrintMarginsWarning As Boolean = True
-        Public Property ShowPreviewMarginLines As Boolean = True
-        Public Property RequestParameters As Boolean = True
-        Public Property SnapGridSize As Single
-        Public Property DrawGrid As Boolean = True
         Public ReadOnly Property StyleSheet As New XRControlStyleSheet
         Public ReadOnly Property FormattingRuleSheet As New FormattingRuleSheet
         Public ReadOnly Property ComponentStorage As New List(Of IComponent)
@@ -1144,11 +1106,6 @@ Namespace DevExpress.XtraReports.UI
 
         Public Sub ShowRibbonPreviewDialog()
             ShowRibbonPreviewDialog(Nothing, Nothing)
-        End Sub
-
-        Public Sub ShowRibbonPreview()
-            Report.CreateDocument()
-            PreviewRibbonForm.Show()
         End Sub
 
         Public Sub CloseRibbonPreview()
