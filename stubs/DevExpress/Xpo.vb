@@ -37,11 +37,6 @@ Namespace DevExpress.Xpo
         Public ReadOnly Property AutoGenerate As Boolean
     End Class
 
-    <AttributeUsage(AttributeTargets.Property Or AttributeTargets.Field)>
-    Public NotInheritable Class NonPersistentAttribute
-        Inherits Attribute
-    End Class
-
     Public Class Session
         Inherits Component
 
@@ -72,27 +67,7 @@ Namespace DevExpress.Xpo
         End Property
     End Class
 
-    Public MustInherit Class XPBaseObject
-        Public Sub New()
-        End Sub
-
-        Public Sub New(session As Session)
-            Me.Session = session
-        End Sub
-
-        <NonPersistent>
-        Public ReadOnly Property Session As Session
-    End Class
-
     Public MustInherit Class XPLiteObject
-        Inherits XPBaseObject
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(session As Session)
-            MyBase.New(session)
-        End Sub
     End Class
 
     ''' <summary>

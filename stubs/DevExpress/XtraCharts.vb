@@ -124,13 +124,6 @@ Namespace DevExpress.XtraCharts
         Public Property Color2 As Color
     End Class
 
-    Public Class HatchFillOptions
-        Inherits FillOptionsBase
-
-        Public Property HatchStyle As Drawing2D.HatchStyle
-        Public Property Color2 As Color
-    End Class
-
     Public Class FillStyle
         Public Property FillMode As FillMode
         Public Property Options As FillOptionsBase
@@ -338,17 +331,11 @@ Namespace DevExpress.XtraCharts
         End Function
     End Class
 
-    Public Class DoughnutSeriesView
-        Inherits PieSeriesView
-    End Class
-
     Public NotInheritable Class SeriesViewFactory
         Public Shared Function CreateInstance(viewType As ViewType) As SeriesViewBase
             Select Case viewType
                 Case ViewType.Pie
                     Return New PieSeriesView
-                Case ViewType.Doughnut
-                    Return New DoughnutSeriesView
                 Case Else
                     Return New SideBySideBarSeriesView
             End Select

@@ -134,10 +134,6 @@ Namespace DevExpress.XtraEditors
         Public ReadOnly Property LookAndFeel As New LookAndFeel.UserLookAndFeel
     End Class
 
-    Public Class XtraScrollableControl
-        Inherits ScrollableControl
-    End Class
-
     Public Class LabelControl
         Inherits Label
 
@@ -696,10 +692,6 @@ Namespace DevExpress.XtraEditors
         End Sub
     End Class
 
-    Public Class ImageComboBoxEdit
-        Inherits ComboBoxEdit
-    End Class
-
     ''' <summary>A combo of check boxes; EditValue is the checked values joined by the separator.</summary>
     Public Class CheckedComboBoxEdit
         Inherits PopupBaseEdit
@@ -882,101 +874,6 @@ Namespace DevExpress.XtraEditors
             If Date.TryParseExact(Text, TimeFormat, CultureInfo.CurrentCulture, DateTimeStyles.None, typed) Then mValue = mValue.Date + typed.TimeOfDay
             MyBase.OnTextChanged(e)
         End Sub
-    End Class
-
-    ''' <summary>A combo that shows DisplayMember of the DataSource rows and keeps ValueMember as EditValue.</summary>
-    Public Class LookUpEdit
-        Inherits PopupBaseEdit
-
-        Private mValue As Object
-
-        Protected Overrides Function CreateProperties() As RepositoryItem
-            Return New RepositoryItemLookUpEdit(Me)
-        End Function
-
-        Public Shadows ReadOnly Property Properties As RepositoryItemLookUpEdit
-            Get
-                Return DirectCast(BaseProperties, RepositoryItemLookUpEdit)
-            End Get
-        End Property
-
-        Public Overrides Property EditValue As Object
-            Get
-                Return mValue
-            End Get
-            Set(value As Object)
-                mValue = value
-                SetText(Properties.GetDisplayText(value))
-                OnEditValueChanged()
-            End Set
-        End Property
-
-        Protected Overrides Function CreatePopupControl() As Control
-            Dim list As New ListBox With {.Width = Math.Max(Width, 100), .IntegralHeight = False}
-            Dim rows As IList = Properties.GetRows()
-            For Each row As Object In rows
-                list.Items.Add(Properties.GetDisplayText(Properties.GetValue(row)))
-            Next
-            list.Height = Math.Min(Math.Max(rows.Count, 1), 12) * list.ItemHeight + 4
-            AddHandler list.MouseClick,
-                Sub()
-                    Dim i As Integer = list.SelectedIndex
-                    ClosePopup()
-                    If i >= 0 Then
-                        IsModified = True
-                        EditValue = Properties.GetValue(rows(i))
-                    End If
-                End Sub
-            Return list
-        End Function
-    End Class
-
-    ''' <summary>A colour box; the drop-down is the colour dialog. EditValue and Color hold the colour.</summary>
-    Public Class ColorEdit
-        Inherits PopupBaseEdit
-
-        Private mColor As Color = Color.Empty
-
-        Protected Overrides Function CreateProperties() As RepositoryItem
-            Return New RepositoryItemColorEdit(Me)
-        End Function
-
-        Public Shadows ReadOnly Property Properties As RepositoryItemColorEdit
-            Get
-                Return DirectCast(BaseProperties, RepositoryItemColorEdit)
-            End Get
-        End Property
-
-        Public Property Color As Color
-            Get
-                Return mColor
-            End Get
-            Set(value As Color)
-                mColor = value
-                BackColor = If(value.IsEmpty, SystemColors.Window, Color.FromArgb(255, value))
-                SetText(If(value.IsEmpty, "", value.Name))
-                OnEditValueChanged()
-            End Set
-        End Property
-
-        Public Overrides Property EditValue As Object
-            Get
-                Return mColor
-            End Get
-            Set(value As Object)
-                Color = If(TypeOf value Is Color, DirectCast(value, Color), Color.Empty)
-            End Set
-        End Property
-
-        Protected Overrides Function CreatePopupControl() As Control
-            Using dialog As New ColorDialog With {.Color = mColor}
-                If dialog.ShowDialog(Me) = DialogResult.OK Then
-                    IsModified = True
-                    Color = dialog.Color
-                End If
-            End Using
-            Return New Control With {.Size = New Size(1, 1)}
-        End Function
     End Class
 
     ''' <summary>A numeric up-down box; MinValue and MaxValue both 0 mean no limits.</summary>
@@ -1364,11 +1261,6 @@ Namespace DevExpress.XtraEditors
     Public Class FormatConditionRuleValue
         Public Property Condition As FormatCondition
         Public Property Value1 As Object
-        Public Property Expression As String
-        Public ReadOnly Property Appearance As New AppearanceObject
-    End Class
-
-    Public Class FormatConditionRuleExpression
         Public Property Expression As String
         Public ReadOnly Property Appearance As New AppearanceObject
     End Class

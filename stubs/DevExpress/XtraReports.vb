@@ -734,16 +734,6 @@ Namespace DevExpress.XtraReports.UI
         End Property
     End Class
 
-    Public Class ReportHeaderBand
-        Inherits Band
-
-        Public Overrides ReadOnly Property BandKind As BandKind
-            Get
-                Return BandKind.ReportHeader
-            End Get
-        End Property
-    End Class
-
     Public Class ReportFooterBand
         Inherits Band
 
