@@ -162,7 +162,7 @@ Namespace DevExpress.XtraBars.Ribbon
 
         Public Sub New()
             TabPage = New TabPage
-            Panel = New FlowLayoutPanel With {.Dock = DockStyle.Fill, .WrapContents = False}
+            Panel = New FlowLayoutPanel With {.Dock = DockStyle.Fill}
             TabPage.Controls.Add(Panel)
             Groups = New RibbonPageGroupCollection(Me)
         End Sub
