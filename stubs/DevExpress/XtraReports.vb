@@ -1304,132 +1304,43 @@ Namespace DevExpress.XtraReports.UserDesigner
         Public Sub OpenReport(report As UI.XtraReport)
             If _ActiveDesignPanel Is Nothing Then
                 _ActiveDesignPanel = New XRDesignPanel With {.Dock = DockStyle.Fill}
-                Dim host As Control = If(ContainerControl, Form)
-                host?.Controls.Add(_ActiveDesignPanel)
+                Dim hostControl As Control = If(ContainerControl, Form)
+                hostControl?.Controls.Add(_ActiveDesignPanel)
                 _ActiveDesignPanel.BringToFront()
                 For Each item As CommandBarItem In If(Form?.Controls.OfType(Of XtraBars.Ribbon.RibbonControl)().SelectMany(Function(r) r.Items).OfType(Of CommandBarItem)(), Enumerable.Empty(Of CommandBarItem)())
                     AddHandler item.ItemClick, Sub(s, e) _ActiveDesignPanel.ExecCommand(DirectCast(s, CommandBarItem).Command)
                 Next
             End If
             _ActiveDesignPanel.OpenReport(report)
-            Dim host2 As New ServiceContainer
-            host2.AddService(GetType(System.Drawing.Design.IToolboxService), New ToolboxService)
-            RaiseEvent DesignPanelLoaded(Me, New DesignerLoadedEventArgs(New DesignerHost(host2)))
+            Dim designerHost As New ServiceProxy(GetType(IDesignerHost))
+            RaiseEvent DesignPanelLoaded(Me, New DesignerLoadedEventArgs(DirectCast(designerHost.GetTransparentProxy(), IDesignerHost)))
         End Sub
 
-        ''' <summary>Keeps the added toolbox items (no toolbox is shown).</summary>
-        Private Class ToolboxService
-            Inherits System.Drawing.Design.ToolboxService
+        ''' <summary>
+        ''' The designer host and its toolbox service: GetService gives the toolbox, AddToolboxItem keeps
+        ''' the item (no toolbox is shown), every other call answers the default.
+        ''' </summary>
+        Private Class ServiceProxy
+            Inherits Runtime.Remoting.Proxies.RealProxy
 
-            Private ReadOnly mItems As New Dictionary(Of String, List(Of System.Drawing.Design.ToolboxItem))
+            Private mToolbox As ServiceProxy
+            Private ReadOnly mItems As New List(Of Object)
 
-            Protected Overrides ReadOnly Property CategoryNames As System.Drawing.Design.CategoryNameCollection
-                Get
-                    Return New System.Drawing.Design.CategoryNameCollection(mItems.Keys.ToArray())
-                End Get
-            End Property
-
-            Protected Overrides Property SelectedCategory As String
-
-            Protected Overrides Property SelectedItemContainer As System.Drawing.Design.ToolboxItemContainer
-
-            Protected Overrides Function GetItemContainers() As IList
-                Return mItems.Values.SelectMany(Function(l) l).Select(Function(i) New System.Drawing.Design.ToolboxItemContainer(i)).ToList()
-            End Function
-
-            Protected Overrides Function GetItemContainers(categoryName As String) As IList
-                Return If(mItems.ContainsKey(categoryName), mItems(categoryName).Select(Function(i) New System.Drawing.Design.ToolboxItemContainer(i)).ToList(), New List(Of System.Drawing.Design.ToolboxItemContainer))
-            End Function
-
-            Protected Overrides Sub Refresh()
+            Public Sub New(type As Type)
+                MyBase.New(type)
             End Sub
 
-            Public Overloads Sub AddItem(item As System.Drawing.Design.ToolboxItem, category As String)
-                If Not mItems.ContainsKey(category) Then mItems(category) = New List(Of System.Drawing.Design.ToolboxItem)
-                mItems(category).Add(item)
-            End Sub
-        End Class
-
-        Private Class DesignerHost
-            Implements IDesignerHost
-
-            Private ReadOnly mServices As ServiceContainer
-
-            Public Sub New(services As ServiceContainer)
-                mServices = services
-            End Sub
-
-            Public Function GetService(serviceType As Type) As Object Implements IServiceProvider.GetService
-                Return mServices.GetService(serviceType)
-            End Function
-
-            Public ReadOnly Property Loading As Boolean Implements IDesignerHost.Loading
-            Public ReadOnly Property InTransaction As Boolean Implements IDesignerHost.InTransaction
-            Public ReadOnly Property Container As IContainer Implements IDesignerHost.Container
-            Public ReadOnly Property RootComponent As IComponent Implements IDesignerHost.RootComponent
-            Public ReadOnly Property RootComponentClassName As String Implements IDesignerHost.RootComponentClassName
-            Public ReadOnly Property TransactionDescription As String Implements IDesignerHost.TransactionDescription
-
-            Public Event Activated As EventHandler Implements IDesignerHost.Activated
-            Public Event Deactivated As EventHandler Implements IDesignerHost.Deactivated
-            Public Event LoadComplete As EventHandler Implements IDesignerHost.LoadComplete
-            Public Event TransactionClosed As DesignerTransactionCloseEventHandler Implements IDesignerHost.TransactionClosed
-            Public Event TransactionClosing As DesignerTransactionCloseEventHandler Implements IDesignerHost.TransactionClosing
-            Public Event TransactionOpened As EventHandler Implements IDesignerHost.TransactionOpened
-            Public Event TransactionOpening As EventHandler Implements IDesignerHost.TransactionOpening
-
-            Public Sub Activate() Implements IDesignerHost.Activate
-            End Sub
-
-            Public Sub AddService(serviceType As Type, serviceInstance As Object) Implements IServiceContainer.AddService
-                mServices.AddService(serviceType, serviceInstance)
-            End Sub
-
-            Public Sub AddService(serviceType As Type, serviceInstance As Object, promote As Boolean) Implements IServiceContainer.AddService
-                mServices.AddService(serviceType, serviceInstance, promote)
-            End Sub
-
-            Public Sub AddService(serviceType As Type, callback As ServiceCreatorCallback) Implements IServiceContainer.AddService
-                mServices.AddService(serviceType, callback)
-            End Sub
-
-            Public Sub AddService(serviceType As Type, callback As ServiceCreatorCallback, promote As Boolean) Implements IServiceContainer.AddService
-                mServices.AddService(serviceType, callback, promote)
-            End Sub
-
-            Public Sub RemoveService(serviceType As Type) Implements IServiceContainer.RemoveService
-                mServices.RemoveService(serviceType)
-            End Sub
-
-            Public Sub RemoveService(serviceType As Type, promote As Boolean) Implements IServiceContainer.RemoveService
-                mServices.RemoveService(serviceType, promote)
-            End Sub
-
-            Public Sub DestroyComponent(component As IComponent) Implements IDesignerHost.DestroyComponent
-            End Sub
-
-            Public Function CreateComponent(componentClass As Type) As IComponent Implements IDesignerHost.CreateComponent
-                Return DirectCast(Activator.CreateInstance(componentClass), IComponent)
-            End Function
-
-            Public Function CreateComponent(componentClass As Type, name As String) As IComponent Implements IDesignerHost.CreateComponent
-                Return CreateComponent(componentClass)
-            End Function
-
-            Public Function CreateTransaction() As DesignerTransaction Implements IDesignerHost.CreateTransaction
-                Return Nothing
-            End Function
-
-            Public Function CreateTransaction(description As String) As DesignerTransaction Implements IDesignerHost.CreateTransaction
-                Return Nothing
-            End Function
-
-            Public Function GetDesigner(component As IComponent) As IDesigner Implements IDesignerHost.GetDesigner
-                Return Nothing
-            End Function
-
-            Public Function [GetType](typeName As String) As Type Implements IDesignerHost.GetType
-                Return Type.GetType(typeName)
+            Public Overrides Function Invoke(msg As Runtime.Remoting.Messaging.IMessage) As Runtime.Remoting.Messaging.IMessage
+                Dim message As Runtime.Remoting.Messaging.IMethodCallMessage = DirectCast(msg, Runtime.Remoting.Messaging.IMethodCallMessage)
+                Dim returnType As Type = DirectCast(message.MethodBase, Reflection.MethodInfo).ReturnType
+                Dim result As Object = If(returnType.IsValueType AndAlso returnType IsNot GetType(Void), Activator.CreateInstance(returnType), Nothing)
+                If message.MethodName = "GetService" AndAlso Equals(message.Args(0), GetType(System.Drawing.Design.IToolboxService)) Then
+                    If mToolbox Is Nothing Then mToolbox = New ServiceProxy(GetType(System.Drawing.Design.IToolboxService))
+                    result = mToolbox.GetTransparentProxy()
+                ElseIf message.MethodName = "AddToolboxItem" Then
+                    mItems.Add(message.Args(0))
+                End If
+                Return New Runtime.Remoting.Messaging.ReturnMessage(result, Nothing, 0, message.LogicalCallContext, message)
             End Function
         End Class
     End Class
