@@ -972,6 +972,21 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return DisplayText(column, listIndex, value)
         End Function
 
+        ''' <summary>Colours the cells (or the row) for which a rule's expression "[Field] = value" holds.</summary>
+        Private Sub ApplyFormatRules(gridRow As DataGridViewRow, row As Object)
+            For Each rule As GridFormatRule In FormatRules.Where(Function(r) r.Enabled AndAlso TypeOf r.Rule Is XtraEditors.FormatConditionRuleValue)
+                Dim value As XtraEditors.FormatConditionRuleValue = DirectCast(rule.Rule, XtraEditors.FormatConditionRuleValue)
+                Dim m As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(If(value.Expression, ""), "^\s*\[(\w+)\]\s*=\s*'?([^']*?)'?\s*$")
+                Dim prop As PropertyDescriptor = If(m.Success, mProps?.Find(m.Groups(1).Value, True), Nothing)
+                If prop Is Nothing OrElse Not String.Equals(Convert.ToString(prop.GetValue(row)), m.Groups(2).Value, StringComparison.OrdinalIgnoreCase) Then Continue For
+                For Each cell As DataGridViewCell In gridRow.Cells
+                    If Not rule.ApplyToRow AndAlso cell.OwningColumn.Tag IsNot rule.Column Then Continue For
+                    If Not value.Appearance.ForeColor.IsEmpty Then cell.Style.ForeColor = value.Appearance.ForeColor
+                    If Not value.Appearance.BackColor.IsEmpty Then cell.Style.BackColor = value.Appearance.BackColor
+                Next
+            Next
+        End Sub
+
         ''' <summary>Reads the rows from the data source again and builds the grid's columns and rows.</summary>
         Public Sub RefreshData()
             If GridControl Is Nothing Then Return
@@ -1034,6 +1049,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 RaiseEvent RowStyle(Me, style)
                 If Not style.Appearance.BackColor.IsEmpty Then grid.Rows(index).DefaultCellStyle.BackColor = style.Appearance.BackColor
                 If Not style.Appearance.ForeColor.IsEmpty Then grid.Rows(index).DefaultCellStyle.ForeColor = style.Appearance.ForeColor
+                ApplyFormatRules(grid.Rows(index), mList(i))
             Next
             If mIndex.Count > 0 OrElse mFocused <> GridControl.InvalidRowHandle Then
                 SetFocus(If(mIndex.Count > 0, Math.Min(Math.Max(mFocused, 0), mIndex.Count - 1), GridControl.InvalidRowHandle))
