@@ -59,6 +59,16 @@ Namespace DevExpress.XtraEditors
         Public ReadOnly Property ImageOptions As ImageOptions
         Public Property ButtonStyle As BorderStyles
         Public Property AllowFocus As Boolean = True
+
+        ''' <summary>As on Windows, the Click handlers run before the DialogResult closes a modal form (Mono's Button closes it first).</summary>
+        Protected Overrides Sub OnClick(e As EventArgs)
+            Dim result As DialogResult = DialogResult
+            DialogResult = DialogResult.None
+            MyBase.OnClick(e)
+            DialogResult = result
+            Dim form As Form = FindForm()
+            If result <> DialogResult.None AndAlso form IsNot Nothing AndAlso form.Visible Then form.DialogResult = result
+        End Sub
     End Class
 
     Public Class PanelControl
