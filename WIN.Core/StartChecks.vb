@@ -3,24 +3,10 @@ Partial Public Class Configuration
 
     Private Const MANUAL_WEBSITE As String = "http://www.vendor.example/win/manual/v_{VERSION}/l_{LANG}/"
 
-    ''' <summary>The connect file names a database ([Database] Database).</summary>
-    Public Shared ReadOnly Property DbConfigured As Boolean
-        Get
-            Return INI.GetValue(DBConfigPath, "Database", "Database", "") <> ""
-        End Get
-    End Property
-
     ''' <summary>An installed update waits for the database wizard ([Setup] RequireUpdateProcess).</summary>
     Public Shared ReadOnly Property RequireUpdateProcess As Boolean
         Get
             Return INI.GetValue(DBINIPath, "Setup", "RequireUpdateProcess", False)
-        End Get
-    End Property
-
-    ''' <summary>The WIN service runs on this workstation ([Service] HostingEnabled of the connect file).</summary>
-    Public Shared ReadOnly Property WinServiceHostingEnabled As Boolean
-        Get
-            Return INI.GetValue(DBConfigPath, "Service", "HostingEnabled", False)
         End Get
     End Property
 
@@ -39,17 +25,4 @@ Partial Public Class Configuration
         Return MANUAL_WEBSITE.Replace("{VERSION}", Util.GetAppVersion()).Replace("{LANG}", Language)
     End Function
 
-End Class
-
-''' <summary>Shows the wait cursor until it is disposed.</summary>
-Public NotInheritable Class WaitCursor
-    Implements IDisposable
-
-    Public Sub New()
-        Cursor.Current = Cursors.WaitCursor
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Cursor.Current = Cursors.Default
-    End Sub
 End Class
