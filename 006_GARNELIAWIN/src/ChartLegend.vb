@@ -263,7 +263,7 @@ Public Class ChartLegend
             Dim br As Brush
             If it.bBlink Then
                 Dim Style As Drawing2D.HatchStyle
-                If UtilOld.GetHatchStyleFromColor(it.Color) = HatchStyle.Light Then
+                If UtilOld.GetHatchStyleFromColor(it.Color) = HatchStyle.ForwardDiagonal Then
                     Style = Drawing2D.HatchStyle.WideDownwardDiagonal
                 Else
                     Style = Drawing2D.HatchStyle.WideUpwardDiagonal
@@ -280,7 +280,7 @@ Public Class ChartLegend
 
             itemRect = New Rectangle(New Point(it.Left, it.Top), szMarker)
 
-            Dim col As Drawing.Color
+            Dim col As System.Drawing.Color
             ' The outline darkens each channel to 80%, e.g. (200, 100, 50) gives (160, 80, 40).
             col = Color.FromArgb(255, CInt(it.Color.R * 0.8D), CInt(it.Color.G * 0.8D), CInt(it.Color.B * 0.8D))
 

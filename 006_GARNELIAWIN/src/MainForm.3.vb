@@ -11,11 +11,6 @@ Partial Public Class MainForm
 #End Region
 
     ''' <summary>
-    ''' A ReadOnly auto-property can be assigned only in a constructor or through its hidden backing
-    ''' field, and stays Nothing until then.
-    ''' </summary>
-    Public ReadOnly Property UPDATE_XMLINFO_FILE As String
-    ''' <summary>
     ''' Declared WithEvents so Handles clauses in this form receive the child form's events;
     ''' assigning a new instance moves those handlers to it, and setting Nothing detaches them.
     ''' </summary>

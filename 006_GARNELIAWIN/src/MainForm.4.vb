@@ -38,7 +38,7 @@ Partial Public Class MainForm
     ''' The placeholders are replaced once in the constructor. A ReadOnly auto property may
     ''' still be assigned there, but not anywhere after construction.
     ''' </summary>
-    Private ReadOnly Property UPDATE_XMLINFO_FILE As String = Translate._C("http://updates.example/gfx/file/WIN_Update/releaseinfo.xml?localize={COUNTRY}&version={VERSION}&lang={LANG}")
+    Public ReadOnly Property UPDATE_XMLINFO_FILE As String = Translate._C("http://updates.example/gfx/file/WIN_Update/releaseinfo.xml?localize={COUNTRY}&version={VERSION}&lang={LANG}")
     Private UPDATE_XMLINFO_APPNAME As String = Translate._C("WIN-4{COUNTRYSUFFIX}")
 
     Private ReadOnly msMasterConnectedOne As String = Translate._T("Verbunden mit %master% %1")

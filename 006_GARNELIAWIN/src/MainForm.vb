@@ -58,11 +58,6 @@ Partial Public Class MainForm
     Friend WithEvents SlaveRuntimeViewRuntimeCounterMenuItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents SlaveRuntimeViewRuntimeCombinedMenuItem As DevExpress.XtraBars.BarButtonItem
 
-    ''' <summary>
-    ''' This is an auto-property, while the app name beside it is a plain field. Both are Nothing
-    ''' until assigned, so string work on them before then fails.
-    ''' </summary>
-    Private Property UPDATE_XMLINFO_FILE As String
 
     ''' <summary>
     ''' The client and its event listener are kept as a pair. The form itself implements the

@@ -54,12 +54,12 @@ Module MainModule
     Sub Main()
         ExceptionHandler.Initialize(ExceptionHandlingAction.ShowBox)
 
-        Application.SetCompatibleTextRenderingDefault(False)
+        System.Windows.Forms.Application.SetCompatibleTextRenderingDefault(False)
 
         Configuration.Initialize(ConfigurationMode.Client)
-        gsAppTitle = Application.ProductName
+        gsAppTitle = System.Windows.Forms.Application.ProductName
 
-        Application.EnableVisualStyles()
+        System.Windows.Forms.Application.EnableVisualStyles()
 
         If Not Directory.Exists(Configuration.ProgramDataDir) Then
             Try
@@ -217,7 +217,7 @@ Module MainModule
             UtilOld.GenerateShapeArrays()
 
             Log.Debug("Hauptfenster wird angezeigt")
-            Application.Run(gfMain)
+            System.Windows.Forms.Application.Run(gfMain)
 
             Log.Info("Hauptfenster wurde geschlossen")
         Catch ex As UserAbortException

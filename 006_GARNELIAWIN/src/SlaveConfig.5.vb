@@ -4,7 +4,7 @@ Partial Public Class SlaveConfig
 	Inherits System.Windows.Forms.UserControl
 
 #Region "Private constants"
-	Private ReadOnly mViewId As Integer = 0
+	Private mViewId As Integer = 0
 	Private ReadOnly mSlaveDefaultName As String = Translate._T("%slave% %1")
 	Private ReadOnly mPerformanceSlaveDefaultName As String = Translate._T("%performanceslave% %1")
 	Private ReadOnly mSlaveControlDefaultName As String = Translate._T("%slavecontrol% %1")

@@ -65,10 +65,10 @@ Public Class SlaveConfigShiftPanel
         ' assignment is historic and hidden.
         If view.RowCount <> 0 Then Return
         Dim message = Translate._T("Für den %slave% sind keine aktiven Schicht-Zuordnungen vorhanden.")
-        Dim stringFormat As Drawing.StringFormat
-        stringFormat = New Drawing.StringFormat
-        stringFormat.Alignment = Drawing.StringAlignment.Center
-        stringFormat.LineAlignment = Drawing.StringAlignment.Center
+        Dim stringFormat As System.Drawing.StringFormat
+        stringFormat = New System.Drawing.StringFormat
+        stringFormat.Alignment = System.Drawing.StringAlignment.Center
+        stringFormat.LineAlignment = System.Drawing.StringAlignment.Center
         e.Graphics.DrawString(message, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), stringFormat)
     End Sub
 

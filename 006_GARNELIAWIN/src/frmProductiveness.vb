@@ -234,7 +234,7 @@ Public Class frmProductiveness
 				mBackgroundImageLoadFailed = False
 			End If
 			Try
-				panBackgroundImage.Image = Drawing.Image.FromFile(sBgImage)
+				panBackgroundImage.Image = System.Drawing.Image.FromFile(sBgImage)
 				' The scale is a percentage: a 800 x 600 image at scale 50 becomes 400 x 300.
 				panBackgroundImage.Height = panBackgroundImage.Image.Height * nBgImageScale / 100
 				panBackgroundImage.Width = panBackgroundImage.Image.Width * nBgImageScale / 100

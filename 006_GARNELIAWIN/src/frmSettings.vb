@@ -38,11 +38,11 @@ Partial Public Class frmSettings
     '========================================================================================================='
     ' Deklarationen für Systemdaten 
     '========================================================================================================='
-    Private mbRequireRestart As Boolean
+    Friend mbRequireRestart As Boolean
     ''' <summary>
     ''' Both flags start False with each new form instance.
     ''' </summary>
-    Private mbRequireExit As Boolean
+    Friend mbRequireExit As Boolean
 
     Private msViewMain As Object
     Private msViewN As Object

@@ -301,35 +301,8 @@ Partial Public Class frmSetupAssistent
         ' be set in the constructor.
         m16MacLabelDescription = lbl16LabelDescription.Text
     End Sub
-    Private WithEvents SlaveConfig As ctrlSlaveConfig = Nothing
+    Private WithEvents SlaveConfig As SlaveConfig = Nothing
     Private mnConfigMode As ConfigMode = ConfigMode.InitialConfig
-    Private Enum ConfigMode
-        InitialConfig
-        StandardConfig
-    End Enum
-
-    ''' <summary>
-    ''' The values match the digit prefixes of the page controls. For example, config4ScanSlave
-    ''' belongs with panConfig4ScanSlave and the lbl4 labels.
-    ''' </summary>
-    Private Enum WizardPage
-        config0Start = 0
-        config1WintelligentUSB = 1
-        config2ScanMaster = 2
-        config2ConfigMaster = 3
-        config4ScanSlave = 4
-        config5ConfigSlave = 5
-        config6ConfigCounter = 6
-        config7ConfigSlaves = 7
-        config8Finish = 8
-        config9ProductSelection = 9
-        config10Hardware = 10
-        config11SwitchExtern = 11
-        config13AdvancedSettings = 13
-        config14RadioChannel = 14
-        config15SwitchUSBEth = 15
-        config16MacAddress = 16
-    End Enum
 
     Private mPowerOnStateOff As String = Translate.TranslateString("Aus")
     Private mPowerOnStateOn As String = Translate._T("An")

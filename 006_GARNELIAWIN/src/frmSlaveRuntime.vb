@@ -79,7 +79,6 @@ Partial Public Class frmSlaveRuntime
     ''' As a Const, this value is fixed at compile time and cannot be changed at run time.
     ''' </summary>
     Private Const mnMaxZoomLevelMinutes As Double = 3.0
-    Private Property IsFormClosed As Boolean
     Private mbIsThreadCancelled As Boolean
     Private mbClosing As Boolean
     Private mFilterAreaVisible As Boolean
@@ -109,12 +108,6 @@ Partial Public Class frmSlaveRuntime
     Private IsSelectAllSlavesCheckBoxKeyPress As Boolean
     Private IsReDrawNeeded As Boolean
     Private IsReLoadNeeded As Boolean
-    Property ControlsEnabled As Boolean
-    Property CurrentView As DTO.ViewInfo
-    Property EnableOrderTargetAmount As Boolean
-    Property EnableOrderTargetProgressLine As Boolean
-    Property EnableOrderAutoEndTime As Boolean
-    Property EnableShiftTargetProgressLine As Boolean
     Private IsLoading As Boolean
     ''' <summary>
     ''' A CancellationTokenSource cannot be reset once it is cancelled, so each new calculation run

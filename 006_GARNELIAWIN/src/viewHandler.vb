@@ -327,29 +327,29 @@ Public NotInheritable Class ViewHandler
   ''' </summary>
   ''' <param name="nDisplayMode">The DisplayMode</param>
   ''' <returns>The SlavePanelSize</returns>
-  Public Shared Function GetSlavePanelSize(ByVal nDisplayMode As SlaveDisplayMode) As Drawing.Size
+  Public Shared Function GetSlavePanelSize(ByVal nDisplayMode As SlaveDisplayMode) As System.Drawing.Size
     Dim nAdditionalHeight As Integer = GetAdditionalTitleHeight(nDisplayMode)
 
     ' OEE3in1, OEE3in1mono and Classic have fixed sizes and ignore the additional title height.
     Select Case nDisplayMode
       Case SlaveDisplayMode.Document
-        Return UtilOld.DpiXY(gfMain, New Drawing.Size(430, 254 + nAdditionalHeight))
+        Return UtilOld.DpiXY(gfMain, New System.Drawing.Size(430, 254 + nAdditionalHeight))
       Case SlaveDisplayMode.OEESimple
-        Return UtilOld.DpiXY(gfMain, New Drawing.Size(125, 125 + nAdditionalHeight))
+        Return UtilOld.DpiXY(gfMain, New System.Drawing.Size(125, 125 + nAdditionalHeight))
       Case SlaveDisplayMode.OEE3in1
-        Return UtilOld.DpiXY(gfMain, New Drawing.Size(30, 30))
+        Return UtilOld.DpiXY(gfMain, New System.Drawing.Size(30, 30))
       Case SlaveDisplayMode.OEE3in1mono
-        Return UtilOld.DpiXY(gfMain, New Drawing.Size(150, 30))
+        Return UtilOld.DpiXY(gfMain, New System.Drawing.Size(150, 30))
       Case SlaveDisplayMode.OEEchart
-        Return UtilOld.DpiXY(gfMain, New Drawing.Size(249, 249 + nAdditionalHeight))
+        Return UtilOld.DpiXY(gfMain, New System.Drawing.Size(249, 249 + nAdditionalHeight))
       Case SlaveDisplayMode.Classic
-        Return UtilOld.DpiXY(gfMain, New Drawing.Size(110, 233))
+        Return UtilOld.DpiXY(gfMain, New System.Drawing.Size(110, 233))
       Case SlaveDisplayMode.ProductiveSimple
-        Return UtilOld.DpiXY(gfMain, New Drawing.Size(125, 125 + nAdditionalHeight))
+        Return UtilOld.DpiXY(gfMain, New System.Drawing.Size(125, 125 + nAdditionalHeight))
       ' The default 269 x 125 equals the control panel size used for reset layouts.
       Case Else
         'default size of all displaymodes (269 x 125)
-        Return UtilOld.DpiXY(gfMain, New Drawing.Size(269, 125 + nAdditionalHeight))
+        Return UtilOld.DpiXY(gfMain, New System.Drawing.Size(269, 125 + nAdditionalHeight))
     End Select
   End Function
 

@@ -362,12 +362,12 @@ Public Class ViewButtonHelper
 
     Private Function LoadViewIcon16x16() As Image
 
-        Return CType(Helper.UIImageCache.Instance.EmptyView16x16.Clone, Image)
+        Return CType(UIImageCache.Instance.EmptyView16x16.Clone, Image)
     End Function
 
     Private Function LoadViewIcon32x32(number As String) As Image
 
-        Dim baseImage = CType(Helper.UIImageCache.Instance.EmptyView32x32.Clone, Image)
+        Dim baseImage = CType(UIImageCache.Instance.EmptyView32x32.Clone, Image)
 
         Using graphic As Graphics = Graphics.FromImage(baseImage)
             Using font As New Font(FontFamily.GenericSansSerif, 12, FontStyle.Regular)

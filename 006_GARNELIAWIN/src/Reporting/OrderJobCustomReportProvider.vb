@@ -17,8 +17,8 @@ Implements Export.ICustomXlsxExport
     ''' Margins are left, right, top, bottom in tenths of a millimetre. Their left and right values
     ''' also feed GetPaperInfo.
     ''' </summary>
-    Private PageMarginsPortrait As New Drawing.Printing.Margins(200, 130, 130, 90)
-    Private PageMarginsLandscape As New Drawing.Printing.Margins(130, 130, 150, 90)
+    Private PageMarginsPortrait As New System.Drawing.Printing.Margins(200, 130, 130, 90)
+    Private PageMarginsLandscape As New System.Drawing.Printing.Margins(130, 130, 150, 90)
 #End Region
 
 
@@ -80,10 +80,10 @@ Implements Export.ICustomXlsxExport
     End Function
 
     Private mSelectedFields As List(Of FieldMap) = Nothing
-    Public Function GetSelectedFields() As List(Of FieldMap)
+    Public Function GetSelectedFields() As List(Of FieldMap) Implements IFieldSelectionUI.GetSelectedFields
         Return mSelectedFields
     End Function
-    Public Sub SetSelectedFields(fields As List(Of FieldMap))
+    Public Sub SetSelectedFields(fields As List(Of FieldMap)) Implements IFieldSelectionUI.SetSelectedFields
         mSelectedFields = fields
     End Sub
     Public Sub LoadFieldSelection() Implements IFieldSelectionUI.LoadFieldSelection
@@ -423,20 +423,20 @@ Implements Export.ICustomXlsxExport
         Dim reqWidthPortrait As Integer = requiredContentWidth + PageMarginsPortrait.Left + PageMarginsPortrait.Right
         Dim reqWidthLandscape As Integer = requiredContentWidth + PageMarginsLandscape.Left + PageMarginsLandscape.Right
 
-        If reqWidthPortrait < GetPaperSize(Drawing.Printing.PaperKind.A4, False).Width Then
-            Return New PaperInfo(Drawing.Printing.PaperKind.A4, False, False)
-        ElseIf reqWidthLandscape < GetPaperSize(Drawing.Printing.PaperKind.A4, True).Width Then
-            Return New PaperInfo(Drawing.Printing.PaperKind.A4, True, False)
-        ElseIf reqWidthPortrait < GetPaperSize(Drawing.Printing.PaperKind.A3, False).Width Then
-            Return New PaperInfo(Drawing.Printing.PaperKind.A3, False, False)
-        ElseIf reqWidthLandscape < GetPaperSize(Drawing.Printing.PaperKind.A3, True).Width Then
-            Return New PaperInfo(Drawing.Printing.PaperKind.A3, True, False)
-        ElseIf reqWidthPortrait < GetPaperSize(Drawing.Printing.PaperKind.A2, False).Width Then
-            Return New PaperInfo(Drawing.Printing.PaperKind.A2, False, False)
-        ElseIf reqWidthLandscape < GetPaperSize(Drawing.Printing.PaperKind.A2, True).Width Then
-            Return New PaperInfo(Drawing.Printing.PaperKind.A2, True, False)
+        If reqWidthPortrait < GetPaperSize(System.Drawing.Printing.PaperKind.A4, False).Width Then
+            Return New PaperInfo(System.Drawing.Printing.PaperKind.A4, False, False)
+        ElseIf reqWidthLandscape < GetPaperSize(System.Drawing.Printing.PaperKind.A4, True).Width Then
+            Return New PaperInfo(System.Drawing.Printing.PaperKind.A4, True, False)
+        ElseIf reqWidthPortrait < GetPaperSize(System.Drawing.Printing.PaperKind.A3, False).Width Then
+            Return New PaperInfo(System.Drawing.Printing.PaperKind.A3, False, False)
+        ElseIf reqWidthLandscape < GetPaperSize(System.Drawing.Printing.PaperKind.A3, True).Width Then
+            Return New PaperInfo(System.Drawing.Printing.PaperKind.A3, True, False)
+        ElseIf reqWidthPortrait < GetPaperSize(System.Drawing.Printing.PaperKind.A2, False).Width Then
+            Return New PaperInfo(System.Drawing.Printing.PaperKind.A2, False, False)
+        ElseIf reqWidthLandscape < GetPaperSize(System.Drawing.Printing.PaperKind.A2, True).Width Then
+            Return New PaperInfo(System.Drawing.Printing.PaperKind.A2, True, False)
         Else
-            Return New PaperInfo(Drawing.Printing.PaperKind.A2, True, True)
+            Return New PaperInfo(System.Drawing.Printing.PaperKind.A2, True, True)
         End If
     End Function
 
@@ -444,22 +444,22 @@ Implements Export.ICustomXlsxExport
     ''' Sizes are in tenths of a millimetre to match the report unit set in GetPreparedReport.
     ''' Landscape swaps width and height. Any kind other than A4, A3 or A2 throws.
     ''' </summary>
-    Private Function GetPaperSize(paperKind As Drawing.Printing.PaperKind, landscape As Boolean) As Drawing.Size
-        Dim ret As Drawing.Size
+    Private Function GetPaperSize(paperKind As System.Drawing.Printing.PaperKind, landscape As Boolean) As System.Drawing.Size
+        Dim ret As System.Drawing.Size
 
         Select Case paperKind
-        Case Drawing.Printing.PaperKind.A4
-            ret = New Drawing.Size(2100, 2970)
-        Case Drawing.Printing.PaperKind.A3
-            ret = New Drawing.Size(2970, 4200)
-        Case Drawing.Printing.PaperKind.A2
-            ret = New Drawing.Size(4200, 5940)
+        Case System.Drawing.Printing.PaperKind.A4
+            ret = New System.Drawing.Size(2100, 2970)
+        Case System.Drawing.Printing.PaperKind.A3
+            ret = New System.Drawing.Size(2970, 4200)
+        Case System.Drawing.Printing.PaperKind.A2
+            ret = New System.Drawing.Size(4200, 5940)
         Case Else
             Throw New ArgumentException
         End Select
 
         If landscape Then
-            ret = New Drawing.Size(ret.Height, ret.Width)
+            ret = New System.Drawing.Size(ret.Height, ret.Width)
         End If
 
         Return ret

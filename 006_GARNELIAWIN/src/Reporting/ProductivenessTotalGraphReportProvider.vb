@@ -38,7 +38,7 @@ Namespace Reporting
             End Get
         End Property
 
-        Public Overrides ReadOnly Property Image As Drawing.Image
+        Public Overrides ReadOnly Property Image As System.Drawing.Image
             Get
                 Return UIImageCache.Instance.ProductivenessGraphReport
             End Get

@@ -109,7 +109,7 @@ Public Class ReportProgressForm
             Else
                 Log.Error("Die Report-Daten konnten nicht abgefragt werden", Exception)
                 ' Thrown on the UI thread, so the dialog is not closed on this path.
-                Throw New Reflection.TargetInvocationException(Exception)
+                Throw New System.Reflection.TargetInvocationException(Exception)
             End If
 
             Me.DialogResult = DialogResult.Cancel

@@ -84,12 +84,12 @@ Public Class ReportSelectionForm
 
    Private Sub LoadPage(page As PageEnum)
       If page = PageEnum.Page1ReportSelection Then
-         Me.ClientSize = New Drawing.Size(Me.page1ReportSelection.Size.Width, Me.page1ReportSelection.Size.Height + Me.panBottom.Height)
+         Me.ClientSize = New System.Drawing.Size(Me.page1ReportSelection.Size.Width, Me.page1ReportSelection.Size.Height + Me.panBottom.Height)
       ElseIf page = PageEnum.Page2FieldSelection Then
          LoadPage2Content()
          ' The window is resized to fit the shown page plus the button panel. Page 2 content is
          ' loaded first, so the select-all state matches the fields.
-         Me.ClientSize = New Drawing.Size(Me.page2FieldSelection.Size.Width, Me.page2FieldSelection.Size.Height + Me.panBottom.Height)
+         Me.ClientSize = New System.Drawing.Size(Me.page2FieldSelection.Size.Width, Me.page2FieldSelection.Size.Height + Me.panBottom.Height)
       End If
 
       page1ReportSelection.Visible = (page = PageEnum.Page1ReportSelection)
@@ -312,7 +312,7 @@ Public Class ReportSelectionForm
       Dim optDetail As New DevExpress.XtraEditors.LabelControl()
       optDetail.Left = StartTopLeft.X + LabelIndent
       optDetail.Text = reportSelectionUI.Description
-      optDetail.Font = New Drawing.Font(optDetail.Font.FontFamily, 7)
+      optDetail.Font = New System.Drawing.Font(optDetail.Font.FontFamily, 7)
 
       Dim picReport As New System.Windows.Forms.PictureBox
       picReport.SizeMode = PictureBoxSizeMode.AutoSize

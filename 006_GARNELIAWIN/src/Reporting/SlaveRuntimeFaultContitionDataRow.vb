@@ -26,7 +26,7 @@ Public Class SlaveRuntimeFaultContitionDataRow
     ''' </summary>
     Public ReadOnly Property FaultConditionDurationString As String
         Get
-            Return Util.FormatTimeSpanForDisplay(FaultConditionDuration)
+            Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(FaultConditionDuration)
         End Get
     End Property
     ''' <summary>
@@ -35,7 +35,7 @@ Public Class SlaveRuntimeFaultContitionDataRow
     <XlsxExportColumn("Dauer (Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
     Public ReadOnly Property FaultConditionDurationSeconds As Long?
         Get
-            Return Util.TimeSpanToExcelExportValueSec(FaultConditionDuration)
+            Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueSec(FaultConditionDuration)
         End Get
     End Property
 

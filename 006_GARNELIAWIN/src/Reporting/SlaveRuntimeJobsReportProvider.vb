@@ -225,9 +225,9 @@ Namespace Reporting
                 list.Add(CSVExport.FormatDateTime(item.StartDate))
                 list.Add(CSVExport.FormatDateTime(item.EndDate))
                 ' The decimal places for actual and target counts are derived from the order's
-                ' PiecesPerSignal by Util.GetDecimalsCount.
-                list.Add(CSVExport.FormatDecimal(item.RealCounterValue, Util.GetDecimalsCount(item.Order.PiecesPerSignal)))
-                list.Add(CSVExport.FormatDecimal(item.TargetCounterValue, Util.GetDecimalsCount(item.Order.PiecesPerSignal)))
+                ' PiecesPerSignal by GARNELIA.WIN.Util.GetDecimalsCount.
+                list.Add(CSVExport.FormatDecimal(item.RealCounterValue, GARNELIA.WIN.Util.GetDecimalsCount(item.Order.PiecesPerSignal)))
+                list.Add(CSVExport.FormatDecimal(item.TargetCounterValue, GARNELIA.WIN.Util.GetDecimalsCount(item.Order.PiecesPerSignal)))
             End If
 
             stream.WriteLine(CSVExport.GetLine(list, options))

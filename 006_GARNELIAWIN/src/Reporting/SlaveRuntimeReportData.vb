@@ -151,7 +151,7 @@ Namespace Reporting
             ' The LEFT JOIN leaves this column null for markers without a template.
             result.FaultCondition = UtilOld.NTS(dr.Item(Translate._C("faultContition")))
             result.Text = CStr(dr.Item(Translate._C("text")))
-            result.Color = Util.ColorFromString(CStr(dr.Item(Translate._C("color"))))
+            result.Color = GARNELIA.WIN.Util.ColorFromString(CStr(dr.Item(Translate._C("color"))))
             Return result
         End Function
 
@@ -219,13 +219,13 @@ Namespace Reporting
         <XlsxExportColumn("Dauer (Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property FaultConditionDurationSeconds As Long?
             Get
-                Return Util.TimeSpanToExcelExportValueSec(FaultConditionDuration)
+                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueSec(FaultConditionDuration)
             End Get
         End Property
 
         Public ReadOnly Property FaultConditionDurationString As String
             Get
-                Return Util.FormatTimeSpanForDisplay(FaultConditionDuration)
+                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(FaultConditionDuration)
             End Get
         End Property
 

@@ -84,13 +84,13 @@ Namespace Reporting
         <XlsxExportColumn("Dauer (Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property DurationSeconds As Long?
             Get
-                Return Util.TimeSpanToExcelExportValueSec(Duration)
+                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueSec(Duration)
             End Get
         End Property
 
         Public ReadOnly Property DurationString As String
             Get
-                Return Util.FormatTimeSpanForDisplay(Duration)
+                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(Duration)
             End Get
         End Property
 

@@ -136,7 +136,7 @@ Public NotInheritable Class Util
         For Each pageInfo As XRPageInfo In report.AllControls(Of XRPageInfo)()
             Dim info As PageInfo = pageInfo.PageInfo
             ' Only total-page-count fields get the localised format. Other page infos keep theirs.
-            If (info <> PageInfo.NumberOfTotal) Then
+            If (info <> DevExpress.XtraPrinting.PageInfo.NumberOfTotal) Then
             Else
                 pageInfo.Format = _T("Seite {0} von {1}")
             End If

@@ -6,7 +6,7 @@ Public Class MarkerTemplateProperties
     Public Property Id As Integer?
     Public Property Name As String
     Public Property Text As String
-    Public Property Color As Drawing.Color
+    Public Property Color As System.Drawing.Color
     Public Property DisplayOrder As Integer
 End Class
 End Namespace

@@ -1,0 +1,9 @@
+Namespace Modules.OrderManagement
+    Public Enum EditMode
+        CreateNewOrder
+        CreateNewOrderOrOrderTemplate
+        EditOrder
+        CopyOrder
+        EditOrderTemplate
+    End Enum
+End Namespace
