@@ -16,6 +16,11 @@ Public Enum StateDisplayMask
     Tier4Blink = 512
 End Enum
 
+Public Enum ProductiveDisplayStyle
+    Piece
+    Range
+End Enum
+
 Public Enum ProductivenessFormChartType
     None
     Bar

@@ -287,10 +287,10 @@ Public NotInheritable Class ViewHandler
       drNew(Translate._C("y")) = pt.Y
 
       If drSlave(Translate._C("type")) = DeviceTypeEnum.Melody3 Then
-        ' Melody3 devices default to the efficiency style, all others to OEE.
-        drNew(Translate._C("productiveStyle")) = ProductiveDisplayStyle.Efficicency
+        ' Melody3 devices default to the range style, all others to piece.
+        drNew(Translate._C("productiveStyle")) = ProductiveDisplayStyle.Range
       Else
-        drNew(Translate._C("productiveStyle")) = ProductiveDisplayStyle.OEE
+        drNew(Translate._C("productiveStyle")) = ProductiveDisplayStyle.Piece
       End If
 
       drNew(Translate._C("displayMode")) = viewType
