@@ -17,48 +17,48 @@ Namespace Reporting
         ''' The defaults below never reach a caller, because the only constructor overwrites every
         ''' one of these properties from the statistic.
         ''' </summary>
-        Public Property Id As Integer
-        Public Property Number As Integer
-        Public Property Reference As String = ""
-        Public Property Description As String = ""
+        Public Property Id As Integer Implements IOrderCSVReportDataRow.Id
+        Public Property Number As Integer Implements IOrderCSVReportDataRow.Number
+        Public Property Reference As String = "" Implements IOrderCSVReportDataRow.Reference
+        Public Property Description As String = "" Implements IOrderCSVReportDataRow.Description
         <XlsxExportColumn("Status", XlsxExportCellType.Text)>
-        Public Property State As OrderState = OrderState.NotStarted
-        Public Property StateName As String = ""
-        Public Property SlaveId As Short? = Nothing
-        Public Property CounterDataCleared As Boolean = False
-        Public Property SlaveName As String = ""
-        Public Property Factor As Decimal = 1
+        Public Property State As OrderState = OrderState.NotStarted Implements IOrderCSVReportDataRow.State
+        Public Property StateName As String = "" Implements IOrderCSVReportDataRow.StateName
+        Public Property SlaveId As Short? = Nothing Implements IOrderCSVReportDataRow.SlaveId
+        Public Property CounterDataCleared As Boolean = False Implements IOrderCSVReportDataRow.CounterDataCleared
+        Public Property SlaveName As String = "" Implements IOrderCSVReportDataRow.SlaveName
+        Public Property Factor As Decimal = 1 Implements IOrderCSVReportDataRow.Factor
 
-        Public Property CorrectionAmount As Decimal = 0
-        Public Property AmountDecimals As Integer
-
-
-        Public Property AutoStopTimeEnabled As Boolean
-        Public Property AutoStopTargetAmount As Boolean
-
-        Public Property TargetCurrentAmount As Decimal = 0
-        Public Property RealCurrentAmount As Decimal = 0
-        Public Property RealCurrentProductionTime As TimeSpan? = Nothing
-        Public Property RealCurrentTimePerSignal As Decimal? = Nothing
-        Public Property RealCurrentProductivity As Decimal? = Nothing
-        Public Property RealCurrentCompletition As Decimal = 0
-
-        Public Property RealTotalCompletition As Decimal = 0
+        Public Property CorrectionAmount As Decimal = 0 Implements IOrderCSVReportDataRow.CorrectionAmount
+        Public Property AmountDecimals As Integer Implements IOrderCSVReportDataRow.AmountDecimals
 
 
-        Public Property TargetSetupTime As TimeSpan? = Nothing
+        Public Property AutoStopTimeEnabled As Boolean Implements IOrderCSVReportDataRow.AutoStopTimeEnabled
+        Public Property AutoStopTargetAmount As Boolean Implements IOrderCSVReportDataRow.AutoStopTargetAmount
 
-        Public Property TargetBeginTime As DateTime? = Nothing
-        Public Property TargetProductionTime As TimeSpan? = Nothing
-        Public Property TargetEndTime As DateTime? = Nothing
-        Public Property TargetTotalAmount As Decimal = 0
-        Public Property TargetTimePerSignal As Decimal = 0
-        Public Property TargetProductivity As Decimal = 100
+        Public Property TargetCurrentAmount As Decimal = 0 Implements IOrderCSVReportDataRow.TargetCurrentAmount
+        Public Property RealCurrentAmount As Decimal = 0 Implements IOrderCSVReportDataRow.RealCurrentAmount
+        Public Property RealCurrentProductionTime As TimeSpan? = Nothing Implements IOrderCSVReportDataRow.RealCurrentProductionTime
+        Public Property RealCurrentTimePerSignal As Decimal? = Nothing Implements IOrderCSVReportDataRow.RealCurrentTimePerSignal
+        Public Property RealCurrentProductivity As Decimal? = Nothing Implements IOrderCSVReportDataRow.RealCurrentProductivity
+        Public Property RealCurrentCompletition As Decimal = 0 Implements IOrderCSVReportDataRow.RealCurrentCompletition
 
-        Public Property RealSetupTime As TimeSpan? = Nothing
-        Public Property RealBeginTime As DateTime? = Nothing
-        Public Property RealTotalProductionTime As TimeSpan? = Nothing
-        Public Property RealEndTime As DateTime? = Nothing
+        Public Property RealTotalCompletition As Decimal = 0 Implements IOrderCSVReportDataRow.RealTotalCompletition
+
+
+        Public Property TargetSetupTime As TimeSpan? = Nothing Implements IOrderCSVReportDataRow.TargetSetupTime
+
+        Public Property TargetBeginTime As DateTime? = Nothing Implements IOrderCSVReportDataRow.TargetBeginTime
+        Public Property TargetProductionTime As TimeSpan? = Nothing Implements IOrderCSVReportDataRow.TargetProductionTime
+        Public Property TargetEndTime As DateTime? = Nothing Implements IOrderCSVReportDataRow.TargetEndTime
+        Public Property TargetTotalAmount As Decimal = 0 Implements IOrderCSVReportDataRow.TargetTotalAmount
+        Public Property TargetTimePerSignal As Decimal = 0 Implements IOrderCSVReportDataRow.TargetTimePerSignal
+        Public Property TargetProductivity As Decimal = 100 Implements IOrderCSVReportDataRow.TargetProductivity
+
+        Public Property RealSetupTime As TimeSpan? = Nothing Implements IOrderCSVReportDataRow.RealSetupTime
+        Public Property RealBeginTime As DateTime? = Nothing Implements IOrderCSVReportDataRow.RealBeginTime
+        Public Property RealTotalProductionTime As TimeSpan? = Nothing Implements IOrderCSVReportDataRow.RealTotalProductionTime
+        Public Property RealEndTime As DateTime? = Nothing Implements IOrderCSVReportDataRow.RealEndTime
 
         Public ReadOnly Property RealSetupTimeMinutes As Double?
             Get
@@ -72,7 +72,7 @@ Namespace Reporting
             End Get
         End Property
 
-        Public ReadOnly Property RealCurrentProductionTimeHours As Double?
+        Public ReadOnly Property RealCurrentProductionTimeHours As Double? Implements IOrderCSVReportDataRow.RealCurrentProductionTimeHours
             Get
                 ' Fractional hours, e.g. 90 minutes gives 1.5. Nothing stays Nothing.
                 Return If(RealCurrentProductionTime Is Nothing, Nothing, New Double?(RealCurrentProductionTime.Value.TotalHours))
@@ -104,7 +104,7 @@ Namespace Reporting
             End Get
         End Property
 
-        Public ReadOnly Property ScheduleDeviation As TimeSpan?
+        Public ReadOnly Property ScheduleDeviation As TimeSpan? Implements IOrderCSVReportDataRow.ScheduleDeviation
             Get
                 ' Positive means the order ended later than planned. A real end 90 minutes after
                 ' the target end gives +01:30. Nothing if either end time is missing. The If
@@ -121,7 +121,7 @@ Namespace Reporting
             End Get
         End Property
 
-        Public ReadOnly Property RealTotalAmount As Decimal?
+        Public ReadOnly Property RealTotalAmount As Decimal? Implements IOrderCSVReportDataRow.RealTotalAmount
             Get
                 ' Only a finished order has a final amount. Running, not started and aborted
                 ' orders give Nothing, so the total cell stays blank instead of showing a partial
@@ -131,7 +131,7 @@ Namespace Reporting
         End Property
 
         <XlsxExportColumn("Ist aktuell (Stk.)", XlsxExportCellType.Number, XlsxExportCellFormat.Pieces)>
-        Public ReadOnly Property RealCurrentAmountNullable As Decimal?
+        Public ReadOnly Property RealCurrentAmountNullable As Decimal? Implements IOrderCSVReportDataRow.RealCurrentAmountNullable
             Get
                 ' Not started and aborted orders give Nothing rather than 0, so their report cells
                 ' stay empty. The two amount properties below and RealTotalCompletitionNullable
@@ -141,19 +141,19 @@ Namespace Reporting
         End Property
 
         <XlsxExportColumn("Soll aktuell (Stk.)", XlsxExportCellType.Number, XlsxExportCellFormat.Pieces)>
-        Public ReadOnly Property TargetCurrentAmountNullable As Decimal?
+        Public ReadOnly Property TargetCurrentAmountNullable As Decimal? Implements IOrderCSVReportDataRow.TargetCurrentAmountNullable
             Get
                 Return If(State = OrderState.NotStarted Or State = OrderState.Aborted, Nothing, New Decimal?(TargetCurrentAmount))
             End Get
         End Property
 
-        Public ReadOnly Property RealTotalCompletitionNullable As Decimal?
+        Public ReadOnly Property RealTotalCompletitionNullable As Decimal? Implements IOrderCSVReportDataRow.RealTotalCompletitionNullable
             Get
                 Return If(State = OrderState.NotStarted Or State = OrderState.Aborted, Nothing, New Decimal?(RealTotalCompletition))
             End Get
         End Property
 
-        Public ReadOnly Property EndTypeText As String
+        Public ReadOnly Property EndTypeText As String Implements IOrderJobCSVReportDataRow.EndTypeText
             Get
                 ' The end type text depends only on the two auto-stop flags.
                 Dim info = New EndTypeInfo(AutoStopTimeEnabled, AutoStopTargetAmount)
@@ -165,7 +165,7 @@ Namespace Reporting
         ''' Read-only auto property. The constructor sets it through its backing field, so it cannot
         ''' change after construction. The same holds for the other gross and net times below.
         ''' </summary>
-        Public ReadOnly Property RealNetSetupTime As TimeSpan? = Nothing
+        Public ReadOnly Property RealNetSetupTime As TimeSpan? = Nothing Implements IOrderCSVReportDataRow.RealNetSetupTime
         <XlsxExportColumn("Ist Rüstzeit (Netto Min.)", XlsxExportCellType.Number, XlsxExportCellFormat.Minutes)>
         Public ReadOnly Property RealNetSetupTimeMinutes As Double?
             Get
@@ -178,7 +178,7 @@ Namespace Reporting
             End Get
         End Property
 
-        Public ReadOnly Property TargetGrossSetupTime As TimeSpan? = Nothing
+        Public ReadOnly Property TargetGrossSetupTime As TimeSpan? = Nothing Implements IOrderCSVReportDataRow.TargetGrossSetupTime
         <XlsxExportColumn("Soll Rüstzeit (Brutto Min.)", XlsxExportCellType.Number, XlsxExportCellFormat.Minutes)>
         Public ReadOnly Property TargetGrossSetupTimeMinutes As Double?
             Get
@@ -191,7 +191,7 @@ Namespace Reporting
             End Get
         End Property
 
-        Public ReadOnly Property RealTotalNetProductionTime As TimeSpan? = Nothing
+        Public ReadOnly Property RealTotalNetProductionTime As TimeSpan? = Nothing Implements IOrderCSVReportDataRow.RealTotalNetProductionTime
         <XlsxExportColumn("Ist Laufzeit (Netto Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property RealTotalNetProductionTimeSeconds As Long?
             Get
@@ -205,7 +205,7 @@ Namespace Reporting
         End Property
 
 
-        Public ReadOnly Property TargetNetProductionTime As TimeSpan? = Nothing
+        Public ReadOnly Property TargetNetProductionTime As TimeSpan? = Nothing Implements IOrderCSVReportDataRow.TargetNetProductionTime
         <XlsxExportColumn("Soll Laufzeit (Netto Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property TargetNetProductionTimeSeconds As Long?
             Get
