@@ -171,8 +171,6 @@ Module MainModule
 
             CheckScreenSize()
 
-            CheckConfigPasswordReset()
-
             Try
                 gService = New WinServiceClient(Configuration.Language, New GARNELIA.WIN.Service.ServiceExceptionHandler(Translate._T("Serverdienst")))
             Catch ex As VersionConflictException
@@ -188,6 +186,8 @@ Module MainModule
                 MsgBox(Translate._T("Die Datenbankverbindung konnte nicht hergestellt werden."), MsgBoxStyle.Exclamation, gsAppTitle)
                 Exit Sub
             End If
+
+            CheckConfigPasswordReset()
 
             If Not CheckSameDatabase() Then
                 If gfSplash IsNot Nothing Then
