@@ -79,9 +79,9 @@ Public NotInheritable Class NotifyPopupHandler
         End SyncLock
     End Sub
 
-    ''' <summary>Whether the tier's configuration names the state (a flag per state: bit n for the state of value n).</summary>
     Private Shared Function IsNotifyState(tier As ConfigNotifySlaveStateTier, state As SlaveTierState) As Boolean
-        Return tier IsNot Nothing AndAlso (CInt(tier.NotifyValue) And (1 << CInt(state))) <> 0
+        Dim flag = If(state = SlaveTierState.On, NotifySlaveState.On, If(state = SlaveTierState.Blink, NotifySlaveState.Blink, NotifySlaveState.Off))
+        Return tier IsNot Nothing AndAlso (tier.NotifyValue And flag) <> 0
     End Function
 
     ''' <summary>Checks one tier: due when its state changed since the last notify and has lasted the offset.</summary>

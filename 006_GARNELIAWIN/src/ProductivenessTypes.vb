@@ -16,18 +16,6 @@ Public Enum StateDisplayMask
     Tier4Blink = 512
 End Enum
 
-Public Enum ProductiveDisplayStyle
-    Piece
-    Range
-End Enum
-
-Public Enum ProductivenessFormChartType
-    None
-    Bar
-    Pie
-    Donut
-End Enum
-
 Public Enum FloatBarZoomLevelEnum
     Day
     Week

@@ -1,3 +1,5 @@
+Imports GARNELIA.WIN.DTO
+
 Namespace Reporting
 
     ''' <summary>
