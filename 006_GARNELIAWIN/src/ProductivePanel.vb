@@ -1,3 +1,4 @@
+Imports GARNELIA.WIN.DTO
 Imports GARNELIA.WIN.DB.DTO
 
 ''' <summary>

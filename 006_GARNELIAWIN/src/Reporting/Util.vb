@@ -169,6 +169,14 @@ Public NotInheritable Class Util
         ShowReport(provider, dataSourceArgument, owner)
     End Sub
 
+    ''' <summary>The CSV and XLSX commands show only for a provider that exports that format.</summary>
+    Private Shared Sub SetCommandVisibility(printingSystem As PrintingSystemBase, provider As ReportProvider)
+        Dim csv = If(TypeOf provider Is ICustomCSVExport, CommandVisibility.All, CommandVisibility.None)
+        Dim xlsx = If(TypeOf provider Is ICustomXlsxExport, CommandVisibility.All, CommandVisibility.None)
+        printingSystem.SetCommandVisibility({PrintingSystemCommand.ExportCsv, PrintingSystemCommand.SendCsv}, csv)
+        printingSystem.SetCommandVisibility({PrintingSystemCommand.ExportXlsx, PrintingSystemCommand.SendXlsx}, xlsx)
+    End Sub
+
     Private Shared Sub ShowReport(provider As ReportProvider, dataSourceArgument As Object, owner As IWin32Window)
         Dim exception As Exception = Nothing
 
