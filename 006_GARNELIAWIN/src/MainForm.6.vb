@@ -961,7 +961,7 @@ Partial Public Class MainForm
     Handles SlaveRuntimeViewRuntimeStateMenuItem.ItemClick
         Dim activeForm As frmSlaveRuntime = TryCast(Me.ActiveMdiChild, frmSlaveRuntime)
         If activeForm Is Nothing Then Return
-        activeForm.DisplayMode = SingleFloatBarDisplayMode.StateBar
+        activeForm.DisplayMode = SingleFloatBarDisplayMode.State
         ' The display mode is set on the active window first, then the ribbon is reloaded so the
         ' mode buttons match it.
         ReloadSlaveRuntimeDisplayMode()
@@ -972,7 +972,7 @@ Partial Public Class MainForm
     Handles SlaveRuntimeViewRuntimeCounterMenuItem.ItemClick
         Dim activeForm As frmSlaveRuntime = TryCast(Me.ActiveMdiChild, frmSlaveRuntime)
         If activeForm Is Nothing Then Return
-        activeForm.DisplayMode = SingleFloatBarDisplayMode.VariableBar
+        activeForm.DisplayMode = SingleFloatBarDisplayMode.RunCounter
         ReloadSlaveRuntimeDisplayMode()
     End Sub
 
@@ -981,7 +981,7 @@ Partial Public Class MainForm
     Handles SlaveRuntimeViewRuntimeCombinedMenuItem.ItemClick
         Dim activeForm As frmSlaveRuntime = TryCast(Me.ActiveMdiChild, frmSlaveRuntime)
         If activeForm Is Nothing Then Return
-        activeForm.DisplayMode = SingleFloatBarDisplayMode.StateAndVariableBar
+        activeForm.DisplayMode = SingleFloatBarDisplayMode.Combined
         ReloadSlaveRuntimeDisplayMode()
     End Sub
 

@@ -98,7 +98,7 @@ Partial Class NotifyPopupForm
         Me.ctlControlPanel.BlinkHidden = False
         Me.ctlControlPanel.CounterShowJumpToButton = False
         Me.ctlControlPanel.DeviceType = GARNELIA.WIN.DeviceTypeEnum.GarneliaComServer
-        Me.ctlControlPanel.DisplayMode = GARNELIA.WIN.SlaveDisplayMode.OverviewAndColor
+        Me.ctlControlPanel.DisplayMode = GARNELIA.WIN.SlaveDisplayMode.StandardSmallSizeTwoLevels
         Me.ctlControlPanel.EnableHotState = False
         resources.ApplyResources(Me.ctlControlPanel, "ctlControlPanel")
         Me.ctlControlPanel.Name = "ctlControlPanel"
@@ -117,10 +117,10 @@ Partial Class NotifyPopupForm
         Me.ctlControlPanel.SlaveState4 = False
         Me.ctlControlPanel.SlaveState4Blink = False
         Me.ctlControlPanel.SlaveStateErr = True
-        Me.ctlControlPanel.TargetSwitchStateTier1 = GARNELIA.WIN.SlaveControlTierState.NotChecked
-        Me.ctlControlPanel.TargetSwitchStateTier2 = GARNELIA.WIN.SlaveControlTierState.NotChecked
-        Me.ctlControlPanel.TargetSwitchStateTier3 = GARNELIA.WIN.SlaveControlTierState.NotChecked
-        Me.ctlControlPanel.TargetSwitchStateTier4 = GARNELIA.WIN.SlaveControlTierState.NotChecked
+        Me.ctlControlPanel.TargetSwitchStateTier1 = GARNELIA.WIN.DTO.SlaveControlTierState.Unknown
+        Me.ctlControlPanel.TargetSwitchStateTier2 = GARNELIA.WIN.DTO.SlaveControlTierState.Unknown
+        Me.ctlControlPanel.TargetSwitchStateTier3 = GARNELIA.WIN.DTO.SlaveControlTierState.Unknown
+        Me.ctlControlPanel.TargetSwitchStateTier4 = GARNELIA.WIN.DTO.SlaveControlTierState.Unknown
         '
         'tmrCheckSlaves
         '

@@ -130,20 +130,20 @@ Public Class ProductivenessChartDataService
             i += 1
             ' i is counted before the skip. Skipped or Nothing tiers leave gaps, so each
             ' argument keeps the tier's position in the mask list.
-            If tierInfo Is Nothing OrElse (tierInfo.StateProductive = ProductiveState.NotEvaluated AndAlso ignoreNotEvaluated) Then Continue For
+            If tierInfo Is Nothing OrElse (tierInfo.StateProductive = ProductiveState.NotToEvaluate AndAlso ignoreNotEvaluated) Then Continue For
             seriesList.Add(GetSeriesObject(Translate._C("AllStatesSeries"), i, tierInfo, tierInfo.Blink, False))
         Next
 
         ' Off and Error come after the tiers and take the next arguments.
         If displayMask.HasFlag(StateDisplayMask.Off) Then
-            If Not ((info.ProductiveOffState = ProductiveState.NotEvaluated) AndAlso ignoreNotEvaluated) Then
+            If Not ((info.ProductiveOffState = ProductiveState.NotToEvaluate) AndAlso ignoreNotEvaluated) Then
                 i += 1
                 seriesList.Add(GetSeriesObject(Translate._C("AllStatesSeries"), i, info.OffTime, info.OffPercentage, info.ColorOff, False, False))
             End If
         End If
 
         If displayMask.HasFlag(StateDisplayMask.Error) Then
-            If Not ((info.ProductiveErrorState = ProductiveState.NotEvaluated) AndAlso ignoreNotEvaluated) Then
+            If Not ((info.ProductiveErrorState = ProductiveState.NotToEvaluate) AndAlso ignoreNotEvaluated) Then
                 i += 1
                 ' Error time is the part of TotalTime that was not connected.
                 seriesList.Add(GetSeriesObject(Translate._C("AllStatesSeries"), i, info.TotalTime - info.TotalConnectedTime, info.TotalConnectionErrorPercentage, info.ColorError, False, False))

@@ -130,7 +130,7 @@ Public NotInheritable Class ProductivenessToolbox
         result.TotalUndefinedTime =
       (From qItem In calculationResult.ProductiveStates
        Where
-           qItem.ProductiveState = ProductiveState.None _
+           qItem.ProductiveState = ProductiveState.Undefined _
        Select qItem).First() _
           .ProductiveStateTotalTime.TotalSeconds
 
@@ -159,7 +159,7 @@ Public NotInheritable Class ProductivenessToolbox
         result.TotalUndefinedPercentage =
             (From qItem In calculationResult.ProductiveStates
              Where
-                 qItem.ProductiveState = ProductiveState.None _
+                 qItem.ProductiveState = ProductiveState.Undefined _
              Select qItem).First() _
                 .ProductiveStateTotalPercentage
 

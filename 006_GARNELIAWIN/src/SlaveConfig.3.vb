@@ -87,7 +87,7 @@ Partial Public Class SlaveConfig
             sProductive = gDB.GetSqlResult(_C("SELECT [slaveDevice].[productiveErrorState] FROM [slaveDevice] WHERE [slaveDevice].[name]=?"), "", sTranslated)
             ' An empty connection-error rating falls back to UNPRODUCTIVE. The off-state rating
             ' above is passed on as read, even when empty.
-            SelectProductive(cboSlavesConnectionErrorProductive, IIf(sProductive = "", ProductiveState.UNPRODUCTIVE, sProductive), False)
+            SelectProductive(cboSlavesConnectionErrorProductive, IIf(sProductive = "", ProductiveState.Unproductive, sProductive), False)
             If nDeviceType = DeviceTypeEnum.PERFORMANCE_SLAVE Then
                 If Not nDefaultCounterTier.HasValue Then
                     ' A defSlavePos of 0 on the counter state row is read as "no default tier". In
@@ -148,9 +148,9 @@ Partial Public Class SlaveConfig
             If nRow Is Nothing Then
                 ShowDesignTab = False
                 If mCounterSlave Then
-                    nDisplayMode = SlaveDisplayMode.PERFORMANCE_COUNTER
+                    nDisplayMode = SlaveDisplayMode.CounterSmallSize
                 Else
-                    nDisplayMode = SlaveDisplayMode.STANDARD
+                    nDisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels
                 End If
             Else
                 ' The design tab is only offered for a device that already has a display row in
@@ -210,13 +210,13 @@ Partial Public Class SlaveConfig
             ' BIG loads as the standard design and TOWER as the tower design; the size combo below
             ' restores the distinction. Unknown modes fall back to standard.
             Select Case nDisplayMode
-                Case SlaveDisplayMode.STANDARD, SlaveDisplayMode.BIG
+                Case SlaveDisplayMode.StandardSmallSizeTwoLevels, SlaveDisplayMode.StandardBigSizeTwoLevels
                     optDesignStandard.Checked = True
-                Case SlaveDisplayMode.TOWER, SlaveDisplayMode.SMALL_TOWER
+                Case SlaveDisplayMode.StandardSmallSizeFourLevels, SlaveDisplayMode.StandardWithAdditionalTitleSmallSizeTwoLevels
                     optDesignTower.Checked = True
-                Case SlaveDisplayMode.SINGLE_LAMP, SlaveDisplayMode.BIG_SINGLE_LAMP, SlaveDisplayMode.SMALL_SINGLE_LAMP
+                Case SlaveDisplayMode.StandardSmallSizeSingleLamp, SlaveDisplayMode.StandardBigSizeSingleLamp, SlaveDisplayMode.ErrorSymbolSmallSize
                     optDesignSingleLamp.Checked = True
-                Case SlaveDisplayMode.PERFORMANCE_COUNTER
+                Case SlaveDisplayMode.CounterSmallSize
                     optDesignCounter.Checked = True
                 Case Else
                     optDesignStandard.Checked = True
@@ -271,8 +271,8 @@ Partial Public Class SlaveConfig
         stateBlinkCombo.SelectedIndex = -1
         stateBlinkCombo.Text = blinkName
         SelectColor(colorCombo, color)
-        SelectProductive(productiveCombo, CInt(ProductiveState.ALWAYS), False)
-        SelectProductive(productiveBlinkCombo, CInt(ProductiveState.ALWAYS), True)
+        SelectProductive(productiveCombo, CInt(ProductiveState.Productive), False)
+        SelectProductive(productiveBlinkCombo, CInt(ProductiveState.Productive), True)
     End Sub
 
     Private Sub SelectDefaultConfigStates()
@@ -305,19 +305,19 @@ Partial Public Class SlaveConfig
     Private Sub SetDisplayModeComboState(ByVal displayMode As SlaveDisplayMode)
         cboDisplaySize.Items.Clear()
         Select Case displayMode
-            Case SlaveDisplayMode.SINGLE_LAMP, SlaveDisplayMode.BIG_SINGLE_LAMP, SlaveDisplayMode.SMALL_SINGLE_LAMP
+            Case SlaveDisplayMode.StandardSmallSizeSingleLamp, SlaveDisplayMode.StandardBigSizeSingleLamp, SlaveDisplayMode.ErrorSymbolSmallSize
                 cboDisplaySize.Items.Add(DisplaySizeComboEntry.Small)
         End Select
         cboDisplaySize.Items.Add(DisplaySizeComboEntry.Standard)
-        If displayMode <> SlaveDisplayMode.PERFORMANCE_COUNTER Then
+        If displayMode <> SlaveDisplayMode.CounterSmallSize Then
             cboDisplaySize.Items.Add(DisplaySizeComboEntry.Big)
         End If
         Select Case displayMode
-            Case SlaveDisplayMode.SMALL_SINGLE_LAMP
+            Case SlaveDisplayMode.ErrorSymbolSmallSize
                 cboDisplaySize.SelectedItem = DisplaySizeComboEntry.Small
             ' TOWER is the big tower, so it selects Big. GetDisplayMode maps Big back to TOWER and
             ' anything else to SMALL_TOWER, which keeps load and save symmetric.
-            Case SlaveDisplayMode.BIG, SlaveDisplayMode.TOWER, SlaveDisplayMode.BIG_SINGLE_LAMP
+            Case SlaveDisplayMode.StandardBigSizeTwoLevels, SlaveDisplayMode.StandardSmallSizeFourLevels, SlaveDisplayMode.StandardBigSizeSingleLamp
                 cboDisplaySize.SelectedItem = DisplaySizeComboEntry.Big
             Case Else
                 cboDisplaySize.SelectedItem = DisplaySizeComboEntry.Standard
@@ -369,28 +369,28 @@ Partial Public Class SlaveConfig
     Private Function GetDisplayMode() As Integer
         If optDesignSingleLamp.Checked Then
             If CType(cboDisplaySize.SelectedItem, DisplaySizeComboEntry).Value = DisplaySize.Big Then
-                Return SlaveDisplayMode.BIG_SINGLE_LAMP
+                Return SlaveDisplayMode.StandardBigSizeSingleLamp
             ElseIf CType(cboDisplaySize.SelectedItem, DisplaySizeComboEntry).Value = DisplaySize.Small Then
-                Return SlaveDisplayMode.SMALL_SINGLE_LAMP
+                Return SlaveDisplayMode.ErrorSymbolSmallSize
             Else
-                Return SlaveDisplayMode.SINGLE_LAMP
+                Return SlaveDisplayMode.StandardSmallSizeSingleLamp
             End If
         ElseIf optDesignTower.Checked Then
             If CType(cboDisplaySize.SelectedItem, DisplaySizeComboEntry).Value = DisplaySize.Big Then
-                Return SlaveDisplayMode.TOWER
+                Return SlaveDisplayMode.StandardSmallSizeFourLevels
             Else
-                Return SlaveDisplayMode.SMALL_TOWER
+                Return SlaveDisplayMode.StandardWithAdditionalTitleSmallSizeTwoLevels
             End If
         ElseIf optDesignStandard.Checked Then
             If CType(cboDisplaySize.SelectedItem, DisplaySizeComboEntry).Value = DisplaySize.Big Then
-                Return SlaveDisplayMode.BIG
+                Return SlaveDisplayMode.StandardBigSizeTwoLevels
             Else
-                Return SlaveDisplayMode.STANDARD
+                Return SlaveDisplayMode.StandardSmallSizeTwoLevels
             End If
         ElseIf optDesignCounter.Checked Then
-            Return SlaveDisplayMode.PERFORMANCE_COUNTER
+            Return SlaveDisplayMode.CounterSmallSize
         Else
-            Return SlaveDisplayMode.STANDARD
+            Return SlaveDisplayMode.StandardSmallSizeTwoLevels
         End If
     End Function
 End Class

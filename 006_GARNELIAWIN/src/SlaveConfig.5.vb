@@ -28,7 +28,7 @@ Partial Public Class SlaveConfig
 		' Add any initialization after the InitializeComponent() call.
 		ShowDesignTab = False
 		' Puts the design options in the Standard state before any stored setting is applied.
-		SetDisplayModeComboState(SlaveDisplayMode.Standard)
+		SetDisplayModeComboState(SlaveDisplayMode.StandardSmallSizeTwoLevels)
 	End Sub
 
 	Private Sub TranslateControls()
@@ -435,19 +435,19 @@ Partial Public Class SlaveConfig
 	End Sub
 
 	Private Sub optDesignStandard_CheckedChanged(sender As Object, e As EventArgs) Handles optDesignStandard.CheckedChanged
-		Me.SetDisplayModeComboState(SlaveDisplayMode.Standard)
+		Me.SetDisplayModeComboState(SlaveDisplayMode.StandardSmallSizeTwoLevels)
 	End Sub
 
 	Private Sub optDesignTower_CheckedChanged(sender As Object, e As EventArgs) Handles optDesignTower.CheckedChanged
-		Me.SetDisplayModeComboState(SlaveDisplayMode.Tower)
+		Me.SetDisplayModeComboState(SlaveDisplayMode.StandardSmallSizeFourLevels)
 	End Sub
 
 	Private Sub optDesignSingleLamp_CheckedChanged(sender As Object, e As EventArgs) Handles optDesignSingleLamp.CheckedChanged
-		Me.SetDisplayModeComboState(SlaveDisplayMode.Single)
+		Me.SetDisplayModeComboState(SlaveDisplayMode.StandardSmallSizeSingleLamp)
 	End Sub
 
 	Private Sub optDesignCounter_CheckedChanged(sender As Object, e As EventArgs) Handles optDesignCounter.CheckedChanged
-		Me.SetDisplayModeComboState(SlaveDisplayMode.Counter)
+		Me.SetDisplayModeComboState(SlaveDisplayMode.CounterSmallSize)
 	End Sub
 
 	Private Sub cboSlaveColor2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboSlaveColor2.SelectedIndexChanged

@@ -193,7 +193,7 @@ Partial Class SlaveConfig
         '
         Me.TowerOn.BackColor = System.Drawing.Color.Transparent
         Me.TowerOn.BlinkHidden = False
-        Me.TowerOn.DisplayMode = GARNELIA.WIN.SlaveDisplayMode.Standard
+        Me.TowerOn.DisplayMode = GARNELIA.WIN.SlaveDisplayMode.StandardSmallSizeTwoLevels
         Me.TowerOn.EnableHotState = True
         Me.TowerOn.ErrorState = False
         Me.TowerOn.HasState1 = False

@@ -48,17 +48,17 @@ Public NotInheritable Class UtilOld
 	Public Shared Function GetTransparentHandler(ByVal nDisplayMode As SlaveDisplayMode, ByVal nNumberOfStates As Integer) As Softwork.Drawing.TransparentFormHandler
 		GenerateShapeArrays()
 		Select Case nDisplayMode
-			Case SlaveDisplayMode.Style_Lamp6x6
+			Case SlaveDisplayMode.StandardBigSizeSingleLamp
 				Return moTransparentForm_249x249
-			Case SlaveDisplayMode.Style_Lamp4x4
+			Case SlaveDisplayMode.StandardSmallSizeSingleLamp
 				Return moTransparentForm_125x125
-			Case SlaveDisplayMode.Style_LampText3x1
+			Case SlaveDisplayMode.ErrorSymbolSmallSize
 				Return moTransparentForm_30x30
-			Case SlaveDisplayMode.Style_LampText5x1
+			Case SlaveDisplayMode.StandardSmallSizeSingleLamp_MouseOver
 				Return moTransparentForm_150x30
-			Case SlaveDisplayMode.Style_Lamp10x10
+			Case SlaveDisplayMode.StandardBigSizeTwoLevels
 				Return moTransparentForm_430x249
-			Case SlaveDisplayMode.Style_Tower_Big
+			Case SlaveDisplayMode.StandardSmallSizeFourLevels
 				If nNumberOfStates = 0 Then
 					Return moTransparentForm_Tower_Big_0
 				ElseIf nNumberOfStates = 1 Then
@@ -70,7 +70,7 @@ Public NotInheritable Class UtilOld
 				Else
 					Return moTransparentForm_Tower_Big_4
 				End If
-			Case SlaveDisplayMode.Style_Tower_Small
+			Case SlaveDisplayMode.StandardWithAdditionalTitleSmallSizeTwoLevels
 				If nNumberOfStates = 0 Then
 					Return moTransparentForm_Tower_Small_0
 				ElseIf nNumberOfStates = 1 Then
@@ -150,7 +150,7 @@ Public NotInheritable Class UtilOld
 		' 6x6 styles have no counter or order signal image and show the off image for them. Any
 		' style not listed returns Nothing, which callers must handle.
 		Select Case nStyle
-			Case SlaveDisplayMode.Style_Lamp2x1, SlaveDisplayMode.Style_Lamp1x1, SlaveDisplayMode.Style_Tower_Small
+			Case SlaveDisplayMode.StandardSmallSizeTwoLevels, SlaveDisplayMode.CounterSmallSize, SlaveDisplayMode.StandardWithAdditionalTitleSmallSizeTwoLevels
 				Select Case nColor
 					Case Configuration.Colors.ColorBlueRGBValue
 						If bStateSet Then Return UIImageCache.Instance.LAMP_BLUE_ON_18x17 Else Return UIImageCache.Instance.LAMP_BLUE_OFF_18x17
@@ -172,7 +172,7 @@ Public NotInheritable Class UtilOld
 						Return UIImageCache.Instance.LAMP_EMPTY_18x17
 				End Select
 
-			Case SlaveDisplayMode.Style_Lamp10x10, SlaveDisplayMode.Style_Tower_Big
+			Case SlaveDisplayMode.StandardBigSizeTwoLevels, SlaveDisplayMode.StandardSmallSizeFourLevels
 				Select Case nColor
 					Case Configuration.Colors.ColorBlueRGBValue
 						If bStateSet Then Return UIImageCache.Instance.LAMP_BLUE_ON_36x34 Else Return UIImageCache.Instance.LAMP_BLUE_OFF_36x34
@@ -194,7 +194,7 @@ Public NotInheritable Class UtilOld
 						Return UIImageCache.Instance.LAMP_EMPTY_36x34
 				End Select
 
-			Case SlaveDisplayMode.Style_LampText3x1, SlaveDisplayMode.Style_LampText5x1
+			Case SlaveDisplayMode.ErrorSymbolSmallSize, SlaveDisplayMode.StandardSmallSizeSingleLamp_MouseOver
 				If Not bStateSet Then Return UIImageCache.Instance.LAMP_OFF_150x30
 				Select Case nColor
 					Case Configuration.Colors.ColorBlueRGBValue
@@ -213,7 +213,7 @@ Public NotInheritable Class UtilOld
 						Return UIImageCache.Instance.LAMP_OFF_150x30
 				End Select
 
-			Case SlaveDisplayMode.Style_Lamp4x4
+			Case SlaveDisplayMode.StandardSmallSizeSingleLamp
 				If Not bStateSet Then Return UIImageCache.Instance.LAMP_OFF_125x125
 				Select Case nColor
 					Case Configuration.Colors.ColorBlueRGBValue
@@ -232,7 +232,7 @@ Public NotInheritable Class UtilOld
 						Return UIImageCache.Instance.LAMP_OFF_125x125
 				End Select
 
-			Case SlaveDisplayMode.Style_Lamp6x6
+			Case SlaveDisplayMode.StandardBigSizeSingleLamp
 				If Not bStateSet Then Return UIImageCache.Instance.LAMP_OFF_249x249
 				Select Case nColor
 					Case Configuration.Colors.ColorBlueRGBValue

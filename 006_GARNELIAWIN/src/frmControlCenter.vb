@@ -396,7 +396,7 @@ Public Class frmControlCenter
 			dr(Translate._C("slaveId")) = nSlaveId
 
 			dr(Translate._C("productiveStyle")) = MainModule.gApp.BO.SlaveDevice.GetDefaultProductiveDisplayMode(viewSlaveConfig.DeviceType)
-			dr(Translate._C("productiveSize")) = ProductivePanelSize.Normal
+			dr(Translate._C("productiveSize")) = ProductivePanelSize.NormalSize
 		Else
 			dr = dt.Rows(0)
 		End If
@@ -655,7 +655,7 @@ Public Class frmControlCenter
 		Dim nX, nY As Integer
 
 		' The free slot is sized for a panel in Performance mode.
-		Dim size As Size = ViewHandler.GetSlavePanelSize(SlaveDisplayMode.Performance)
+		Dim size As Size = ViewHandler.GetSlavePanelSize(SlaveDisplayMode.CounterSmallSize)
 
 		CalculateNextFreePosition(nX, nY, size.Width, size.Height)
 
@@ -1020,10 +1020,10 @@ Public Class frmControlCenter
 			c.TierRuleSwitched3 = slaveState.ControlTargetState.Tier3RuleSwitched
 			c.TierRuleSwitched4 = slaveState.ControlTargetState.Tier4RuleSwitched
 		Else
-			c.TargetSwitchStateTier1 = SlaveControlTierState.DefaultState
-			c.TargetSwitchStateTier2 = SlaveControlTierState.DefaultState
-			c.TargetSwitchStateTier3 = SlaveControlTierState.DefaultState
-			c.TargetSwitchStateTier4 = SlaveControlTierState.DefaultState
+			c.TargetSwitchStateTier1 = SlaveControlTierState.Unknown
+			c.TargetSwitchStateTier2 = SlaveControlTierState.Unknown
+			c.TargetSwitchStateTier3 = SlaveControlTierState.Unknown
+			c.TargetSwitchStateTier4 = SlaveControlTierState.Unknown
 		End If
 
 		c.SetFormRegion(True)

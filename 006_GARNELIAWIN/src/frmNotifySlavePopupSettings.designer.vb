@@ -203,7 +203,7 @@ Partial Class frmNotifySlavePopupSettings
         '
         Me.SignalTower.BackColor = System.Drawing.SystemColors.Control
         Me.SignalTower.BlinkHidden = False
-        Me.SignalTower.DisplayMode = SlaveDisplayMode.Normal
+        Me.SignalTower.DisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels
         Me.SignalTower.EnableHotState = True
         Me.SignalTower.ErrorState = False
         Me.SignalTower.HasState1 = False

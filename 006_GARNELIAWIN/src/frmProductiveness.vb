@@ -466,9 +466,9 @@ Public Class frmProductiveness
 			slaveInfo = New ViewSlaveInfo()
 			slaveInfo.SlaveId = CShort(slaveId)
 			If pan.SlaveDeviceType = DeviceTypeEnum.Counter Then
-				slaveInfo.DisplayMode = SlaveDisplayMode.Counter
+				slaveInfo.DisplayMode = SlaveDisplayMode.CounterSmallSize
 			Else
-				slaveInfo.DisplayMode = SlaveDisplayMode.NormalStates
+				slaveInfo.DisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels
 			End If
 			view.ViewSlaves.Add(slaveInfo)
 		Else
@@ -794,13 +794,13 @@ Public Class frmProductiveness
 		' shift resolution. Only a real shift entry sends a ShiftId, which may still be Nothing.
 		shiftEntry = GetSelectedShiftSelectionComboBoxEntry()
 		If (shiftEntry Is Nothing) Then
-			calculationOptions.SlaveShiftResolveMode = ShiftResolveMode.Default
+			calculationOptions.SlaveShiftResolveMode = ShiftResolveMode.ResolveAll
 		ElseIf ReferenceEquals(shiftEntry, ShiftSelectionComboBoxEntry.ApplyAllEntry) Then
-			calculationOptions.SlaveShiftResolveMode = ShiftResolveMode.Default
+			calculationOptions.SlaveShiftResolveMode = ShiftResolveMode.ResolveAll
 		ElseIf ReferenceEquals(shiftEntry, ShiftSelectionComboBoxEntry.ApplyNoneEntry) Then
-			calculationOptions.SlaveShiftResolveMode = ShiftResolveMode.None
+			calculationOptions.SlaveShiftResolveMode = ShiftResolveMode.DoeNotResolve
 		Else
-			calculationOptions.SlaveShiftResolveMode = ShiftResolveMode.Specific
+			calculationOptions.SlaveShiftResolveMode = ShiftResolveMode.ResolveSingle
 			calculationOptions.ShiftId = DirectCast(ShiftSelectionComboBox.SelectedItem, ShiftSelectionComboBoxEntry).ShiftInfo?.ShiftId
 		End If
 

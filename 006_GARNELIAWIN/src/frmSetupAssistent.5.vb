@@ -621,7 +621,7 @@ Partial Public Class frmSetupAssistent
 
 #End Region
 
-    Private Sub CheckFirmwareUpdate(ByVal deviceType As WIN.USB.DeviceTypeEnum)
+    Private Sub CheckFirmwareUpdate(ByVal deviceType As DeviceTypeEnum)
         Dim device As DeviceComboEntry
         Dim requiredVersion As UShort
         Dim frmProgress As New frmFWProgress

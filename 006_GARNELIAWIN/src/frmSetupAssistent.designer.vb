@@ -817,7 +817,7 @@ Partial Class frmSetupAssistent
         '
         Me.ctl10PowerOnStateTower.BackColor = System.Drawing.SystemColors.Control
         Me.ctl10PowerOnStateTower.BlinkHidden = False
-        Me.ctl10PowerOnStateTower.DisplayMode = GARNELIA.WCOM.MasterSlaveAPI.SlaveDisplayMode.Normal
+        Me.ctl10PowerOnStateTower.DisplayMode = GARNELIA.WIN.SlaveDisplayMode.StandardSmallSizeTwoLevels
         Me.ctl10PowerOnStateTower.EnableHotState = True
         Me.ctl10PowerOnStateTower.ErrorState = False
         Me.ctl10PowerOnStateTower.HasState1 = False

@@ -42,7 +42,7 @@ Partial Public Class frmSlaveRuntime
             ' second of the entered end, and uses its stored value. The edits only carry whole
             ' seconds, so this recovers the exact order end.
             Dim row = gDB.GetDataRow(_C("SELECT [realEndTime] FROM [order] WHERE [slaveId]=? AND [orderState]=? AND [realEndTime]>=? AND [realEndTime]<=?"),
-                                     selectedSlave.SlaveId, ExistingOrderObject.OrderState.closed,
+                                     selectedSlave.SlaveId, OrderState.Completed,
                                      ToolBox.SqlFormatDateTime(dDate.AddSeconds(-1)), ToolBox.SqlFormatDateTime(dDate.AddSeconds(1)))
             If row Is Nothing Then Return dDate
 
@@ -566,7 +566,7 @@ Partial Public Class frmSlaveRuntime
             DisplayMode = SingleFloatBarDisplayMode.PaintSpc
         End If
         If selectedSlave IsNot Nothing AndAlso selectedSlave.DeviceType <> DeviceTypeEnum.SpcMqttDevice Then
-            DisplayMode = SingleFloatBarDisplayMode.PaintOptionsAreaAndDetails ' use options display mode
+            DisplayMode = SingleFloatBarDisplayMode.State ' use options display mode
         End If
 
         ' Runs after DisplayMode is set so the reload sees the new mode.

@@ -73,11 +73,11 @@ Partial Public Class frmSlaveRuntime
 
 
         If shiftSelectionEntry Is Nothing OrElse ReferenceEquals(shiftSelectionEntry, ShiftSelectionComboBoxEntry.ApplyAllEntry) Then
-            result.SlaveShiftResolveMode = ShiftResolveMode.ApplyActiveOrEmergencyShift
+            result.SlaveShiftResolveMode = ShiftResolveMode.ResolveAll
         ElseIf ReferenceEquals(shiftSelectionEntry, ShiftSelectionComboBoxEntry.ApplyNoneEntry) Then
-            result.SlaveShiftResolveMode = ShiftResolveMode.ApplyNoShift
+            result.SlaveShiftResolveMode = ShiftResolveMode.DoeNotResolve
         Else
-            result.SlaveShiftResolveMode = ShiftResolveMode.ApplySelectedShift
+            result.SlaveShiftResolveMode = ShiftResolveMode.ResolveSingle
             ' ShiftId can be Nothing when the entry has no ShiftInfo.
             result.ShiftId = CType(ShiftSelectionComboBox.SelectedItem, ShiftSelectionComboBoxEntry).ShiftInfo?.ShiftId
         End If
@@ -131,10 +131,10 @@ Partial Public Class frmSlaveRuntime
         slaveHasOnlyHistoricalShiftAssignments = CheckSlaveHasOnlyHistoricalShiftAssignments()
         isShiftEntryRelatedToShiftTimes = IsSelectedShiftEntryRelatedToShiftTimes()
 
-        ' The bitwise And tests whether DisplayMode contains the PlotOrderStates flag. Shift marks
+        ' The bitwise And tests whether DisplayMode contains the State flag. Shift marks
         ' and names are only possible when that flag is set and the selected shift entry (or
         ' historical-only assignment) ties the chart to shift times.
-        showNonWorkingTimeMarksBase = DisplayMode And SingleFloatBarDisplayMode.PlotOrderStates AndAlso
+        showNonWorkingTimeMarksBase = DisplayMode And SingleFloatBarDisplayMode.State AndAlso
             (isShiftEntryRelatedToShiftTimes OrElse slaveHasOnlyHistoricalShiftAssignments)
 
         result.ShowOrderAutoEndTime = ShowOrderAutoEndTime
@@ -528,7 +528,7 @@ Partial Public Class frmSlaveRuntime
         slaveHasOnlyHistoricalShiftAssignments = CheckSlaveHasOnlyHistoricalShiftAssignments()
         isSelectedShiftApplyCurrentShift = IsSelectedShiftEntryRelatedToShiftTimes()
 
-        If DisplayMode = SingleFloatBarDisplayMode.PlotOrderStates OrElse DisplayMode = SingleFloatBarDisplayMode.PlotMachineStates Then
+        If DisplayMode = SingleFloatBarDisplayMode.State OrElse DisplayMode = SingleFloatBarDisplayMode.Combined Then
             enableDisplayOptionsRelatedToDisplayMode = True
         End If
 

@@ -222,7 +222,7 @@ Partial Class frmSlaveRuntime
         Me.SingleFloatBarControl1.CreateCommentForStateHandler = Nothing
         Me.SingleFloatBarControl1.CreateNewCommentHandler = Nothing
         Me.SingleFloatBarControl1.DeleteCommentHandler = Nothing
-        Me.SingleFloatBarControl1.DisplayMode = GARNELIA.WIN.Modules.SlaveRuntime.SingleFloatBarDisplayMode.States
+        Me.SingleFloatBarControl1.DisplayMode = GARNELIA.WIN.Modules.SlaveRuntime.SingleFloatBarDisplayMode.State
         Me.SingleFloatBarControl1.EditCommentHandler = Nothing
         resources.ApplyResources(Me.SingleFloatBarControl1, "SingleFloatBarControl1")
         Me.SingleFloatBarControl1.Name = "SingleFloatBarControl1"

@@ -157,9 +157,9 @@ Public NotInheritable Class ViewHandler
         ' Melody3 devices get the Melody display mode; every other type starts with no display
         ' mode.
         If bIsMelody = True Then
-          oViewSlaveDr(Translate._C("displayMode")) = SlaveDisplayMode.Melody
+          oViewSlaveDr(Translate._C("displayMode")) = SlaveDisplayMode.CounterSmallSize
         Else
-          oViewSlaveDr(Translate._C("displayMode")) = SlaveDisplayMode.NoDisplayMode
+          oViewSlaveDr(Translate._C("displayMode")) = SlaveDisplayMode.StandardSmallSizeTwoLevels
         End If
 
         oViewSlaveDr(Translate._C("productiveStyle")) = gApp.BO.SlaveDevice.GetDefaultProductiveDisplayMode(sdp.Type)
@@ -169,7 +169,7 @@ Public NotInheritable Class ViewHandler
       oViewSlaveDr(Translate._C("y")) = nMouseY
       ' Set on new and reused rows alike, so adding an existing slave again resets its panel
       ' size.
-      oViewSlaveDr(Translate._C("productiveSize")) = ProductivePanelSize.Size3
+      oViewSlaveDr(Translate._C("productiveSize")) = ProductivePanelSize.NormalSize
 
       gDB.UpdateDataTable(oViewSlaveDA, oViewSlaveDt)
 
@@ -273,9 +273,9 @@ Public NotInheritable Class ViewHandler
       Dim pt As Point
 
       If drSlave(Translate._C("type")) = DeviceTypeEnum.Melody3 Then
-        viewType = SlaveDisplayMode.Melody
+        viewType = SlaveDisplayMode.CounterSmallSize
       Else
-        viewType = SlaveDisplayMode.NoDisplayMode
+        viewType = SlaveDisplayMode.StandardSmallSizeTwoLevels
       End If
 
       pt = GetDefaultPosition(nCount)
@@ -287,14 +287,14 @@ Public NotInheritable Class ViewHandler
       drNew(Translate._C("y")) = pt.Y
 
       If drSlave(Translate._C("type")) = DeviceTypeEnum.Melody3 Then
-        ' Melody3 devices default to the efficiency style, all others to OEE.
-        drNew(Translate._C("productiveStyle")) = ProductiveDisplayStyle.Efficicency
+        ' Melody3 devices default to the range style, all others to piece.
+        drNew(Translate._C("productiveStyle")) = ProductiveDisplayStyle.Range
       Else
-        drNew(Translate._C("productiveStyle")) = ProductiveDisplayStyle.OEE
+        drNew(Translate._C("productiveStyle")) = ProductiveDisplayStyle.Piece
       End If
 
       drNew(Translate._C("displayMode")) = viewType
-      drNew(Translate._C("productiveSize")) = ProductivePanelSize.Size3
+      drNew(Translate._C("productiveSize")) = ProductivePanelSize.NormalSize
 
       oViewSlaveDt.Rows.Add(drNew)
       nCount += 1
@@ -332,19 +332,19 @@ Public NotInheritable Class ViewHandler
 
     ' OEE3in1, OEE3in1mono and Classic have fixed sizes and ignore the additional title height.
     Select Case nDisplayMode
-      Case SlaveDisplayMode.Document
+      Case SlaveDisplayMode.StandardBigSizeTwoLevels
         Return UtilOld.DpiXY(gfMain, New Drawing.Size(430, 254 + nAdditionalHeight))
-      Case SlaveDisplayMode.OEESimple
+      Case SlaveDisplayMode.StandardSmallSizeSingleLamp
         Return UtilOld.DpiXY(gfMain, New Drawing.Size(125, 125 + nAdditionalHeight))
-      Case SlaveDisplayMode.OEE3in1
+      Case SlaveDisplayMode.ErrorSymbolSmallSize
         Return UtilOld.DpiXY(gfMain, New Drawing.Size(30, 30))
-      Case SlaveDisplayMode.OEE3in1mono
+      Case SlaveDisplayMode.StandardSmallSizeSingleLamp_MouseOver
         Return UtilOld.DpiXY(gfMain, New Drawing.Size(150, 30))
-      Case SlaveDisplayMode.OEEchart
+      Case SlaveDisplayMode.StandardBigSizeSingleLamp
         Return UtilOld.DpiXY(gfMain, New Drawing.Size(249, 249 + nAdditionalHeight))
-      Case SlaveDisplayMode.Classic
+      Case SlaveDisplayMode.StandardSmallSizeFourLevels
         Return UtilOld.DpiXY(gfMain, New Drawing.Size(110, 233))
-      Case SlaveDisplayMode.ProductiveSimple
+      Case SlaveDisplayMode.StandardWithAdditionalTitleSmallSizeTwoLevels
         Return UtilOld.DpiXY(gfMain, New Drawing.Size(125, 125 + nAdditionalHeight))
       ' The default 269 x 125 equals the control panel size used for reset layouts.
       Case Else
@@ -358,11 +358,11 @@ Public NotInheritable Class ViewHandler
   ''' modes 0.
   ''' </summary>
   Public Shared Function GetLineHeight(ByVal nDisplayMode As SlaveDisplayMode) As Integer
-    If nDisplayMode = SlaveDisplayMode.Classic Then
+    If nDisplayMode = SlaveDisplayMode.StandardSmallSizeFourLevels Then
       Return UtilOld.DpiY(gfMain, 42)
-    ElseIf nDisplayMode = SlaveDisplayMode.NoDisplayMode Or nDisplayMode = SlaveDisplayMode.Melody Or nDisplayMode = SlaveDisplayMode.ProductiveSimple Then
+    ElseIf nDisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels Or nDisplayMode = SlaveDisplayMode.CounterSmallSize Or nDisplayMode = SlaveDisplayMode.StandardWithAdditionalTitleSmallSizeTwoLevels Then
       Return UtilOld.DpiY(gfMain, 21)
-    ElseIf nDisplayMode = SlaveDisplayMode.Document Then
+    ElseIf nDisplayMode = SlaveDisplayMode.StandardBigSizeTwoLevels Then
       Return UtilOld.DpiY(gfMain, 42)
     Else
       'for all other display modes no line was drawn
@@ -375,13 +375,13 @@ Public NotInheritable Class ViewHandler
   ''' </summary>
   Public Shared Function GetAdditionalTitleHeight(ByVal nDisplayMode As SlaveDisplayMode) As Integer
 
-    If nDisplayMode = SlaveDisplayMode.OEEchart Then
+    If nDisplayMode = SlaveDisplayMode.StandardBigSizeSingleLamp Then
       Return UtilOld.DpiY(gfMain, 35)
-    ElseIf nDisplayMode = SlaveDisplayMode.OEESimple Then
+    ElseIf nDisplayMode = SlaveDisplayMode.StandardSmallSizeSingleLamp Then
       Return UtilOld.DpiY(gfMain, 19)
-    ElseIf nDisplayMode = SlaveDisplayMode.ProductiveSimple Then
+    ElseIf nDisplayMode = SlaveDisplayMode.StandardWithAdditionalTitleSmallSizeTwoLevels Then
       Return UtilOld.DpiY(gfMain, 19)
-    ElseIf nDisplayMode = SlaveDisplayMode.Classic Then
+    ElseIf nDisplayMode = SlaveDisplayMode.StandardSmallSizeFourLevels Then
       Return UtilOld.DpiY(gfMain, 19)
     Else
       'for all other display modes no additional title height

@@ -20,21 +20,6 @@ Namespace Client
             Connect("Login")
         End Sub
 
-        ''' <summary>When the connection fails, the handler decides whether to reconnect and send the call again.</summary>
-        Protected Function Invoke(Of T)(method As String, ParamArray args() As Object) As T
-            Dim retryCount As Integer = 0
-            Do
-                Try
-                    Return GetResult(Of T)(Request(method, args))
-                Catch ex As Exception When IsConnectionError(ex)
-                    retryCount += 1
-                    HandleConnectionError(ex, retryCount, False)
-                    Connect("Login")
-                    mHandler.ReconnectEvent(True)
-                End Try
-            Loop
-        End Function
-
         Public Sub KeepAlive()
             Invoke(Of Object)("KeepAlive")
         End Sub

@@ -17,6 +17,8 @@ Namespace DTO
 
     ''' <summary>The state a tier of a WIN slave control is switched to; same values as SlaveTierState.</summary>
     Public Enum SlaveControlTierState
+        ''' <summary>No state to switch to is known (the tier shows what it has).</summary>
+        Unknown = -1
         Off = 0
         [On] = 1
         Blink = 2
@@ -25,7 +27,9 @@ Namespace DTO
     ''' <summary>[order].[orderState].</summary>
     Public Enum OrderState
         Stopped = 0
+        Suspended = 1
         Working = 2
+        Completed = 3
     End Enum
 
     ''' <summary>[order].[waitMode]: what starts a waiting order.</summary>

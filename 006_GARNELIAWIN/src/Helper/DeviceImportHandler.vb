@@ -239,7 +239,7 @@ Namespace Helper
             End If
 
             Dim appSetting As ClientSetting = gService.GetClientSetting(False)
-            Dim slaveStateOff As StateImportEntry = statesImportList.Where(Function(qItem) qItem.InternalState = SlaveStateInternalState.NotReachable).FirstOrDefault()
+            Dim slaveStateOff As StateImportEntry = statesImportList.Where(Function(qItem) qItem.InternalState = SlaveStateInternalState.Off).FirstOrDefault()
             Dim slaveStateConnectionError As StateImportEntry = statesImportList.Where(Function(qItem) qItem.InternalState = SlaveStateInternalState.ConnectionError).FirstOrDefault()
 
             If slaveStateOff IsNot Nothing Then

@@ -129,7 +129,7 @@ Namespace Helper
                     daStateRef = gDB.GetDataAdapter(_C("SELECT * FROM [slaveStateRef] WHERE [slaveId]=? AND [pos]=? AND [blink]%1", blinkComparison), tierInfo.SlaveId, tierInfo.TierNo)
                     daControl = gDB.GetDataAdapter(_C("SELECT * FROM [slaveDeviceTier] WHERE [slaveId]=? AND [pos]=?"), tierInfo.SlaveId, tierInfo.TierNo)
 
-                    Dim dtTmp As DataTable = gDB.GetDataTable(_C("SELECT [id], [name], [defProductive] FROM [slaveState] WHERE [internalState] NOT IN (?, ?)"), CShort(SlaveStateInternalState.ssiError), CShort(SlaveStateInternalState.ssiOffline))
+                    Dim dtTmp As DataTable = gDB.GetDataTable(_C("SELECT [id], [name], [defProductive] FROM [slaveState] WHERE [internalState] NOT IN (?, ?)"), CShort(SlaveStateInternalState.ConnectionError), CShort(SlaveStateInternalState.Off))
                     For Each drTmp As DataRow In dtTmp.Rows
                         ' Try to look up state ID and compare names
                         If TranslateString(CStr(drTmp(_C("name")))) = tierInfo.TierStateName Then
@@ -151,7 +151,7 @@ Namespace Helper
                         drSlaveStateNew(_C("name")) = tierInfo.TierStateName
                         drSlaveStateNew(_C("defColor")) = tierInfo.ColorRGBString
                         drSlaveStateNew(_C("defProductive")) = 4
-                        drSlaveStateNew(_C("internalState")) = SlaveStateInternalState.ssiNormal
+                        drSlaveStateNew(_C("internalState")) = SlaveStateInternalState.Normal
                         gDB.UpdateDataTable(daSlaveState, dtSlaveState)
                         newStateId = gDB.GetLastInsertId()
                     End If

@@ -22,7 +22,7 @@ Namespace Reporting
         Public Property Reference As String = ""
         Public Property Description As String = ""
         <XlsxExportColumn("Status", XlsxExportCellType.Text)>
-        Public Property State As OrderState = OrderState.NotStarted
+        Public Property State As OrderState = OrderState.Stopped
         Public Property StateName As String = ""
         Public Property SlaveId As Short? = Nothing
         Public Property CounterDataCleared As Boolean = False
@@ -126,7 +126,7 @@ Namespace Reporting
                 ' Only a finished order has a final amount. Running, not started and aborted
                 ' orders give Nothing, so the total cell stays blank instead of showing a partial
                 ' count.
-                Return If(State = OrderState.Finished, New Decimal?(RealCurrentAmount), Nothing)
+                Return If(State = OrderState.Completed, New Decimal?(RealCurrentAmount), Nothing)
             End Get
         End Property
 
@@ -136,20 +136,20 @@ Namespace Reporting
                 ' Not started and aborted orders give Nothing rather than 0, so their report cells
                 ' stay empty. The two amount properties below and RealTotalCompletitionNullable
                 ' use the same rule and should change together.
-                Return If(State = OrderState.NotStarted Or State = OrderState.Aborted, Nothing, New Decimal?(RealCurrentAmount))
+                Return If(State = OrderState.Stopped Or State = OrderState.Suspended, Nothing, New Decimal?(RealCurrentAmount))
             End Get
         End Property
 
         <XlsxExportColumn("Soll aktuell (Stk.)", XlsxExportCellType.Number, XlsxExportCellFormat.Pieces)>
         Public ReadOnly Property TargetCurrentAmountNullable As Decimal?
             Get
-                Return If(State = OrderState.NotStarted Or State = OrderState.Aborted, Nothing, New Decimal?(TargetCurrentAmount))
+                Return If(State = OrderState.Stopped Or State = OrderState.Suspended, Nothing, New Decimal?(TargetCurrentAmount))
             End Get
         End Property
 
         Public ReadOnly Property RealTotalCompletitionNullable As Decimal?
             Get
-                Return If(State = OrderState.NotStarted Or State = OrderState.Aborted, Nothing, New Decimal?(RealTotalCompletition))
+                Return If(State = OrderState.Stopped Or State = OrderState.Suspended, Nothing, New Decimal?(RealTotalCompletition))
             End Get
         End Property
 

@@ -65,7 +65,7 @@ Public MustInherit Class OrderJobReportProviderBase(Of ReportType)
         item.Number = orderNo
         item.Reference = _T("AU-%1", CStr(orderNo))
         item.Description = _T("Auftrag %1", CStr(orderNo))
-        item.State = OrderState.Running
+        item.State = OrderState.Working
         item.StateName = _T("Läuft")
         item.SlaveId = 1S
         item.SlaveName = _T("%performanceslave% 1")

@@ -78,7 +78,7 @@ Namespace Reporting
             result.Order.Description = _T("Auftrag %1", CStr(orderNo))
             result.Order.SlaveId = CShort(result.SlaveId)
             result.Order.SlaveName = result.SlaveName
-            result.Order.OrderState = OrderState.DONE
+            result.Order.OrderState = OrderState.Completed
             result.Order.WaitMode = OrderWaitForStartMode.None
             result.Order.OrderTemplateId = Nothing
             result.Order.PiecesPerSignal = 1

@@ -14,7 +14,7 @@ Public Class Order
     ''' include at least one with the order-signal color.
     ''' </summary>
     Public Function CanWaitForStartOnOrderSignal(orderDTO As OrderProperties) As Boolean
-        If orderDTO.OrderState <> OrderState.Active And orderDTO.OrderState <> OrderState.CompletedAutomatically Then Return False
+        If orderDTO.OrderState <> OrderState.Stopped And orderDTO.OrderState <> OrderState.Completed Then Return False
         If orderDTO.SlaveId Is Nothing Then Return False
 
         Dim sql As String = Translate._C("SELECT COUNT(*) FROM [slaveStateRef] WHERE [slaveId]=? AND [color]=?")

@@ -1,0 +1,56 @@
+Namespace DTO
+
+    Partial Public Class SlaveInfo
+        Public Property MasterId As Integer
+        Public Property MasterMacId As String
+        Public Property FWRevision As UShort
+        Public Property Tier1 As New SlaveTierInfo
+        Public Property Tier2 As New SlaveTierInfo
+        Public Property Tier3 As New SlaveTierInfo
+        Public Property Tier4 As New SlaveTierInfo
+        Public Property NotifyMailConfig As New SlaveNotifyMailConfig
+    End Class
+
+    ''' <summary>A tier of a slave ([slaveDeviceTier]): whether the service switches it.</summary>
+    Public Class SlaveTierInfo
+        Public Property IsControl As Boolean
+    End Class
+
+    ''' <summary>Which states of a tier notify ([configNotifySlaveState]).</summary>
+    Public Class ConfigNotifySlaveStateTier
+        Implements ICloneable
+        Public Property NotifyValue As NotifySlaveState
+
+        Public Function Clone() As Object Implements ICloneable.Clone
+            Return MemberwiseClone()
+        End Function
+    End Class
+
+    ''' <summary>The e-mails of a slave: at tier states, at an amount and at a completion (percent) of its order.</summary>
+    Public Class SlaveNotifyMailConfig
+        Public Property NotifyStatesTier1 As New ConfigNotifySlaveStateTier
+        Public Property NotifyStatesTier2 As New ConfigNotifySlaveStateTier
+        Public Property NotifyStatesTier3 As New ConfigNotifySlaveStateTier
+        Public Property NotifyStatesTier4 As New ConfigNotifySlaveStateTier
+        Public Property OrderAmount As Decimal?
+        Public Property OrderCompletition As Decimal?
+    End Class
+
+    Partial Public Class ClientSetting
+        Public Property SlaveStateOffColor As Color
+        Public Property SlaveStateConnectionErrorColor As Color
+    End Class
+
+End Namespace
+
+Namespace Client.Task
+
+    Partial Public Class TaskInfo
+        Public Property Progress As TaskProgressInfo
+    End Class
+
+    Public Class TaskProgressInfo
+        Public Property Info As String
+    End Class
+
+End Namespace
