@@ -5,6 +5,9 @@ Imports System.Runtime.Serialization
 Public Class UserMessageException
     Inherits Exception
 
+    Public Sub New()
+    End Sub
+
     Public Sub New(message As String)
         MyBase.New(message)
     End Sub

@@ -111,6 +111,50 @@ Partial Public Class Util
 
 End Class
 
+''' <summary>The exception handler of the service clients of background work: it shows nothing and tries no reconnect.</summary>
+Public Class SilentServiceExceptionHandler
+    Implements Data.IServiceExceptionHandler
+
+    Public Sub New(serverDisplayName As String)
+        Me.ServerDisplayName = serverDisplayName
+    End Sub
+
+    Public Property ServerDisplayName As String Implements Data.IServiceExceptionHandler.ServerDisplayName
+
+    Public Sub ConnectException(ex As Exception, retryCount As Integer, ByRef retry As Boolean) Implements Data.IServiceExceptionHandler.ConnectException
+        Log.Warning(ServerDisplayName & ": " & ex.Message)
+    End Sub
+
+    Public Sub ServiceException(ex As Exception, retryCount As Integer, ByRef retry As Boolean) Implements Data.IServiceExceptionHandler.ServiceException
+        Log.Warning(ServerDisplayName & ": " & ex.Message)
+    End Sub
+
+    Public Sub ReconnectEvent(reconnected As Boolean) Implements Data.IServiceExceptionHandler.ReconnectEvent
+    End Sub
+End Class
+
+''' <summary>Reports progress to an IProgress that may be Nothing.</summary>
+Public NotInheritable Class Progress
+    Public Shared Sub Report(progress As IProgress, pos As Long, count As Long, tag As Object, info As String)
+        If progress Is Nothing Then Return
+        progress.Progress(pos, count, tag, info, False)
+    End Sub
+End Class
+
+Partial Public Class INI
+
+    ''' <summary>Keeps an object (its public properties, as JSON) in one value.</summary>
+    Public Shared Sub SerializeObject(file As String, section As String, key As String, value As Object)
+        SetValue(file, section, key, JsonConvert.SerializeObject(value))
+    End Sub
+
+    Public Shared Function DeserializeObject(Of T)(file As String, section As String, key As String, defaultValue As T) As T
+        Dim text As String = GetValue(file, section, key, "")
+        Return If(text = "", defaultValue, JsonConvert.DeserializeObject(Of T)(text))
+    End Function
+
+End Class
+
 ''' <summary>Hashes of the passwords kept in the database.</summary>
 Public NotInheritable Class PasswordUtil
 
@@ -125,12 +169,27 @@ End Class
 ''' <summary>Finds and creates the classes of an assembly.</summary>
 Public NotInheritable Class Reflection
 
-    Public Shared Function GetTypesWithBaseClass(asm As Assembly, baseClass As Type) As Type()
-        Return asm.GetTypes().Where(Function(t) t.IsSubclassOf(baseClass) AndAlso Not t.IsAbstract).ToArray()
+    Public Shared Function GetTypesWithBaseClass(asm As Assembly, baseClass As Type) As List(Of Type)
+        Return asm.GetTypes().Where(Function(t) t.IsSubclassOf(baseClass) AndAlso Not t.IsAbstract).ToList()
     End Function
 
-    Public Shared Function GetTypesWithAttribute(asm As Assembly, attribute As Type, inherit As Boolean) As Type()
-        Return asm.GetTypes().Where(Function(t) t.IsDefined(attribute, inherit)).ToArray()
+    Public Shared Function GetTypesWithInterface(asm As Assembly, interfaceType As Type) As List(Of Type)
+        Return asm.GetTypes().Where(Function(t) t.GetInterfaces().Contains(interfaceType)).ToList()
+    End Function
+
+    Public Shared Function GetTypesWithAttribute(asm As Assembly, attribute As Type, inherit As Boolean) As List(Of Type)
+        Return asm.GetTypes().Where(Function(t) t.IsDefined(attribute, inherit)).ToList()
+    End Function
+
+    ''' <summary>The base classes of the type, the nearest first.</summary>
+    Public Shared Function GetBaseClasses(type As Type) As List(Of Type)
+        Dim result As New List(Of Type)
+        type = type.BaseType
+        While type IsNot Nothing
+            result.Add(type)
+            type = type.BaseType
+        End While
+        Return result
     End Function
 
     Public Shared Function GetPropertiesWithAttribute(Of T As Attribute)(type As Type) As List(Of PropertyInfo)

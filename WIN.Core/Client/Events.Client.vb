@@ -42,3 +42,12 @@ Namespace Client.Events
     End Class
 
 End Namespace
+
+Namespace Client
+
+    Partial Public Class WinEventServiceClient
+        ''' <summary>The service removes a client's subscriptions when its connection ends; there is nothing more to clean up.</summary>
+        Public Property CleanupOnClose As Boolean = True
+    End Class
+
+End Namespace

@@ -115,9 +115,9 @@ Namespace Client
             Return Invoke(Of String)("GetEthernetMasterConnectPW", macId)
         End Function
 
-        Public Sub SaveMasterDevice(master As MasterDevice, isNew As Boolean)
-            Invoke(Of Object)("SaveMasterDevice", master, isNew)
-        End Sub
+        Public Function SaveMasterDevice(master As MasterDevice, isNew As Boolean) As MasterDevice
+            Return Invoke(Of MasterDevice)("SaveMasterDevice", master, isNew)
+        End Function
 
         ''' <summary>The two masters exchange their configuration (and slaves).</summary>
         Public Sub SwitchMasterConfig(macId1 As String, macId2 As String)

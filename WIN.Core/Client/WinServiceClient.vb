@@ -11,7 +11,7 @@ Namespace Client
         Inherits ServiceClientBase
 
         ''' <summary>Connects to the server and port that the connect file names.</summary>
-        Public Sub New(language As String, handler As IServiceExceptionHandler)
+        Public Sub New(language As String, Optional handler As IServiceExceptionHandler = Nothing)
             Me.New(language, ServiceConnectInfo.FromConfiguration(), handler)
         End Sub
 

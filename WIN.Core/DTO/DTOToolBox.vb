@@ -11,11 +11,11 @@ Namespace DTOToolBox
 
         ''' <summary>True when a time ends before (or where) it starts; a time does not run over the end of the week.</summary>
         Public Shared Function ShiftTimespansAreMisordered(times As IEnumerable(Of ShiftTime)) As Boolean
-            Return times.Any(Function(t) GetWeekMinute(t.EndDayOfWeek, t.EndTime) <= GetWeekMinute(t.StartDayOfWeek, t.StartTime))
+            Return times.Any(Function(t) GetWeekMinute(t.EndDayOfWeek, t.EndTime.TimeOfDay) <= GetWeekMinute(t.StartDayOfWeek, t.StartTime.TimeOfDay))
         End Function
 
         Public Shared Function ShiftTimesHaveTimespanOverlap(times As IEnumerable(Of ShiftTime)) As Boolean
-            Dim spans = times.Select(Function(t) New With {.Start = GetWeekMinute(t.StartDayOfWeek, t.StartTime), .End = GetWeekMinute(t.EndDayOfWeek, t.EndTime)}).
+            Dim spans = times.Select(Function(t) New With {.Start = GetWeekMinute(t.StartDayOfWeek, t.StartTime.TimeOfDay), .End = GetWeekMinute(t.EndDayOfWeek, t.EndTime.TimeOfDay)}).
                 OrderBy(Function(s) s.Start).ToList()
             Return Enumerable.Range(1, Math.Max(spans.Count - 1, 0)).Any(Function(i) spans(i).Start < spans(i - 1).End)
         End Function

@@ -26,24 +26,26 @@ Namespace DTO
     ''' <summary>The radio routes: each slave's way over repeaters (HopMacId) to its master.</summary>
     Public Class RoutingInfo
         Public Property Masters As New List(Of RoutingMasterInfo)
-        Public Property Slaves As New List(Of RoutingSlaveInfo)
+        Public Property NotConnectedSlaves As New List(Of RoutingSlaveInfo)
     End Class
 
     Public Class RoutingMasterInfo
+        Public Property Id As Integer
         Public Property MacId As String
         Public Property Name As String
         Public Property DeviceType As DeviceTypeEnum
         Public Property ConnectionType As ConnectionType
-        Public Property Connected As Boolean
+        Public Property ConnectedSlaves As New List(Of RoutingSlaveInfo)
     End Class
 
     Public Class RoutingSlaveInfo
+        Public Property Id As Integer
         Public Property MacId As String
         Public Property Name As String
-        Public Property MasterMacId As String
         ''' <summary>The device the slave sends over; the master's MAC id for a direct route.</summary>
         Public Property HopMacId As String
-        Public Property ReceiveError As Boolean
+        ''' <summary>The signal strength the slave is received with.</summary>
+        Public Property RSSI As Integer
     End Class
 
     ''' <summary>The proxy the service reaches the internet by.</summary>

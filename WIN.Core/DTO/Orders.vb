@@ -152,7 +152,10 @@ Namespace DTO
         Public Property EndDate As DateTime
         Public Property RealCounterValue As Decimal
         Public Property TargetCounterValue As Decimal
-        Public Property Order As OrderProperties
+        Public Property OrderDto As OrderProperties
+        ''' <summary>The span was cut at the start (end) of the report's time span.</summary>
+        Public Property ClipStartDate As Boolean
+        Public Property ClipEndDate As Boolean
     End Class
 
 End Namespace

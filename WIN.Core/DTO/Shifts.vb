@@ -22,8 +22,9 @@ Namespace DTO
         Public Property Id As Integer?
         Public Property StartDayOfWeek As Integer = 1
         Public Property EndDayOfWeek As Integer = 1
-        Public Property StartTime As TimeSpan
-        Public Property EndTime As TimeSpan
+        ''' <summary>The time of day (the date is not used).</summary>
+        Public Property StartTime As DateTime
+        Public Property EndTime As DateTime
 
         Public Function Clone() As Object
             Return MemberwiseClone()
@@ -68,7 +69,7 @@ Namespace DTO
     End Class
 
     Public Class SaveSlaveShiftAssignmentsOptions
-        Public Property SlaveId As Short
+        Public Property SlaveId As Integer
         Public Property CurrentAssignedShiftIds As List(Of Integer)
         Public Property NewAssignedShiftIds As List(Of Integer)
         Public Property ValidateOnly As Boolean

@@ -54,3 +54,29 @@ Namespace Client.Task
     End Class
 
 End Namespace
+
+Namespace DTO
+
+    Partial Public Class CounterInfo
+        Public Property SlaveId As Short
+        ''' <summary>The counted amount: the raw value (signals) times the pieces per signal of the running order.</summary>
+        Public Property CounterValue As Decimal
+    End Class
+
+    Partial Public Class ControlTargetState
+        Public Property Tier1State As SlaveControlTierState = SlaveControlTierState.Unknown
+        Public Property Tier2State As SlaveControlTierState = SlaveControlTierState.Unknown
+        Public Property Tier3State As SlaveControlTierState = SlaveControlTierState.Unknown
+        Public Property Tier4State As SlaveControlTierState = SlaveControlTierState.Unknown
+    End Class
+
+    Partial Public Class SlaveInfo
+        ''' <summary>The id of the master (MasterId).</summary>
+        Public ReadOnly Property IdAsignedMaster As Integer
+            Get
+                Return MasterId
+            End Get
+        End Property
+    End Class
+
+End Namespace

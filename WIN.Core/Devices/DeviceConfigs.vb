@@ -20,6 +20,7 @@ Namespace USB
     Public Class SlaveConfig
         Public Property DeviceType As DeviceTypeEnum
         Public Property MacId As String
+        Public Property SerialNo As String
         Public Property FirmwareRevision As Integer
         Public Property Radio As New SlaveRadioConfig
         Public Property Counter As New SlaveCounterConfig

@@ -11,6 +11,10 @@ Namespace USB.V2
         ''' <summary>The revision of the firmware that the packages bring.</summary>
         Public Const FIRMWARE_REVISION As Integer = 30
 
+        Public Shared Function GetAvailableRevision(deviceType As DeviceTypeEnum) As Integer
+            Return FIRMWARE_REVISION
+        End Function
+
         ''' <summary>Extracts the firmware of a device type into a folder of its own.</summary>
         Public Shared Function GetUpdateInfo(deviceType As DeviceTypeEnum, extract As Boolean) As UpdateInfo
             Dim dir As String = Path.Combine(Path.GetTempPath(), "WIN-FW-" & Guid.NewGuid().ToString("N"))
