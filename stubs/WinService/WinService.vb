@@ -114,7 +114,7 @@ Partial Public Class WinService
     ''' <summary>View 0: all slaves.</summary>
     Public Function GetControlCenterViewInfo(viewId As Integer) As ControlCenterViewInfo
         Dim slaves = If(viewId = 0, ReadSlaves(""), ReadSlaves("WHERE [id] IN (SELECT [slaveId] FROM [viewSlaves] WHERE [viewId]=?)", viewId))
-        Return New ControlCenterViewInfo With {.SlaveStates = slaves.Select(AddressOf GetState).ToList()}
+        Return New ControlCenterViewInfo With {.ViewInfo = GetViewById(viewId), .SlaveStates = slaves.Select(AddressOf GetState).ToList()}
     End Function
 
     ''' <summary>The device takes the tier states at once.</summary>
@@ -213,6 +213,14 @@ Partial Public Class WinService
                 mHost.DB.Execute("INSERT INTO [controlRuleSwitchTier] ([ruleId], [slaveId], [pos]) VALUES (?, ?, ?)", mHost.DB.GetLastInsertId(), GetSlaveId(fields(2)), CInt(fields(3)))
             Case "order"
                 mHost.DB.Execute("INSERT INTO [order] ([number], [slaveId], [targetAmount]) VALUES (?, ?, ?)", fields(1), GetSlaveId(fields(2)), Decimal.Parse(fields(3), CultureInfo.InvariantCulture))
+            Case "master"
+                mHost.DB.Execute("INSERT INTO [masterDevice] ([name], [macId], [type]) VALUES (?, ?, ?)", fields(1), fields(2), CInt([Enum].Parse(GetType(DeviceTypeEnum), fields(3))))
+            Case "view"
+                mHost.DB.Execute("INSERT INTO [view] ([name], [number]) VALUES (?, ?)", fields(1), mHost.DB.GetSqlResult("SELECT COUNT(*) FROM [view]", 0) + 1)
+                Dim viewId As Integer = mHost.DB.GetLastInsertId()
+                For Each slaveName As String In fields.Skip(2)
+                    mHost.DB.Execute("INSERT INTO [viewSlaves] ([viewId], [slaveId]) VALUES (?, ?)", viewId, GetSlaveId(slaveName))
+                Next
             Case Else
                 Throw New ArgumentException("Unbekannter Befehl. " & ServiceHost.COMMANDS)
         End Select
