@@ -11,7 +11,7 @@ Namespace Client
         Inherits ServiceClientBase
 
         ''' <summary>Connects to the server and port that the connect file names.</summary>
-        Public Sub New(language As String, handler As IServiceExceptionHandler)
+        Public Sub New(language As String, Optional handler As IServiceExceptionHandler = Nothing)
             Me.New(language, ServiceConnectInfo.FromConfiguration(), handler)
         End Sub
 
@@ -19,21 +19,6 @@ Namespace Client
             MyBase.New(language, connectInfo, handler)
             Connect("Login")
         End Sub
-
-        ''' <summary>When the connection fails, the handler decides whether to reconnect and send the call again.</summary>
-        Protected Function Invoke(Of T)(method As String, ParamArray args() As Object) As T
-            Dim retryCount As Integer = 0
-            Do
-                Try
-                    Return GetResult(Of T)(Request(method, args))
-                Catch ex As Exception When IsConnectionError(ex)
-                    retryCount += 1
-                    HandleConnectionError(ex, retryCount, False)
-                    Connect("Login")
-                    mHandler.ReconnectEvent(True)
-                End Try
-            Loop
-        End Function
 
         Public Sub KeepAlive()
             Invoke(Of Object)("KeepAlive")

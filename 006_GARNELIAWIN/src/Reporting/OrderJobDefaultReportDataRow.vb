@@ -22,7 +22,7 @@ Namespace Reporting
         Public Property Reference As String = "" Implements IOrderCSVReportDataRow.Reference
         Public Property Description As String = "" Implements IOrderCSVReportDataRow.Description
         <XlsxExportColumn("Status", XlsxExportCellType.Text)>
-        Public Property State As OrderState = OrderState.NotStarted Implements IOrderCSVReportDataRow.State
+        Public Property State As OrderState = OrderState.Stopped Implements IOrderCSVReportDataRow.State
         Public Property StateName As String = "" Implements IOrderCSVReportDataRow.StateName
         Public Property SlaveId As Short? = Nothing Implements IOrderCSVReportDataRow.SlaveId
         Public Property CounterDataCleared As Boolean = False Implements IOrderCSVReportDataRow.CounterDataCleared
@@ -62,13 +62,13 @@ Namespace Reporting
 
         Public ReadOnly Property RealSetupTimeMinutes As Double?
             Get
-                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueMin(RealSetupTime)
+                Return Util.TimeSpanToExcelExportValueMin(RealSetupTime)
             End Get
         End Property
 
         Public ReadOnly Property TargetSetupTimeMinutes As Double?
             Get
-                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueMin(TargetSetupTime)
+                Return Util.TimeSpanToExcelExportValueMin(TargetSetupTime)
             End Get
         End Property
 
@@ -81,26 +81,26 @@ Namespace Reporting
 
         Public ReadOnly Property RealTotalProductionTimeString As String
             Get
-                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(RealTotalProductionTime)
+                Return Util.FormatTimeSpanForDisplay(RealTotalProductionTime)
             End Get
         End Property
 
         <XlsxExportColumn("Ist Laufzeit (Brutto Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property RealTotalProductionTimeSeconds As Long?
             Get
-                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueSec(RealTotalProductionTime)
+                Return Util.TimeSpanToExcelExportValueSec(RealTotalProductionTime)
             End Get
         End Property
 
         Public ReadOnly Property TargetProductionTimeString As String
             Get
-                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(TargetProductionTime)
+                Return Util.FormatTimeSpanForDisplay(TargetProductionTime)
             End Get
         End Property
         <XlsxExportColumn("Soll Laufzeit (Brutto Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property TargetProductionTimeSeconds As Long?
             Get
-                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueSec(TargetProductionTime)
+                Return Util.TimeSpanToExcelExportValueSec(TargetProductionTime)
             End Get
         End Property
 
@@ -126,7 +126,7 @@ Namespace Reporting
                 ' Only a finished order has a final amount. Running, not started and aborted
                 ' orders give Nothing, so the total cell stays blank instead of showing a partial
                 ' count.
-                Return If(State = OrderState.Finished, New Decimal?(RealCurrentAmount), Nothing)
+                Return If(State = OrderState.Completed, New Decimal?(RealCurrentAmount), Nothing)
             End Get
         End Property
 
@@ -136,20 +136,20 @@ Namespace Reporting
                 ' Not started and aborted orders give Nothing rather than 0, so their report cells
                 ' stay empty. The two amount properties below and RealTotalCompletitionNullable
                 ' use the same rule and should change together.
-                Return If(State = OrderState.NotStarted Or State = OrderState.Aborted, Nothing, New Decimal?(RealCurrentAmount))
+                Return If(State = OrderState.Stopped Or State = OrderState.Suspended, Nothing, New Decimal?(RealCurrentAmount))
             End Get
         End Property
 
         <XlsxExportColumn("Soll aktuell (Stk.)", XlsxExportCellType.Number, XlsxExportCellFormat.Pieces)>
         Public ReadOnly Property TargetCurrentAmountNullable As Decimal? Implements IOrderCSVReportDataRow.TargetCurrentAmountNullable
             Get
-                Return If(State = OrderState.NotStarted Or State = OrderState.Aborted, Nothing, New Decimal?(TargetCurrentAmount))
+                Return If(State = OrderState.Stopped Or State = OrderState.Suspended, Nothing, New Decimal?(TargetCurrentAmount))
             End Get
         End Property
 
         Public ReadOnly Property RealTotalCompletitionNullable As Decimal? Implements IOrderCSVReportDataRow.RealTotalCompletitionNullable
             Get
-                Return If(State = OrderState.NotStarted Or State = OrderState.Aborted, Nothing, New Decimal?(RealTotalCompletition))
+                Return If(State = OrderState.Stopped Or State = OrderState.Suspended, Nothing, New Decimal?(RealTotalCompletition))
             End Get
         End Property
 
@@ -169,12 +169,12 @@ Namespace Reporting
         <XlsxExportColumn("Ist Rüstzeit (Netto Min.)", XlsxExportCellType.Number, XlsxExportCellFormat.Minutes)>
         Public ReadOnly Property RealNetSetupTimeMinutes As Double?
             Get
-                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueMin(RealNetSetupTime)
+                Return Util.TimeSpanToExcelExportValueMin(RealNetSetupTime)
             End Get
         End Property
         Public ReadOnly Property RealNetSetupTimeString As String
             Get
-                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(RealNetSetupTime)
+                Return Util.FormatTimeSpanForDisplay(RealNetSetupTime)
             End Get
         End Property
 
@@ -182,12 +182,12 @@ Namespace Reporting
         <XlsxExportColumn("Soll Rüstzeit (Brutto Min.)", XlsxExportCellType.Number, XlsxExportCellFormat.Minutes)>
         Public ReadOnly Property TargetGrossSetupTimeMinutes As Double?
             Get
-                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueMin(TargetGrossSetupTime)
+                Return Util.TimeSpanToExcelExportValueMin(TargetGrossSetupTime)
             End Get
         End Property
         Public ReadOnly Property TargetGrossSetupTimeString As String
             Get
-                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(TargetGrossSetupTime)
+                Return Util.FormatTimeSpanForDisplay(TargetGrossSetupTime)
             End Get
         End Property
 
@@ -195,12 +195,12 @@ Namespace Reporting
         <XlsxExportColumn("Ist Laufzeit (Netto Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property RealTotalNetProductionTimeSeconds As Long?
             Get
-                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueSec(RealTotalNetProductionTime)
+                Return Util.TimeSpanToExcelExportValueSec(RealTotalNetProductionTime)
             End Get
         End Property
         Public ReadOnly Property RealTotalNetProductionTimeString As String
             Get
-                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(RealTotalNetProductionTime)
+                Return Util.FormatTimeSpanForDisplay(RealTotalNetProductionTime)
             End Get
         End Property
 
@@ -209,12 +209,12 @@ Namespace Reporting
         <XlsxExportColumn("Soll Laufzeit (Netto Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property TargetNetProductionTimeSeconds As Long?
             Get
-                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueSec(TargetNetProductionTime)
+                Return Util.TimeSpanToExcelExportValueSec(TargetNetProductionTime)
             End Get
         End Property
         Public ReadOnly Property TargetNetProductionTimeString As String
             Get
-                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(TargetNetProductionTime)
+                Return Util.FormatTimeSpanForDisplay(TargetNetProductionTime)
             End Get
         End Property
 #Enable Warning BC42355
