@@ -7,7 +7,7 @@ Imports GARNELIA.WIN.DTO
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class ControlRuleEditForm
     Inherits System.Windows.Forms.Form
-    Implements Core.Types.IValidationForm(Of TierSelectionResult)
+    Implements IValidationForm(Of TierSelectionResult)
 
     ''' <summary>
     ''' Holds the form's non-visual components.

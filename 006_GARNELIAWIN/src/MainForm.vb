@@ -63,7 +63,7 @@ Partial Public Class MainForm
     ''' The client and its event listener are kept as a pair. The form itself implements the
     ''' connector callback interface.
     ''' </summary>
-    Private mConnectorClient As Client
+    Private mConnectorClient As Connector.Client
     Private mConnectorEventListener As ConnectorEventListener
 
     ''' <summary>

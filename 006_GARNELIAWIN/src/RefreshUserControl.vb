@@ -5,6 +5,7 @@ Namespace UI
     ''' What a refresh button needs of a form's automatic refresh.
     ''' </summary>
     Public Interface IAutoRefreshHandler
+        Inherits IDisposable
         Sub ForceRefresh()
         Property AutoRefreshAllowed As Boolean
         Property AutoRefreshEnabled As Boolean
