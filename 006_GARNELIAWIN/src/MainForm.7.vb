@@ -176,7 +176,7 @@ Partial Public Class MainForm
                     (oNode.Attributes(_C("name")).Value = UPDATE_XMLINFO_APPNAME) Then
 
                     Dim oLatestVersion = New Version(oNode.Attributes(_C("version")).Value)
-                    Dim oCurrentVersion = New Version(Application.ProductVersion)
+                    Dim oCurrentVersion = New Version(System.Windows.Forms.Application.ProductVersion)
 
                     ' The prompt appears only for a strictly newer version. An equal or older
                     ' published version just fills in the two version fields.

@@ -74,9 +74,9 @@ Public Class MultipleFloatBarPainter
     End Sub
 
     Private Iterator Function GetStates(slave As DB.DTO.SlaveRuntimeInfo) As IEnumerable(Of DB.DTO.SlaveRuntimeStateItem)
-        For Each data In slave.SlaveRuntimeDataSource
-            If data.StateInfo Is Nothing Then Continue For
-            For Each item In data.StateInfo
+        For Each runtimeData In slave.SlaveRuntimeDataSource
+            If runtimeData.StateInfo Is Nothing Then Continue For
+            For Each item In runtimeData.StateInfo
                 Yield item
             Next
         Next

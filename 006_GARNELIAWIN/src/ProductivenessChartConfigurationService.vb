@@ -127,8 +127,8 @@ Partial Public Class ProductivenessChartConfigurationService
         If series IsNot Nothing Then
             SetFillMode(series.IsHatched,
                             e.SeriesDrawOptions,
-                            series?.HatchStyle.Value,
-                            series?.HatchColor.Value)
+                            series.HatchStyle,
+                            series.HatchColor)
         End If
 
         e.LabelText = String.Empty

@@ -47,18 +47,18 @@ Partial Public Class SlaveConfig
         InitializeProductiveCombo(cboSlavesConnectionErrorProductive, False)
         ' only enable counter design option if counter slave
         optDesignCounter.Visible = mCounterSlave
-        lblMacIdText.Text = FormatMAC(sMacId)
+        lblMacIdText.Text = UtilOld.FormatMAC(sMacId)
         ' The device counts as new when no slaveDevice row has this MAC.
         If gDB.GetSqlResult(_C("SELECT COUNT(*) FROM [slaveDevice] WHERE [macid]=?"), 0, sMacId) = 0 Then
             ' New Slave, show default!
             Dim nIdent As Integer = gDB.GetSqlResult(_C("SELECT COUNT(*) FROM [slaveDevice]"), 0) + 1
             Dim sTranslated As String
             If nDeviceType = DeviceTypeEnum.PERFORMANCE_SLAVE Then
-                sTranslated = _P(mPerformanceSlaveDefaultName, FormatMAC(sMacId))
+                sTranslated = _P(mPerformanceSlaveDefaultName, UtilOld.FormatMAC(sMacId))
             ElseIf nDeviceType = DeviceTypeEnum.SMART_SLAVE_TOOL_OPERATION_INTERVAL Then
-                sTranslated = _P(mSlaveControlDefaultName, FormatMAC(sMacId))
+                sTranslated = _P(mSlaveControlDefaultName, UtilOld.FormatMAC(sMacId))
             Else
-                sTranslated = _P(mSlaveDefaultName, FormatMAC(sMacId))
+                sTranslated = _P(mSlaveDefaultName, UtilOld.FormatMAC(sMacId))
             End If
             ' The first candidate embeds the formatted MAC. Only when that name is already taken
             ' does the loop switch to numbered names. It leaves only once no slaveDevice row

@@ -7,7 +7,7 @@ Friend Module Translate
   Public Sub InitTranslation(languages As List(Of String))
     SyncLock LockObject
       If mIsInitialized Then Return
-      Dim CurrentAssembly As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly
+      Dim CurrentAssembly As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly
       Dim CurrentNamespace As String = My.Resources.Resources.ResourceManager.BaseName
       CurrentNamespace = CurrentNamespace.Replace(".Resources", "")
 

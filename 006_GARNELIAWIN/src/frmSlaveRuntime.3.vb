@@ -450,7 +450,7 @@ Partial Public Class frmSlaveRuntime
 
             ShowSingleFloatBar(True)
 
-            SetViewName()
+            SetViewName(Nothing)
         End Try
     End Sub
 

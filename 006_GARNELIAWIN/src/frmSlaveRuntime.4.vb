@@ -384,7 +384,7 @@ Partial Public Class frmSlaveRuntime
         End If
 
         Dim reportCategoryType = GetType(ISlaveRuntimeReport)
-        Util.ShowReport(reportCategoryType, argument, Me)
+        Reporting.Util.ShowReport(reportCategoryType, argument, Me)
 
     End Sub
 

@@ -166,7 +166,7 @@ Implements Export.ICustomXlsxExport
     ''' </summary>
     Private Sub ValidateFieldMap(list As List(Of FieldMap))
         Dim type As Type = GetType(OrderJobCustomReportDataRow)
-        Dim properties As Reflection.PropertyInfo() = type.GetProperties
+        Dim properties As System.Reflection.PropertyInfo() = type.GetProperties
 
         For Each fieldMapItem As FieldMap In list
             If properties.Where(Function(qItem) qItem.Name = fieldMapItem.PropertyName And qItem.CanRead).Count = 0 Then

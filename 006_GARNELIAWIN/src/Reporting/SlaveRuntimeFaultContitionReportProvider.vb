@@ -58,7 +58,7 @@ Namespace Reporting
             rowA.ViewStartDate = startDate
             rowA.ViewEndDate = endDate
             rowA.SlaveId = 1
-            rowA.SlaveName = _T("%performanceslave% %1", FormatMAC(_C("000000")))
+            rowA.SlaveName = _T("%performanceslave% %1", UtilOld.FormatMAC(_C("000000")))
             rowA.FaultCondition = _T("Test Störgrund")
             rowA.FaultConditionDuration = TimeSpan.FromSeconds(60)
             rowA.Count = 1
@@ -67,7 +67,7 @@ Namespace Reporting
             rowB.ViewStartDate = startDate
             rowB.ViewEndDate = endDate
             rowB.SlaveId = 1
-            rowB.SlaveName = _T("%performanceslave% %1", FormatMAC(_C("000000")))
+            rowB.SlaveName = _T("%performanceslave% %1", UtilOld.FormatMAC(_C("000000")))
             rowB.FaultCondition = _T("Test Störgrund")
             rowB.FaultConditionDuration = TimeSpan.FromSeconds(60)
             rowB.Count = 2
@@ -76,7 +76,7 @@ Namespace Reporting
             rowC.ViewStartDate = startDate
             rowC.ViewEndDate = endDate
             rowC.SlaveId = 1
-            rowC.SlaveName = _T("%performanceslave% %1", FormatMAC(_C("000000")))
+            rowC.SlaveName = _T("%performanceslave% %1", UtilOld.FormatMAC(_C("000000")))
             rowC.FaultCondition = _T("Test Störgrund")
             rowC.FaultConditionDuration = TimeSpan.FromSeconds(60)
             rowC.Count = 3

@@ -170,7 +170,7 @@ Public NotInheritable Class Util
     End Sub
 
     ''' <summary>The CSV and XLSX commands show only for a provider that exports that format.</summary>
-    Private Shared Sub SetCommandVisibility(printingSystem As PrintingSystemBase, provider As ReportProvider)
+    Public Shared Sub SetCommandVisibility(printingSystem As PrintingSystemBase, provider As ReportProvider)
         Dim csv = If(TypeOf provider Is ICustomCSVExport, CommandVisibility.All, CommandVisibility.None)
         Dim xlsx = If(TypeOf provider Is ICustomXlsxExport, CommandVisibility.All, CommandVisibility.None)
         printingSystem.SetCommandVisibility({PrintingSystemCommand.ExportCsv, PrintingSystemCommand.SendCsv}, csv)

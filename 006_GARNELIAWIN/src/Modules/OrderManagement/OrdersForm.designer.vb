@@ -79,7 +79,7 @@ Partial Class OrdersForm
         Me.cboSlaveFilter = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.txtReferenceFilter = New DxTextEdit()
         Me.lblSearchOrderNo = New DevExpress.XtraEditors.LabelControl()
-        Me.RefreshUserControl1 = New GARNELIA.WIN.Modules.OrderManagement.RefreshUserControl()
+        Me.RefreshUserControl1 = New GARNELIA.WIN.RefreshUserControl()
         Me.FormAutoRefreshHandler1 = New GARNELIA.WIN.FormAutoRefreshHandler(Me.components)
         Me.btnSwitchView = New DevExpress.XtraEditors.SimpleButton()
         Me.lblSummaryTitle = New DevExpress.XtraEditors.LabelControl()
