@@ -8,7 +8,7 @@ Imports WIN.Common
 ''' </summary>
 Public Class ChartDataServiceOptions
 
-    Public Sub New(onlyProductivity As Boolean, ignoreNotEvaluated As Boolean, maxEntries As Integer?)
+    Public Sub New(onlyProductivity As Boolean, ignoreNotEvaluated As Boolean, Optional maxEntries As Integer? = Nothing)
         Me.OnlyProductivity = onlyProductivity
         Me.IgnoreNotEvaluated = ignoreNotEvaluated
         Me.MaxEntries = maxEntries

@@ -79,7 +79,7 @@ Public Class frmEditMarkerTemplate
 
     Protected Overrides Function ValidateInput() As Boolean
         If txtName.Text.Trim() <> "" Then Return True
-        GlobalFunctions.MsgBox(Translate._T("Bitte geben Sie einen Namen ein."), MsgBoxStyle.Exclamation)
+        GlobalFunctions.MsgBox(Translate._T("Bitte geben Sie einen Namen ein."), MsgBoxStyle.Exclamation, gsAppTitle)
         Return False
     End Function
 End Class
@@ -141,7 +141,7 @@ Public Class frmSlaveStateMarker
 
     Protected Overrides Function ValidateInput() As Boolean
         If dtStart.Value < dtEnd.Value Then Return True
-        GlobalFunctions.MsgBox(Translate._T("Der Beginn muss vor dem Ende liegen."), MsgBoxStyle.Exclamation)
+        GlobalFunctions.MsgBox(Translate._T("Der Beginn muss vor dem Ende liegen."), MsgBoxStyle.Exclamation, gsAppTitle)
         Return False
     End Function
 End Class
@@ -194,7 +194,7 @@ Public Class frmChangePassword
             msg = Translate._T("Die Passwörter stimmen nicht überein.")
         End If
         If msg Is Nothing Then Return True
-        GlobalFunctions.MsgBox(msg, MsgBoxStyle.Exclamation)
+        GlobalFunctions.MsgBox(msg, MsgBoxStyle.Exclamation, gsAppTitle)
         Return False
     End Function
 End Class
@@ -224,7 +224,7 @@ Public Class EditViewForm
 
     Protected Overrides Function ValidateInput() As Boolean
         If txtName.Text.Trim() = "" Then
-            GlobalFunctions.MsgBox(Translate._T("Bitte geben Sie einen Namen ein."), MsgBoxStyle.Exclamation)
+            GlobalFunctions.MsgBox(Translate._T("Bitte geben Sie einen Namen ein."), MsgBoxStyle.Exclamation, gsAppTitle)
             Return False
         End If
         Dim view = If(mViewId = 0, New ViewInfo, mService.GetViewById(mViewId))

@@ -237,12 +237,18 @@ Namespace Controls
 End Namespace
 
 Namespace Global.GARNELIA.WCOM.MasterSlaveAPI
-    ''' <summary>The device API's names for the tower's display mode and lamp colours, as the set-up designer writes them.</summary>
+    ''' <summary>The device API's names for the tower's display mode and lamp colours (ARGB), as the designers write them.</summary>
     Public Enum SlaveDisplayMode
         Normal
     End Enum
 
     Public Enum eStateColor
-        Red = &HFF0000
+        Red = &HFFFF0000
+    End Enum
+End Namespace
+
+Namespace Global.GARNELIA.WinSpy.One.Const
+    Public Enum State
+        State_Green = &HFF00FF00
     End Enum
 End Namespace

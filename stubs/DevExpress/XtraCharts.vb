@@ -124,6 +124,13 @@ Namespace DevExpress.XtraCharts
         Public Property Color2 As Color
     End Class
 
+    Public Class HatchFillOptions
+        Inherits FillOptionsBase
+
+        Public Property HatchStyle As Drawing2D.HatchStyle
+        Public Property Color2 As Color
+    End Class
+
     Public Class FillStyle
         Public Property FillMode As FillMode
         Public Property Options As FillOptionsBase

@@ -10,6 +10,7 @@ Namespace Softwork.Controls
     Public Class SWPan
         Inherits Panel
 
+        Public Property TopVisible As Boolean = True
         Public Property BottomVisible As Boolean = True
         Public Property LeftVisible As Boolean = True
         Public Property RightVisible As Boolean = True
@@ -17,6 +18,7 @@ Namespace Softwork.Controls
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
             Dim r As Rectangle = ClientRectangle
+            If TopVisible Then e.Graphics.DrawLine(SystemPens.ControlDark, 0, 0, r.Right - 1, 0)
             If LeftVisible Then e.Graphics.DrawLine(SystemPens.ControlDark, 0, 0, 0, r.Bottom - 1)
             If RightVisible Then e.Graphics.DrawLine(SystemPens.ControlDark, r.Right - 1, 0, r.Right - 1, r.Bottom - 1)
             If BottomVisible Then e.Graphics.DrawLine(SystemPens.ControlDark, 0, r.Bottom - 1, r.Right - 1, r.Bottom - 1)

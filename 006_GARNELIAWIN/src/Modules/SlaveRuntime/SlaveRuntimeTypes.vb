@@ -79,6 +79,26 @@ Namespace Modules.SlaveRuntime
         ReadOnly Property States As IList(Of DB.DTO.SlaveRuntimeStateItem)
     End Interface
 
+    ''' <summary>The single bar of the one slave of a runtime calculation.</summary>
+    Public Class SingleFloatBarViewInfo
+        Implements ISingleFloatBarViewInfo
+
+        Public Sub New(result As DB.DTO.SlaveRuntimeResult)
+            Dim slave = result.Slaves.FirstOrDefault()
+            SlaveId = If(slave?.SlaveId, 0)
+            Title = If(slave?.SlaveName, result.Title)
+            StartDate = result.StartDate
+            EndDate = result.EndDate
+            States = If(slave Is Nothing, New List(Of DB.DTO.SlaveRuntimeStateItem), slave.SlaveRuntimeDataSource.Where(Function(d) d.StateInfo IsNot Nothing).SelectMany(Function(d) d.StateInfo).ToList())
+        End Sub
+
+        Public ReadOnly Property SlaveId As Integer Implements ISingleFloatBarViewInfo.SlaveId
+        Public ReadOnly Property Title As String Implements ISingleFloatBarViewInfo.Title
+        Public ReadOnly Property StartDate As Date Implements ISingleFloatBarViewInfo.StartDate
+        Public ReadOnly Property EndDate As Date Implements ISingleFloatBarViewInfo.EndDate
+        Public ReadOnly Property States As IList(Of DB.DTO.SlaveRuntimeStateItem) Implements ISingleFloatBarViewInfo.States
+    End Class
+
 End Namespace
 
 Namespace Modules.SlaveRuntime.SingleFloatBar

@@ -1593,5 +1593,21 @@ Namespace My.Resources
                 Return CType(ResourceManager.GetObject("zoomout26256", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
+        ' Used by 008's ServiceExceptionForm, linked into this project.
+        Friend ReadOnly Property cancel_22x22() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("cancel_22x22", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property ok_22x22() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("ok_22x22", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property WINtoApplication_Inactive() As System.Drawing.Icon
+            Get
+                Return CType(ResourceManager.GetObject("WINtoApplication_Inactive", resourceCulture), System.Drawing.Icon)
+            End Get
+        End Property
     End Module
 End Namespace
