@@ -267,3 +267,40 @@ Public Class EditShiftAssignmentsForm
         Return result
     End Function
 End Class
+
+''' <summary>
+''' The e-mail notification of a slave: which states of each tier send a mail (table configNotifySlaveState).
+''' </summary>
+Public Class frmNotifySlaveMailSettings
+    Inherits EditDialogBase
+
+    Private ReadOnly mService As Client.WinServiceClient
+    Private ReadOnly mTiers As New List(Of CheckedListBox)
+    Private ReadOnly mStates As NotifySlaveState() = {NotifySlaveState.On, NotifySlaveState.Blink, NotifySlaveState.Off, NotifySlaveState.ConnectionError}
+
+    Public Sub New(service As Client.WinServiceClient)
+        mService = service
+        Text = Translate._T("E-Mail-Benachrichtigung")
+        For n = 1 To 4
+            Dim tier = AddField(Translate._T("Stufe %1", CStr(n)), New CheckedListBox With {.Name = "lstTier" & n, .CheckOnClick = True}, 70)
+            tier.Items.AddRange({Translate._T("An"), Translate._T("Blinken"), Translate._T("Aus"), Translate._T("Verbindungsfehler")})
+            mTiers.Add(tier)
+        Next
+    End Sub
+
+    Public Sub ShowConfigForSlave(slaveId As Integer, owner As IWin32Window)
+        Dim config = mService.GetSlaveConfigById(CShort(slaveId)).NotifyMailConfig
+        Dim values = {config.NotifyStatesTier1, config.NotifyStatesTier2, config.NotifyStatesTier3, config.NotifyStatesTier4}
+        For n = 0 To 3
+            For i = 0 To 3
+                mTiers(n).SetItemChecked(i, values(n) IsNot Nothing AndAlso (values(n).NotifyValue And mStates(i)) <> 0)
+            Next
+        Next
+        If MyBase.ShowDialog(owner) <> DialogResult.OK Then Return
+        Dim flags = mTiers.Select(Function(t) t.CheckedIndices.Cast(Of Integer).Sum(Function(i) CInt(mStates(i)))).ToArray()
+        gDB.Execute(Translate._C("DELETE FROM [configNotifySlaveState] WHERE [slaveId]=?"), slaveId)
+        gDB.Execute(Translate._C("INSERT INTO [configNotifySlaveState] ([slaveId],[notifyStatesTier1],[notifyStatesTier2],[notifyStatesTier3],[notifyStatesTier4],[notifyMail]) VALUES (?,?,?,?,?,1)"),
+                    slaveId, flags(0), flags(1), flags(2), flags(3))
+        mService.CacheReloadSlaveConfig(slaveId)
+    End Sub
+End Class

@@ -131,18 +131,18 @@ Partial Public Class OrdersForm
     End Sub
 
     ''' <summary>Focuses the order in the list (and brings the list to the front when asked).</summary>
-    Public Sub ShowOrder(orderId As Integer, activate As Boolean)
+    Public Sub ShowOrder(orderId As Integer, bringToFront As Boolean)
         ForceRefresh()
         For i = 0 To viewOrders.RowCount - 1
             If TryCast(viewOrders.GetRow(i), XPO.Order)?.Id = orderId Then viewOrders.FocusedRowHandle = i
         Next
-        If activate Then Activate()
+        If bringToFront Then Activate()
     End Sub
 
     ''' <summary>Focuses the order that the slave is working on.</summary>
-    Public Sub ShowProcessingOrders(slaveId As Integer, activate As Boolean)
+    Public Sub ShowProcessingOrders(slaveId As Integer, bringToFront As Boolean)
         Dim order = gApp.BO.Order.GetWorkingOrder(slaveId)
-        If order IsNot Nothing Then ShowOrder(order.Id.Value, activate) Else If activate Then Activate()
+        If order IsNot Nothing Then ShowOrder(order.Id.Value, bringToFront) Else If bringToFront Then Activate()
     End Sub
 
 End Class
