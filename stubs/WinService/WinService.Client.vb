@@ -54,6 +54,30 @@ Partial Public Class WinService
     Private Shared Function WeekMinute(day As Integer, time As String) As Double
         Return (day - 1) * 1440 + TimeSpan.Parse(time).TotalMinutes
     End Function
+
+    ''' <summary>The view that shows exactly these slaves, the preferred one first; Nothing if none does.</summary>
+    Public Function GetViewWithSlaves(slaveIds As List(Of Integer), preferredViewId As Integer?) As ViewInfo
+        Return GetAllViews().OrderBy(Function(v) v.Id <> preferredViewId.GetValueOrDefault()).FirstOrDefault(
+            Function(v) v.ViewSlaves.Select(Function(s) CInt(s.SlaveId)).OrderBy(Function(id) id).SequenceEqual(slaveIds.Distinct().OrderBy(Function(id) id)))
+    End Function
+#End Region
+
+#Region "Slaves and their shifts"
+    Public Function GetSlaveConfigById(slaveId As Short) As SlaveInfo
+        Return ReadSlaves("WHERE [id]=?", slaveId).FirstOrDefault()
+    End Function
+
+    Public Function GetSlaveConfigShiftInfo(slaveId As Integer) As List(Of SlaveConfigShiftInfo)
+        Return mHost.DB.GetDataTable("SELECT a.[shiftId], s.[name], s.[displayOrder], a.[validFrom], a.[validTo] FROM [slaveShift] a INNER JOIN [shift] s ON s.[id]=a.[shiftId] WHERE a.[slaveId]=? ORDER BY s.[displayOrder]", slaveId).
+            Rows.Cast(Of DataRow).Select(Function(r) New SlaveConfigShiftInfo With {.ShiftId = CInt(r("shiftId")), .ShiftName = r("name").ToString(), .DisplayOrder = CInt(r("displayOrder")),
+                .ValidFrom = CDate(r("validFrom")), .ValidTo = If(IsDBNull(r("validTo")), New Date?(), CDate(r("validTo")))}).ToList()
+    End Function
+
+    ''' <summary>True when the slave had shifts but has none now.</summary>
+    Public Function GetSlaveHasOnlyHistoricalShiftAssignmentsInfo(slaveId As Integer) As Boolean
+        Dim shifts As List(Of SlaveConfigShiftInfo) = GetSlaveConfigShiftInfo(slaveId)
+        Return shifts.Any() AndAlso shifts.All(Function(s) s.ValidTo.HasValue)
+    End Function
 #End Region
 
 #Region "Masters"
