@@ -222,3 +222,14 @@ Namespace Drawing
         End Function
     End Class
 End Namespace
+
+Partial Public NotInheritable Class Encryption
+
+    ''' <summary>The MD5 hash of the text (UTF-8) as 32 lower-case hex digits.</summary>
+    Public Shared Function md5(text As String) As String
+        Using hash As Security.Cryptography.MD5 = Security.Cryptography.MD5.Create()
+            Return BitConverter.ToString(hash.ComputeHash(Encoding.UTF8.GetBytes(text))).Replace("-", "").ToLower()
+        End Using
+    End Function
+
+End Class
