@@ -64,7 +64,7 @@ Public Class frmSelectSlave
     Private Sub frmSelectSlave_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Try
-            LoadWindowPos(Me)
+            Configuration.LoadWindowPos(Me)
         Catch ex As Exception
             Throw
         End Try
@@ -74,7 +74,7 @@ Public Class frmSelectSlave
     Private Sub frmSelectSlave_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
 
         Try
-            SaveWindowPos(Me)
+            Configuration.SaveWindowPos(Me)
         Catch ex As Exception
             Throw
         End Try

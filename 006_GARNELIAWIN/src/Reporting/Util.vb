@@ -274,7 +274,7 @@ Public NotInheritable Class Util
 
         ' The remembered choice is stored per module interface name, so each module keeps its own
         ' default.
-        Dim defaultReport As String = INI.GetValue(UserConfigPath, _C("DefaultReport"), moduleReportInterface.Name, "")
+        Dim defaultReport As String = INI.GetValue(Configuration.UserConfigPath, _C("DefaultReport"), moduleReportInterface.Name, "")
 
         Dim defaultName As String = defaultReport
 
@@ -297,7 +297,7 @@ Public NotInheritable Class Util
         End If
 
         ' Save default report to INI
-        INI.SetValue(UserConfigPath, _C("DefaultReport"), moduleReportInterface.Name, dlg.SelectedProvider.ReportInternalName)
+        INI.SetValue(Configuration.UserConfigPath, _C("DefaultReport"), moduleReportInterface.Name, dlg.SelectedProvider.ReportInternalName)
         Return dlg.SelectedProvider
     End Function
 End Class
