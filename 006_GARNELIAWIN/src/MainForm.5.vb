@@ -289,7 +289,7 @@ Partial Public Class MainForm
 	Private Sub NewSlaveEvent(ByVal slaveId As Short, ByVal masterMacId As String, ByVal slavesOnMasterCount As Integer)
 		If InvokeRequired Then
 			Try
-				Invoke(New NewSlaveEvent(AddressOf NewSlaveEvent), slaveId, masterMacId, slavesOnMasterCount)
+				Invoke(New Client.Events.Delegates.NewSlaveEvent(AddressOf NewSlaveEvent), slaveId, masterMacId, slavesOnMasterCount)
 			Catch ex As ObjectDisposedException
 				'Application is currently disposing
 			End Try
@@ -321,7 +321,7 @@ Partial Public Class MainForm
 	Private Sub ViewChangedEvent(ByVal viewId As Int32, ByVal reloadData As Boolean)
 		If InvokeRequired Then
 			Try
-				Invoke(New ViewChanged(AddressOf ViewChangedEvent), viewId, reloadData)
+				Invoke(New Client.Events.Delegates.ViewChanged(AddressOf ViewChangedEvent), viewId, reloadData)
 			Catch ex As ObjectDisposedException
 				'Application is currently disposing
 			End Try
