@@ -43,7 +43,7 @@ Public Class ViewButtonHelper
 
         Me.mMdiParentRibbonControl = mdiParentRibbonControl
         Me.mPageGroup = pageGroup
-        Me.ItemClickHandler = ItemClickHandler
+        Me.ItemClickHandler = AddressOf ItemClick
         Me.mButtonsDisabled = buttonsDisabled
 
         mPageGroup.ItemLinks.Clear()

@@ -1,0 +1,147 @@
+Imports System.IO
+Imports System.Threading
+Imports DevExpress.XtraBars
+Imports GARNELIA.WIN.DTO
+Imports Xunit
+
+''' <summary>GARNELIA-WIN.exe (006): the start behind the licence check and the jobs of the main window's shell.</summary>
+Public Class ClientTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopClient()
+    End Sub
+
+    <Fact>
+    Public Sub LicenceCheckRefusesAsStarted()
+        Dim exe As String = Path.Combine(Configuration.ApplicationDir, "GARNELIA-WIN.exe")
+        Using p As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ --noruncheck") With {.UseShellExecute = False})
+            Dim windows As String = ""
+            For i As Integer = 1 To 60
+                Thread.Sleep(500)
+                Using tree As Process = Process.Start(New ProcessStartInfo("xwininfo", "-root -tree") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    windows = tree.StandardOutput.ReadToEnd()
+                End Using
+                If windows.Contains("""OK""") Then Exit For
+            Next
+            p.Kill()
+            Assert.Contains("""GARNELIA-WIN""", windows)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartConnectsAndOpensTheMainWindowWithItsPages()
+        Using main As MainForm = StartClient("--noruncheck", "--nosplash")
+            main.Show()
+            Assert.True(MainModule.gDB.Connected)
+            Assert.Equal(6, {main.ControlCenterRibbonPage, main.ProductivenessRibbonPage, main.SlaveRuntimeRibbonPage, main.OrdersRibbonPage, main.RulesRibbonPage, main.RoutingRibbonPage}.Count(Function(p) p.Visible))
+            Assert.Equal(Translate._T("Bereit."), main.MainFormStatusBarAppStatusItem.Caption)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PagesFollowTheUserPermissions()
+        INI.SetValue(Configuration.DBINIPath, "UserPermission", "CanOpenRoutingModul", False)
+        Try
+            Using main As MainForm = StartClient()
+                Assert.False(main.RoutingRibbonPage.Visible)
+                Assert.True(main.RulesRibbonPage.Visible)
+            End Using
+        Finally
+            INI.SetValue(Configuration.DBINIPath, "UserPermission", "CanOpenRoutingModul", True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ViewButtonsShowFiveAndTheRestUnderMore()
+        StartService()
+        Using service As New Client.WinServiceClient("de")
+            For i = service.GetAllViews().Count To 8
+                service.SaveView(New ViewInfo With {.Name = "Ansicht " & i}, SaveDTOMode.Add, True)
+            Next
+        End Using
+        Using main As MainForm = StartClient()
+            Dim links = main.ControlCenterViewsRibbonGroup.ItemLinks.Cast(Of BarItemLink).Select(Function(l) l.Item).ToList()
+            Assert.Equal(5, links.OfType(Of BarButtonItem).Count(Function(b) b.Tag IsNot Nothing AndAlso Not TypeOf b.DropDownControl Is PopupMenu))
+            Assert.Contains(links, Function(b) b.Caption = Translate._T("Weitere"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InfoShowsTheProgramAndExitCloses()
+        Using main As MainForm = StartClient()
+            main.Show()
+            Assert.Equal("Info", Answer(AddressOf main.InfoMenuItem.PerformClick, "OK"))
+            main.MainFormApplicationMenuExitMenuItem.PerformClick()
+            Assert.False(main.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SettingsAskForTheConfigurationPassword()
+        Using main As MainForm = StartClient()
+            main.Show()
+            ConfigurationOld.SetConfigPassword(MainModule.gDB, PasswordUtil.GetPasswordChecksum("geheim"))
+            Try
+                Assert.NotNull(Answer(AddressOf main.SettingsMenuItem.PerformClick, "Abbrechen"))
+                Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is frmSettings)
+            Finally
+                ConfigurationOld.SetConfigPassword(MainModule.gDB, "")
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TrayMenuOpensAndExits()
+        Using main As MainForm = StartClient()
+            main.Show()
+            main.Hide()
+            main.OpenContextMenuItem.PerformClick()
+            Assert.True(main.Visible)
+            main.ExitContextMenuItem.PerformClick()
+            Assert.False(main.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WindowPositionIsKeptBetweenStarts()
+        Using main As MainForm = StartClient()
+            main.Show()
+            main.Bounds = New Rectangle(40, 30, 900, 700)
+            main.Close()
+        End Using
+        Using main As MainForm = StartClient()
+            main.Show()
+            Assert.Equal(New Size(900, 700), main.Size)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AutostartOpensTheModuleOfTheCommandLine()
+        Using main As MainForm = StartClient("--module", "5")
+            main.Show()
+            main.SplashClosed()
+            Dim until = Date.Now.AddSeconds(10)
+            Do Until main.ActiveMdiChild IsNot Nothing OrElse Date.Now > until
+                Application.DoEvents()
+                Thread.Sleep(50)
+            Loop
+            Assert.IsType(Of frmRouting)(main.ActiveMdiChild)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartupOptionsReadTheCommandLine()
+        StartService()
+        Dim startup As New StartupOptions({"GARNELIA-WIN.exe", "--NoSplash", "--noruncheck", "--waitforprocess", "42", "--module", "3", "--view", "2", "--time", "5"})
+        Assert.False(startup.Splash)
+        Assert.True(startup.NoRunCheck)
+        Assert.Equal(42, startup.WaitForProcess)
+        Assert.Equal(StartupOptions.AutostartModules.SlaveRuntime, startup.AutostartModule)
+        Assert.Equal("2", startup.AutostartView)
+        Assert.Equal("5", startup.AutostartTime)
+        Assert.True(New StartupOptions({"x", "--minimized"}).Minimized)
+        Assert.False(New StartupOptions({"x", "--minimized", "--module", "1"}).Minimized)
+    End Sub
+
+End Class

@@ -1,0 +1,82 @@
+Imports System.IO
+Imports System.Reflection
+Imports GARNELIA.WIN.Client
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>The stand-in service in-process, its own data folder, and GARNELIA-WIN.exe's start behind the licence check.</summary>
+Friend Module TestClient
+
+    Public ReadOnly DataDir As String = Path.Combine(Path.GetTempPath(), "Client.Tests-" & Guid.NewGuid().ToString("N"))
+    Private mHost As WinService.ServiceHost
+
+    Public Sub StartService()
+        If mHost IsNot Nothing Then Return
+        Environment.SetEnvironmentVariable(Configuration.DATA_DIR_VARIABLE, DataDir)
+        Configuration.Initialize(ConfigurationMode.Client)
+        mHost = New WinService.ServiceHost(DataDir, "GARNELIA", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WinService.seed.txt"))
+        mHost.Start(0)
+        INI.SetValue(Configuration.DBConfigPath, "Database", "Database", "GARNELIA")
+        INI.SetValue(Configuration.DBConfigPath, "Service", "Port", mHost.Port)
+        Configuration.ResolutionWarningShowed = True
+    End Sub
+
+    ''' <summary>WMain's steps after the licence check, up to the main window (not yet shown).</summary>
+    Public Function StartClient(ParamArray args() As String) As MainForm
+        StartService()
+        MainModule.Startup = New StartupOptions({"GARNELIA-WIN.exe"}.Concat(args).ToArray())
+        MainModule.gService = New WinServiceClient(Configuration.Language, New Service.ServiceExceptionHandler("Serverdienst"))
+        MainModule.ConnectDB()
+        Assert.True(CBool(GetType(MainForm).Assembly.GetType("GARNELIA.WIN.MainModule").GetMethod("CheckSameDatabase", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)))
+        MainModule.gEventService = New WinEventServiceClient(Configuration.Language, New Service.ServiceExceptionHandler("Serverdienst"))
+        Reporting.DbStorage.Register()
+        MainModule.gfMain = New MainForm With {.Text = MainModule.gsMainWindowTitle}
+        NotifyPopupHandler.LoadConfig()
+        NotifyPopupHandler.InitializeCurrentSlaveState(MainModule.gService)
+        UtilOld.GenerateShapeArrays()
+        Return MainModule.gfMain
+    End Function
+
+    ''' <summary>WMain's clean-up.</summary>
+    Public Sub StopClient()
+        MainModule.gfMain?.CloseConnectorEventListener()
+        MainModule.gfMain?.Close()
+        MainModule.gfMain = Nothing
+        MainModule.DisconnectDB()
+        MainModule.gEventService?.Close()
+        MainModule.gService?.Close()
+    End Sub
+
+    ''' <summary>Runs the action; the first new window (with the button) is answered at idle time by a click on the button. Returns its text (a message box's message).</summary>
+    Public Function Answer(action As Action, button As String) As String
+        Dim known = Application.OpenForms.Cast(Of Form).ToList()
+        Dim message As String = Nothing
+        Dim handler As EventHandler = Nothing
+        handler = Sub()
+                      Dim dialog = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible AndAlso Not known.Contains(f) AndAlso FindButton(f, button) IsNot Nothing)
+                      If dialog Is Nothing Then Return
+                      RemoveHandler Application.Idle, handler
+                      Dim text = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                      message = If(text Is Nothing, dialog.Text, CStr(text.GetValue(dialog)))
+                      FindButton(dialog, button).PerformClick()
+                  End Sub
+        AddHandler Application.Idle, handler
+        Try
+            action()
+        Finally
+            RemoveHandler Application.Idle, handler
+        End Try
+        Return message
+    End Function
+
+    Private Function FindButton(parent As Control, text As String) As Button
+        For Each c As Control In parent.Controls
+            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text Then Return DirectCast(c, Button)
+            Dim inner = FindButton(c, text)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+End Module
