@@ -94,6 +94,10 @@ Public Class Log
         Write(LogLevel.Error, message)
     End Sub
 
+    Public Shared Sub [Error](message As String, ex As Exception)
+        Write(LogLevel.Error, message & ": " & ex.ToString())
+    End Sub
+
     Private Shared Sub Write(level As LogLevel, message As String)
         SyncLock mLock
             If mOptions Is Nothing Then Return
