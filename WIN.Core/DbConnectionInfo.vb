@@ -27,8 +27,8 @@ Partial Public Class Configuration
     Public Const DEFAULT_SERVICE_PORT As Integer = 9710
     Private Const DB_SECTION As String = "Database"
 
-    ''' <summary>The connect file: [Database] Server (server\instance), Database, User, Password,
-    ''' ServiceServer, ServicePort.</summary>
+    ''' <summary>The connect file: [Database] Server (server\instance), Database, User, Password;
+    ''' [Service] Server, Port of the WIN service.</summary>
     Public Shared Function GetDbConnectInfo() As DbConnectionInfo
         Dim dataSource As String = INI.GetValue(DBConfigPath, DB_SECTION, "Server", "")
         Dim pos As Integer = dataSource.IndexOf("\"c)
@@ -38,8 +38,8 @@ Partial Public Class Configuration
             .Database = INI.GetValue(DBConfigPath, DB_SECTION, "Database", ""),
             .Username = INI.GetValue(DBConfigPath, DB_SECTION, "User", ""),
             .Password = INI.GetValue(DBConfigPath, DB_SECTION, "Password", ""),
-            .ServiceServer = INI.GetValue(DBConfigPath, DB_SECTION, "ServiceServer", "127.0.0.1"),
-            .ServicePort = INI.GetValue(DBConfigPath, DB_SECTION, "ServicePort", DEFAULT_SERVICE_PORT)}
+            .ServiceServer = INI.GetValue(DBConfigPath, "Service", "Server", "127.0.0.1"),
+            .ServicePort = INI.GetValue(DBConfigPath, "Service", "Port", DEFAULT_SERVICE_PORT)}
     End Function
 
     ''' <summary>Writes the connect file that GetDbConnectInfo reads.</summary>
@@ -48,8 +48,8 @@ Partial Public Class Configuration
         INI.SetValue(DBConfigPath, DB_SECTION, "Database", info.Database)
         INI.SetValue(DBConfigPath, DB_SECTION, "User", info.Username)
         INI.SetValue(DBConfigPath, DB_SECTION, "Password", info.Password)
-        INI.SetValue(DBConfigPath, DB_SECTION, "ServiceServer", info.ServiceServer)
-        INI.SetValue(DBConfigPath, DB_SECTION, "ServicePort", info.ServicePort)
+        INI.SetValue(DBConfigPath, "Service", "Server", info.ServiceServer)
+        INI.SetValue(DBConfigPath, "Service", "Port", info.ServicePort)
     End Sub
 
     ''' <summary>The connect file names a database.</summary>
