@@ -12,8 +12,6 @@ Partial Public Class frmMain
     'Current install options
     Private Property Page12FailureTitle As String
     Private Property Page12FailureMessage As String
-    Private Page0InstallType As InstallTypeEnum = InstallTypeEnum.Unknown
-    Private Page3ShowSuccessAfter As Boolean = False
     Private LockObject As Object = New Object()
     ''' <summary>
     ''' The size is boxed as Object; If() falls back to an empty Size only when it is Nothing.

@@ -70,13 +70,10 @@ Partial Public Class frmMain
 
 #Region "Properties"
 
-    Private Property DialogPage As DialogPageEnum
-    Private Property Page0InstallType As InstallTypeEnum
-
 #End Region 'Properties
 
     Private Sub btn1CustomDatabase_Click(sender As Object, e As EventArgs) Handles btn1CustomDatabase.Click
-        LoadDialogPage(DialogPageEnum.Page2CustomDatabase, showPrevious:=True)
+        LoadDialogPage(DialogPageEnum.Page2CustomDatabase, loadContent:=True)
     End Sub
 
     Private Sub btn1SetupLocalDatabase_Click(sender As Object, e As EventArgs) Handles btn1SetupLocalDatabase.Click
@@ -100,7 +97,7 @@ Partial Public Class frmMain
         Select Case DialogPage
             Case DialogPageEnum.Page0InstallType
                 Select Case Page0InstallType
-                    Case InstallTypeEnum.NewLocalDb
+                    Case InstallTypeEnum.InstallDb
                         StartAutoInstall()
 
                     Case InstallTypeEnum.ConnectDb
@@ -115,23 +112,23 @@ Partial Public Class frmMain
 
             Case DialogPageEnum.Page2CustomDatabase
                 If opt2GarneliaDb.Checked Then
-                    LoadDialogPage(DialogPageEnum.Page4ConnectGarneliaDb, showPrevious:=True)
+                    LoadDialogPage(DialogPageEnum.Page4ConnectGarneliaDb, loadContent:=True)
                 Else
-                    LoadDialogPage(DialogPageEnum.Page5ConnectOtherDb, showPrevious:=True)
+                    LoadDialogPage(DialogPageEnum.Page5ConnectOtherDb, loadContent:=True)
                 End If
 
             Case DialogPageEnum.Page3Export
                 Page3SaveExportFile()
 
                 If Page3ShowSuccessAfter Then
-                    LoadDialogPage(DialogPageEnum.Page6Success, showPrevious:=True)
+                    LoadDialogPage(DialogPageEnum.Page6Success, loadContent:=True)
                 Else
                     Close()
                 End If
 
             Case DialogPageEnum.Page4ConnectGarneliaDb '# Zu Page13ServiceConfig oder verbleibe auf Page4ConnectGarneliaDb, falls ungültige Daten eingegeben wurden
                 If SavePage4GarneliaDb() Then
-                    LoadDialogPage(DialogPageEnum.Page13ServiceConfig, showPrevious:=True)
+                    LoadDialogPage(DialogPageEnum.Page13ServiceConfig, loadContent:=True)
                 End If
 
             Case DialogPageEnum.Page5ConnectOtherDb
@@ -143,7 +140,7 @@ Partial Public Class frmMain
                         '# verbleibe auf Page5ConnectOtherDb
 
                     Case SavePage5ActionEnum.ShowServiceConfig
-                        LoadDialogPage(DialogPageEnum.Page13ServiceConfig, showPrevious:=True)
+                        LoadDialogPage(DialogPageEnum.Page13ServiceConfig, loadContent:=True)
 
                     Case Else
                         Throw New InvalidEnumException
@@ -372,20 +369,20 @@ Partial Public Class frmMain
                 GotoAssistentStartPage()
 
             Case DialogPageEnum.Page3Export
-                LoadDialogPage(DialogPageEnum.Page1Welcome, showPrevious:=True)
+                LoadDialogPage(DialogPageEnum.Page1Welcome, loadContent:=True)
 
             Case DialogPageEnum.Page4ConnectGarneliaDb, DialogPageEnum.Page5ConnectOtherDb
-                LoadDialogPage(DialogPageEnum.Page2CustomDatabase, showPrevious:=True)
+                LoadDialogPage(DialogPageEnum.Page2CustomDatabase, loadContent:=True)
 
             Case DialogPageEnum.Page9InstallLocalDbInfo
                 GotoAssistentStartPage()
 
             Case DialogPageEnum.Page13ServiceConfig
                 If opt2GarneliaDb.Checked Then
-                    LoadDialogPage(DialogPageEnum.Page4ConnectGarneliaDb, showPrevious:=True)
+                    LoadDialogPage(DialogPageEnum.Page4ConnectGarneliaDb, loadContent:=True)
                 Else
                     opt2EditDb.Checked = True
-                    LoadDialogPage(DialogPageEnum.Page5ConnectOtherDb, showPrevious:=True)
+                    LoadDialogPage(DialogPageEnum.Page5ConnectOtherDb, loadContent:=True)
                 End If
 
             Case Else
@@ -397,15 +394,12 @@ Partial Public Class frmMain
 
 #Region "Properties"
 
-    Private Property Page3ExportInfo As ConnectInfoExport
-    Private Property Page3ShowSuccessAfter As Boolean
-
 #End Region 'Properties
 
     Private Sub btn1ExportSettings_Click(sender As Object, e As EventArgs) Handles btn1ExportSettings.Click
         Page3ShowSuccessAfter = False
 
-        LoadDialogPage(DialogPageEnum.Page3Export, showPrevious:=True)
+        LoadDialogPage(DialogPageEnum.Page3Export, loadContent:=True)
     End Sub
 
     Private Function Page3SaveExportFile() As Boolean

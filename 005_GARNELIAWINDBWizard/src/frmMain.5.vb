@@ -70,12 +70,6 @@ Partial Public Class frmMain
         Custom
         Unknown
     End Enum
-
-    Private Enum SavePage5ActionEnum As Integer
-        InstallStarted
-        ShowServiceConfig
-        ValidationFailed
-    End Enum
 End Class
 
 Friend Module GlobalFunctions
