@@ -210,6 +210,25 @@ Public Class DBWizardTests
         Assert.Equal(9800, info.ServicePort)
         Assert.False(Configuration.WinServiceHostingEnabled)
         Assert.DoesNotContain("Firewall", form.lbl6Title.Text)
+
+        ' No Windows explorer here to start GARNELIA-WIN with: the wizard says so and stays open.
+        Dim texts As List(Of String) = AnswerDialogs("OK")
+        form.btn6Start.PerformClick()
+        Assert.Contains("GARNELIA-WIN konnte nicht gestartet werden.", texts.Single())
+        Assert.False(form.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub UseLocalDatabaseConnectsBackToIt()
+        SqlDatabase.CreateDatabase("localhost", InstallToolbox.DEFAULT_DATABASE)
+        Configuration.SetDbConnectInfo(New DbConnectionInfo With {.Server = "server", .Database = "ANDERE", .ServiceServer = "server", .ServicePort = 9710})
+        Dim form As frmMain = OpenWizard()
+        Assert.True(form.pan1RepairDb.Visible)
+        form.btn11UseLocalDb.PerformClick()
+        WaitFor(form.pan3Export)
+
+        Assert.Equal(InstallToolbox.DEFAULT_DATABASE, Configuration.GetDbConnectInfo().Database)
+        Assert.True(Configuration.WinServiceHostingEnabled)
     End Sub
 
     <Fact>
@@ -301,12 +320,14 @@ Public Class DBWizardTests
     End Sub
 
     <Fact>
-    Public Sub FailureShowsLogAndReturnsToStart()
+    Public Sub FailureShowsAndSavesTheLogAndReturnsToStart()
         Directory.CreateDirectory(Configuration.DBConfigPath)
         Dim form As frmMain = OpenWizard()
         Dim message As String = Nothing, details As String = Nothing
         OnDialogs(1, Sub(dialog)
                          Dim failure As InstallFailureMessageForm = DirectCast(dialog, InstallFailureMessageForm)
+                         AnswerDialogs("Save|" & Path.Combine(mDataDir, "Setup.log"))
+                         failure.btnSaveLog.PerformClick()
                          failure.btnDetails.PerformClick()
                          message = failure.lblMessage.Text
                          details = If(failure.txtDetails.Visible, failure.txtDetails.Text, "")
@@ -317,6 +338,7 @@ Public Class DBWizardTests
 
         Assert.StartsWith("Bei der Installation von GARNELIA-WIN ist ein Fehler aufgetreten.", message)
         Assert.Contains("Installationsprozess fehlgeschlagen", details)
+        Assert.Equal(File.ReadAllText(Path.Combine(Configuration.LogDirectory, "GARNELIA-WIN-Setup.log")), File.ReadAllText(Path.Combine(mDataDir, "Setup.log")))
     End Sub
 
     <Fact>
