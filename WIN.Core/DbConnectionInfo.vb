@@ -52,11 +52,4 @@ Partial Public Class Configuration
         INI.SetValue(DBConfigPath, "Service", "Port", info.ServicePort)
     End Sub
 
-    ''' <summary>The connect file names a database.</summary>
-    Public Shared ReadOnly Property DbConfigured As Boolean
-        Get
-            Return GetDbConnectInfo().Database <> ""
-        End Get
-    End Property
-
 End Class

@@ -69,19 +69,6 @@ Public Class ShortcutProperties
     Public Property Arguments As String = ""
 End Class
 
-''' <summary>Shows the wait cursor until it is disposed.</summary>
-Public NotInheritable Class WaitCursor
-    Implements IDisposable
-
-    Public Sub New()
-        Cursor.Current = Cursors.WaitCursor
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Cursor.Current = Cursors.Default
-    End Sub
-End Class
-
 Public NotInheritable Class IOToolBox
     ''' <summary>An absolute path (drive and root, UNC, or / where that is the root) that no current folder changes.</summary>
     Public Shared Function IsPathFullyQualified(path As String) As Boolean

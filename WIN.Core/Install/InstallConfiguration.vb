@@ -21,13 +21,6 @@ Partial Public Class Configuration
         End Set
     End Property
 
-    ''' <summary>The WIN service runs on this workstation (set up by the install engine).</summary>
-    Public Shared ReadOnly Property WinServiceHostingEnabled As Boolean
-        Get
-            Return INI.GetValue(DBConfigPath, SERVICE_SECTION, "HostingEnabled", False)
-        End Get
-    End Property
-
     ''' <summary>The port on which the WIN service of this workstation listens.</summary>
     Public Shared ReadOnly Property WinServiceHostingPort As Integer
         Get

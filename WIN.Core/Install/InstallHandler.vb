@@ -26,6 +26,8 @@ Namespace Install
             Finally
                 db.Close()
             End Try
+            ' Database and programs are of one version: the programs need not wait for the wizard any longer.
+            INI.SetValue(Configuration.DBINIPath, "Setup", "RequireUpdateProcess", 0)
 
             Dim result As New InstallResult With {.Success = True, .FirewallSuccess = options.InstallRole = InstallRole.Client}
             If Not result.FirewallSuccess Then

@@ -22,8 +22,8 @@ Namespace Install
                 options.SetupMode.ToString(), options.InstallRole.ToString(), options.InstallSqlServer2014.ToString(), options.InstallMediaPath))
             WriteSqlSetupLog(log, source, Translation.ParamReplace("Datenbank: %1 auf %2, Benutzer: %3, anlegen: %4",
                 options.ConnectInfo.DbDatabase, options.ConnectInfo.DataSource, options.ConnectInfo.DbUsername, options.CreateDatabase.ToString()))
-            WriteSqlSetupLog(log, source, Translation.ParamReplace("Serverdienst: %1:%2, lokaler Port: %3",
-                options.RemoteServerName, CStr(options.RemotePort), CStr(options.LocalPort)))
+            WriteSqlSetupLog(log, source, Translation.ParamReplace("Serverdienst: %1:%2, lokaler Port: %3, ohne Verbindung zum Serverdienst: %4",
+                options.RemoteServerName, CStr(options.RemotePort), CStr(options.LocalPort), options.NoServiceConnect.ToString()))
         End Sub
 
         Public Shared Sub WriteSqlSetupLogException(log As ISetupLog, source As String, ex As Exception)

@@ -299,8 +299,11 @@ Public Class DBWizardTests
     Public Sub UpdateBringsTheServersDatabaseToTheProgramsVersion()
         ConfigureLocalDatabase(InstallRole.ServerAndClient)
         Sql(Of Object)(InstallToolbox.DEFAULT_DATABASE, "UPDATE [setting] SET [appRevision] = ?", "0.9.0.0")
+        INI.SetValue(Configuration.DBINIPath, "Setup", "RequireUpdateProcess", 1)
         Dim form As frmMain = OpenWizard("--update")
         WaitFor(form.pan6SuccessMessage)
+
+        Assert.False(Configuration.RequireUpdateProcess)
 
         Assert.Contains("aktualisiert", form.lbl6Title.Text)
         Assert.Equal(GetType(InstallHandler).Assembly.GetName().Version.ToString(),
@@ -311,8 +314,11 @@ Public Class DBWizardTests
     Public Sub UpdateOnClientAsksToUpdateTheServerFirst()
         ConfigureLocalDatabase(InstallRole.Client)
         Sql(Of Object)(InstallToolbox.DEFAULT_DATABASE, "UPDATE [setting] SET [appRevision] = ?", "0.9.0.0")
+        INI.SetValue(Configuration.DBINIPath, "Setup", "RequireUpdateProcess", 1)
         Dim form As frmMain = OpenWizard("--update")
         WaitFor(form.pan15NewServiceUpdate)
+
+        Assert.True(Configuration.RequireUpdateProcess)
 
         Assert.Equal("localhost", form.lbl15ComputerValue.Text)
         form.btn15ExitUpdate.PerformClick()
