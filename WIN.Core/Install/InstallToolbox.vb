@@ -7,7 +7,7 @@ Namespace Install
     Public NotInheritable Class InstallToolbox
 
         Public Const DEFAULT_INSTANCE As String = "GARNELIAWIN"
-        Public Const DEFAULT_DATABASE As String = "GARNELIAWIN"
+        Public Const DEFAULT_DATABASE As String = "GARNELIA"
         Public Const WinClientShortCutName As String = "GARNELIA-WIN.lnk"
         ''' <summary>The [config] entry that holds the connect info of the database's service.</summary>
         Friend Const CONNECT_INFO_CONFIG As String = "ConnectInfoExport"

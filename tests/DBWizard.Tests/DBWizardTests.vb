@@ -15,18 +15,33 @@ Public Class DBWizardTests
 
     Private ReadOnly mDataDir As String = Path.Combine(Path.GetTempPath(), "DBWizard.Tests-" & Guid.NewGuid().ToString("N"))
     Private mForm As frmMain
+    Private ReadOnly mWatchdog As New Windows.Forms.Timer With {.Interval = 5000}
+    Private mUnanswered As Form
 
     Public Sub New()
         ' As Application.Run does, so that the setup's background worker reports to this thread.
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        ' A dialog that no test answers would wait for ever: it is closed when a second look finds it, and the test fails.
+        Dim seen As Form = Nothing
+        AddHandler mWatchdog.Tick, Sub()
+                                       Dim dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
+                                       If dialog IsNot Nothing AndAlso dialog Is seen Then
+                                           mUnanswered = dialog
+                                           dialog.Close()
+                                       End If
+                                       seen = dialog
+                                   End Sub
+        mWatchdog.Start()
         Environment.SetEnvironmentVariable(Configuration.DATA_DIR_VARIABLE, mDataDir)
         Configuration.Initialize(ConfigurationMode.Default)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        mWatchdog.Dispose()
         For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
             form.Dispose()
         Next
+        Assert.True(mUnanswered Is Nothing, "Dialog ohne Antwort: " & mUnanswered?.Text)
     End Sub
 
     ''' <summary>As VMain after the licence check: startup options, install options, frmMain.</summary>
@@ -172,7 +187,7 @@ Public Class DBWizardTests
         Dim form As frmMain = OpenWizard()
         Assert.True(form.pan1RepairDb.Visible)
         form.btn1ExportSettings.PerformClick()
-        Assert.Contains("Datenbank: GARNELIAWIN", form.txt3ExportContent.Text)
+        Assert.Contains("Datenbank: GARNELIA" & vbCrLf, form.txt3ExportContent.Text)
         AnswerDialogs("Save|" & file, "OK")
         form.btnOk.PerformClick()
 
@@ -272,7 +287,7 @@ Public Class DBWizardTests
 
     <Fact>
     Public Sub GarneliaDatabaseWithServiceOnThisWorkstation()
-        SqlDatabase.CreateDatabase("dbhost", "GARNELIAWIN")
+        SqlDatabase.CreateDatabase("dbhost", InstallToolbox.DEFAULT_DATABASE)
         Dim port As Integer = Util.GetNextUnusedPort(20000, bindIfAvailable:=True, randomize:=True)
         Dim form As frmMain = OpenWizard()
         form.btn0ExportMode.PerformClick()
