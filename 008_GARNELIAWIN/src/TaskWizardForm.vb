@@ -145,7 +145,7 @@ Public Class TaskWizardForm
     Private Sub SetParameterHelp()
         Dim cs As ClientSetting = Me.mServiceClient.GetClientSetting(True)
 
-        ParameterHelpMemo.Text = Translate._P(Me.ParameterHelp, Util.GetStateDisplayName(SlaveTierState.Undefined, cs), Util.GetStateDisplayName(SlaveTierState.Blinking, cs))
+        ParameterHelpMemo.Text = Translate._P(Me.ParameterHelp, Util.GetStateDisplayName(SlaveTierState.Undefined, cs), Util.GetStateDisplayName(SlaveTierState.Blink, cs))
     End Sub
 
     ''' <summary>

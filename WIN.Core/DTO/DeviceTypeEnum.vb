@@ -14,6 +14,8 @@ Public Enum DeviceTypeEnum
     ' Slaves: a signal tower, and one whose tiers the WIN service switches.
     Slave = 10
     SlaveWinControl = 11
+    ''' <summary>A slave that counts signals for orders.</summary>
+    PerformanceSlave = 12
 End Enum
 
 ''' <summary>The radio approval region a device is built for.</summary>

@@ -6,6 +6,9 @@ Namespace DTO
         Tastercode = 1
         WinControl = 2
         PneuTec = 4
+        ''' <summary>Every kind of radio slave.</summary>
+        Slave = Tastercode Or WinControl Or PneuTec
+        UsbWhbSlave = 8
     End Enum
 
     ''' <summary>The state of one lamp (tier) of a slave.</summary>
@@ -13,6 +16,9 @@ Namespace DTO
         Off = 0
         [On] = 1
         Blink = 2
+        ''' <summary>The slave reports no 24 V signal for the tier.</summary>
+        No24V = 3
+        Undefined = 4
     End Enum
 
     ''' <summary>The state a tier of a WIN slave control is switched to; same values as SlaveTierState.</summary>

@@ -31,12 +31,17 @@ Namespace DTO
 
     Public Class CounterInfo
         Public Property RawCounterValue As Decimal
+        Public Property CounterDecimals As Integer
     End Class
 
     ''' <summary>The order that runs on a slave.</summary>
     Public Class OrderInfo
         Public Property Id As Integer
         Public Property Number As String
+        Public Property Reference As String
+        Public Property Description As String
+        Public Property TargetAmount As Decimal
+        Public Property AmountDecimals As Integer
     End Class
 
     ''' <summary>Which tiers of a WIN slave control a control rule switches.</summary>
@@ -54,6 +59,11 @@ Namespace DTO
         Public Property CounterInfo As New CounterInfo
         Public Property OrderInfo As OrderInfo
         Public Property ControlTargetState As ControlTargetState
+
+        ''' <summary>A shallow copy: the parts are shared with this one.</summary>
+        Public Function Clone() As Object
+            Return MemberwiseClone()
+        End Function
     End Class
 
     ''' <summary>A tier (1-4) and the state to switch it to.</summary>

@@ -97,9 +97,9 @@ Partial Public Class WinService
 #End Region
 
 #Region "Slaves"
-    ''' <summary>The stand-in has no PneuTec slaves; its plain slaves count as Tastercode slaves.</summary>
+    ''' <summary>The stand-in has no PneuTec slaves; its plain and counting slaves count as Tastercode slaves.</summary>
     Public Function GetAllSlavesConfig(filter As DeviceTypeFilter) As SlaveInfo()
-        Return ReadSlaves("").Where(Function(s) (s.DeviceType = DeviceTypeEnum.Slave AndAlso filter.HasFlag(DeviceTypeFilter.Tastercode)) OrElse
+        Return ReadSlaves("").Where(Function(s) ((s.DeviceType = DeviceTypeEnum.Slave OrElse s.DeviceType = DeviceTypeEnum.PerformanceSlave) AndAlso filter.HasFlag(DeviceTypeFilter.Tastercode)) OrElse
                                                 (s.DeviceType = DeviceTypeEnum.SlaveWinControl AndAlso filter.HasFlag(DeviceTypeFilter.WinControl))).ToArray()
     End Function
 
@@ -160,8 +160,9 @@ Partial Public Class WinService
         Dim state As New SlaveStateInfo With {.Config = slave}
         state.SignalState = New SlaveSignalStateInfo With {.Tier1State = device.Tiers(0), .Tier2State = device.Tiers(1), .Tier3State = device.Tiers(2), .Tier4State = device.Tiers(3)}
         state.CounterInfo.RawCounterValue = device.Counter
-        Dim order As DataRow = mHost.DB.GetDataRow("SELECT [id], [number] FROM [order] WHERE [id]=?", RunningOrderId(slave.Id))
-        If order IsNot Nothing Then state.OrderInfo = New OrderInfo With {.Id = CInt(order("id")), .Number = order("number").ToString()}
+        Dim order As DataRow = mHost.DB.GetDataRow("SELECT [id], [number], [reference], [description], [targetAmount] FROM [order] WHERE [id]=?", RunningOrderId(slave.Id))
+        If order IsNot Nothing Then state.OrderInfo = New OrderInfo With {.Id = CInt(order("id")), .Number = order("number").ToString(),
+            .Reference = order("reference").ToString(), .Description = order("description").ToString(), .TargetAmount = CDec(order("targetAmount"))}
         If slave.DeviceType = DeviceTypeEnum.SlaveWinControl Then
             Dim ruled As List(Of Integer) = mHost.DB.GetDataTable("SELECT t.[pos] FROM [controlRuleSwitchTier] t INNER JOIN [controlRule] r ON r.[id]=t.[ruleId] WHERE t.[slaveId]=? AND r.[enabled]=1", slave.Id).
                 Rows.Cast(Of DataRow).Select(Function(r) CInt(r("pos"))).ToList()

@@ -179,7 +179,7 @@ Namespace Cache
                             slaveRuntimeInfo.CounterValueNotified = False
 
                             'OrderProgression
-                            If (slave.OrderInfo.TargetAmount <> 0) Then
+                            If (slave.OrderInfo IsNot Nothing AndAlso slave.OrderInfo.TargetAmount <> 0) Then
                                 ' VB's / operator does not truncate, so 250 counted of a
                                 ' TargetAmount of 1000 gives 25, not 0. A TargetAmount of 0 is
                                 ' kept out to avoid dividing by zero; progression then stays 0 and
@@ -716,13 +716,13 @@ Namespace Cache
 
                                 'Tier-States
                                 Log.Debug(Translate._P("TaskInfoItemCache->UpdateTaskSlaveRuntimeInfos: Prüfe SlaveRuntimeInfos für Task %1  / Slave %2 - %3 => Prüfe Tier-States", infoItem.TaskConfig.Name, slaveRuntimeInfo.SlaveStateInfo.Config.Id.ToString(Globalization.CultureInfo.InvariantCulture), slaveRuntimeInfo.SlaveStateInfo.Config.Name))
-                                ' An EventId.SlaveStateInfoChanged event counts as a reconnect and
+                                ' An EventId.Reconnected event counts as a reconnect and
                                 ' goes through UpdateTaskSlaveRuntimeTierInfoOnReconnect. Every
                                 ' other event ID uses UpdateTaskSlaveRuntimeTierInfo.
                                 If (eventInfo.SlaveState.SignalState IsNot Nothing) Then
                                     'SlaveState hat 24V-Signal(e)
 
-                                    If (eventInfo.EventID = EventId.SlaveStateInfoChanged) Then
+                                    If (eventInfo.EventID = EventId.Reconnected) Then
                                         'Reconnect-Fall => es darf kein Notifyerfolgen, Status Notifyed wird übernommen
                                         'Tier 1
                                         slaveRuntimeInfo.TierState1 = TaskSlaveRuntimeTierInfoBO.UpdateTaskSlaveRuntimeTierInfoOnReconnect(slaveRuntimeInfo.TierState1, eventInfo.SlaveState.SignalState.Tier1State, eventInfo)

@@ -27,6 +27,7 @@ Namespace Serialization
                 For Each SlaveItemList As TaskSlaveRuntimeInfo In TaskItemList.SlaveRuntimeInfo
                     Dim NewEntry As CounterNotifyLogEntry = New CounterNotifyLogEntry()
                     NewEntry.TaskId = TaskItemList.TaskConfig.Id
+                    NewEntry.MacId = SlaveItemList.SlaveStateInfo.Config.MacId
                     NewEntry.LastCounterValue = SlaveItemList.CounterValue
                     NewEntry.LastCounterValueNotified = SlaveItemList.CounterValueNotified
                     NewEntry.LastOrderProgression = SlaveItemList.OrderProgression

@@ -48,8 +48,8 @@ Namespace TaskAction
       dict.Add(Translate._C("%order-total%"), Translate._T("<nicht vorhanden>"))
       dict.Add(Translate._C("%order-progression%"), Translate._T("<nicht vorhanden>"))
 
-      ' Devices that are not PerformanceMonitoring keep the "<nicht vorhanden>" texts.
-      If slaveState.Config.DeviceType <> DeviceTypeEnum.PerformanceMonitoring Then Return
+      ' Devices that are not PerformanceSlave keep the "<nicht vorhanden>" texts.
+      If slaveState.Config.DeviceType <> DeviceTypeEnum.PerformanceSlave Then Return
 
       If slaveState.CounterInfo IsNot Nothing Then
         dict(Translate._C("%counter%")) = Util.FormatDecimals(slaveState.CounterInfo.RawCounterValue, slaveState.CounterInfo.CounterDecimals)

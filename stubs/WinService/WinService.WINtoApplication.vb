@@ -1,0 +1,13 @@
+' Stand-in for the WIN service's calls that WINtoApplication makes.
+Imports GARNELIA.WIN.DTO
+
+Partial Public Class WinService
+
+    ''' <summary>The names of the off and connection-error states ([slaveState].[internalState] 2 and 1).</summary>
+    Public Function GetClientSetting() As ClientSetting
+        Return New ClientSetting With {
+            .SlaveStateOffText = mHost.DB.GetSqlResult("SELECT [name] FROM [slaveState] WHERE [internalState]=?", "", 2),
+            .SlaveStateConnectionErrorText = mHost.DB.GetSqlResult("SELECT [name] FROM [slaveState] WHERE [internalState]=?", "", 1)}
+    End Function
+
+End Class
