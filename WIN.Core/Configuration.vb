@@ -152,7 +152,8 @@ Public Class Configuration
     ''' <summary>The %key% replacements that the translations apply.</summary>
     Public Shared Function GetTransReplacements() As Dictionary(Of String, String)
         Return New Dictionary(Of String, String) From {
-            {"product", "GARNELIA-WIN"}, {"master", "Master"}, {"slave", "Slave"}}
+            {"product", "GARNELIA-WIN"}, {"master", "Master"}, {"slave", "Slave"}, {"slaves", "Slaves"},
+            {"performanceslave", "Performance-Slave"}}
     End Function
 #End Region
 

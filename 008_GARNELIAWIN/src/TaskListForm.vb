@@ -342,7 +342,7 @@ Public Class TaskListForm
             Process.Start(MANUAL_WEBSITE)
         Catch ex As Exception
             'is only thrown if the browser couldn't be opened
-            GlobalFunctions.MsgBox(Translate._T("Die Anleitung befindet sich auf der folgenden Seite: %1s", MANUAL_WEBSITE), MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, Me)
+            GlobalFunctions.MsgBox(Translate._T("Die Anleitung befindet sich auf der folgenden Seite: %1", MANUAL_WEBSITE), MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, Me)
         End Try
     End Sub
 

@@ -85,7 +85,7 @@ Namespace Client
 
         ''' <summary>Closes the connection and returns when the handler wants another try; else throws ConnectException.</summary>
         Protected Sub HandleConnectionError(ex As Exception, retryCount As Integer, connecting As Boolean)
-            Close()
+            MyClass.Close()
             Dim retry As Boolean = False
             If mHandler IsNot Nothing AndAlso connecting Then mHandler.ConnectException(ex, retryCount, retry)
             If mHandler IsNot Nothing AndAlso Not connecting Then mHandler.ServiceException(ex, retryCount, retry)

@@ -103,7 +103,8 @@ Namespace DevExpress.Utils
     Public Class ToolTipController
         Inherits Component
 
-        Private ReadOnly mToolTip As New ToolTip
+        ''' <summary>Shown also over a form that is not active, as DevExpress does.</summary>
+        Private ReadOnly mToolTip As New ToolTip With {.ShowAlways = True}
 
         Public Event GetActiveObjectInfo As EventHandler(Of ToolTipControllerGetActiveObjectInfoEventArgs)
 

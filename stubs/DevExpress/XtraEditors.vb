@@ -170,6 +170,18 @@ Namespace DevExpress.XtraEditors
 
         Public ReadOnly Property Properties As RepositoryItemSpinEdit
 
+        ''' <summary>A number set as text is the value at once, as in the DevExpress editor.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(value As String)
+                Dim number As Decimal
+                If Decimal.TryParse(value, number) AndAlso number >= Minimum AndAlso number <= Maximum Then Me.Value = number
+                MyBase.Text = value
+            End Set
+        End Property
+
         Friend Sub ApplyLimits()
             Dim unlimited As Boolean = Properties.MinValue = 0 AndAlso Properties.MaxValue = 0
             Minimum = If(unlimited, Decimal.MinValue, Properties.MinValue)
