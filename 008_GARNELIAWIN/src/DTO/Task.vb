@@ -17,13 +17,14 @@ Namespace DTO
 		End Sub
 
 		''' <summary>
-		''' Slaves is rebuilt from cloned TaskSlave items, but Action is copied as the same
-		''' reference, so both tasks share one action object. Throws if Slaves was set to Nothing.
+		''' Slaves is rebuilt from cloned TaskSlave items and Action is cloned, so editing the copy
+		''' leaves the original as it is. Throws if Slaves was set to Nothing.
 		''' </summary>
 		Public Function Clone() As Object Implements ICloneable.Clone
 			Dim toReturn As New Task
 			toReturn = DirectCast(Me.MemberwiseClone, Task)
 			toReturn.Slaves = (From qItem In Me.Slaves Select DirectCast(qItem.Clone, TaskSlave)).ToList
+			toReturn.Action = Me.Action?.Clone()
 			Return toReturn
 		End Function
 	End Class
