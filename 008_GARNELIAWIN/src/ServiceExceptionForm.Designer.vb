@@ -16,14 +16,8 @@ Partial Class ServiceExceptionForm
     Private Sub InitializeComponent()
         Me.lblMessage = New DevExpress.XtraEditors.LabelControl()
         Me.txtDetails = New DevExpress.XtraEditors.MemoEdit()
-        Me.panBottom = New Softwork.Controls.SWPan()
-        Me.panOK = New Softwork.Controls.SWCmPn()
         Me.cmdOK = New System.Windows.Forms.Button()
-        Me.panCancel = New Softwork.Controls.SWCmPn()
         Me.cmdCancel = New System.Windows.Forms.Button()
-        Me.panBottom.SuspendLayout()
-        Me.panOK.SuspendLayout()
-        Me.panCancel.SuspendLayout()
         Me.SuspendLayout()
         '
         'lblMessage
@@ -34,86 +28,49 @@ Partial Class ServiceExceptionForm
         '
         'txtDetails
         '
+        Me.txtDetails.Properties.ReadOnly = True
         Me.txtDetails.Location = New System.Drawing.Point(12, 54)
         Me.txtDetails.Name = "txtDetails"
-        Me.txtDetails.Properties.ReadOnly = True
         Me.txtDetails.Size = New System.Drawing.Size(456, 80)
-        '
-        'panBottom
-        '
-        Me.panBottom.BottomVisible = False
-        Me.panBottom.Controls.Add(Me.panOK)
-        Me.panBottom.Controls.Add(Me.panCancel)
-        Me.panBottom.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.panBottom.LeftVisible = False
-        Me.panBottom.Location = New System.Drawing.Point(0, 144)
-        Me.panBottom.Name = "panBottom"
-        Me.panBottom.RightVisible = False
-        Me.panBottom.Size = New System.Drawing.Size(480, 48)
-        '
-        'panOK
-        '
-        Me.panOK.Controls.Add(Me.cmdOK)
-        Me.panOK.Location = New System.Drawing.Point(330, 1)
-        Me.panOK.Name = "panOK"
-        Me.panOK.Size = New System.Drawing.Size(150, 46)
-        Me.panOK.Text = "Wiederholen"
-        Me.panOK.TextBottom = "Neu verbinden"
         '
         'cmdOK
         '
         Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.Retry
-        Me.cmdOK.Image = My.Resources.Resources.ok_22x22
-        Me.cmdOK.Location = New System.Drawing.Point(4, 6)
+        Me.cmdOK.Text = "Wiederholen"
+        Me.cmdOK.Location = New System.Drawing.Point(262, 144)
         Me.cmdOK.Name = "cmdOK"
-        Me.cmdOK.Size = New System.Drawing.Size(34, 34)
-        Me.cmdOK.UseVisualStyleBackColor = True
-        '
-        'panCancel
-        '
-        Me.panCancel.Controls.Add(Me.cmdCancel)
-        Me.panCancel.Location = New System.Drawing.Point(15, 1)
-        Me.panCancel.Name = "panCancel"
-        Me.panCancel.Size = New System.Drawing.Size(150, 46)
-        Me.panCancel.Text = "Abbrechen"
-        Me.panCancel.TextBottom = "Nicht verbinden"
+        Me.cmdOK.Size = New System.Drawing.Size(100, 28)
         '
         'cmdCancel
         '
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.cmdCancel.Image = My.Resources.Resources.cancel_22x22
-        Me.cmdCancel.Location = New System.Drawing.Point(4, 6)
+        Me.cmdCancel.Text = "Abbrechen"
+        Me.cmdCancel.Location = New System.Drawing.Point(368, 144)
         Me.cmdCancel.Name = "cmdCancel"
-        Me.cmdCancel.Size = New System.Drawing.Size(34, 34)
-        Me.cmdCancel.UseVisualStyleBackColor = True
+        Me.cmdCancel.Size = New System.Drawing.Size(100, 28)
         '
         'ServiceExceptionForm
         '
         Me.AcceptButton = Me.cmdOK
         Me.CancelButton = Me.cmdCancel
-        Me.ClientSize = New System.Drawing.Size(480, 192)
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Verbindungsfehler"
+        Me.TopMost = True
+        Me.ClientSize = New System.Drawing.Size(480, 184)
         Me.Controls.Add(Me.lblMessage)
         Me.Controls.Add(Me.txtDetails)
-        Me.Controls.Add(Me.panBottom)
+        Me.Controls.Add(Me.cmdOK)
+        Me.Controls.Add(Me.cmdCancel)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "ServiceExceptionForm"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Verbindungsfehler"
-        Me.TopMost = True
-        Me.panBottom.ResumeLayout(False)
-        Me.panOK.ResumeLayout(False)
-        Me.panCancel.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub
 
     Friend WithEvents lblMessage As DevExpress.XtraEditors.LabelControl
     Friend WithEvents txtDetails As DevExpress.XtraEditors.MemoEdit
-    Friend WithEvents panBottom As Softwork.Controls.SWPan
-    Friend WithEvents panOK As Softwork.Controls.SWCmPn
-    Friend WithEvents cmdOK As Button
-    Friend WithEvents panCancel As Softwork.Controls.SWCmPn
-    Friend WithEvents cmdCancel As Button
+    Friend WithEvents cmdOK As System.Windows.Forms.Button
+    Friend WithEvents cmdCancel As System.Windows.Forms.Button
 End Class
