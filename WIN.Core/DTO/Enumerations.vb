@@ -18,6 +18,7 @@ Namespace DTO
         Blink = 2
         ''' <summary>The slave reports no 24 V signal for the tier.</summary>
         No24V = 3
+        ''' <summary>The state of the tier is not known.</summary>
         Undefined = 4
     End Enum
 
