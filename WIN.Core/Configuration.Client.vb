@@ -23,15 +23,6 @@ Partial Public Class Configuration
         End Get
     End Property
 
-    Public Shared Property CheckForUpdateOnStartup As Boolean
-        Get
-            Return UserValue("Settings", True)
-        End Get
-        Set(value As Boolean)
-            SetUserValue("Settings", value)
-        End Set
-    End Property
-
     ''' <summary>A plugged-in master that is not configured does not open the set-up wizard.</summary>
     Public Shared Property DisableNewMasterDialog As Boolean
         Get
