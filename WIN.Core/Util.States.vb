@@ -28,4 +28,8 @@ Public Class SpecialColors
     Public Shared ReadOnly OrderSignal As Color = Color.FromArgb(&H3D, &H0, &H8E)
     Public Shared ReadOnly Counter As Color = Color.FromArgb(&H80, &H80, &H80)
     Public Shared ReadOnly Sound As Color = Color.FromArgb(&HFF, &H0, &HFF)
+    ''' <summary>The colours of the productivity ratings in the productivity charts.</summary>
+    Public Shared ReadOnly Productive As Color = Color.FromArgb(&H0, &HB0, &H50)
+    Public Shared ReadOnly Unproductive As Color = Color.FromArgb(&HC0, &H0, &H0)
+    Public Shared ReadOnly Undefined As Color = Color.FromArgb(&HBF, &HBF, &HBF)
 End Class

@@ -12,7 +12,7 @@ Namespace Client
         End Function
 
         ''' <summary>The client settings; with allowCached the copy read before serves.</summary>
-        Public Function GetClientSetting(allowCached As Boolean) As ClientSetting
+        Public Function GetClientSetting(Optional allowCached As Boolean = False) As ClientSetting
             If Not allowCached OrElse mClientSetting Is Nothing Then mClientSetting = Invoke(Of ClientSetting)("GetClientSetting")
             Return mClientSetting
         End Function

@@ -1,5 +1,7 @@
 ''' <summary>The kinds of devices. Several product names stand for the same device kind.</summary>
 Public Enum DeviceTypeEnum
+    ''' <summary>[slaveDevice].[type] of a device not identified yet.</summary>
+    Unknown = 0
     CENTRAL = 1
     CELL = 2
     GATEWAY = 3
@@ -16,6 +18,8 @@ Public Enum DeviceTypeEnum
     SlaveWinControl = 11
     ''' <summary>A slave that counts signals for orders.</summary>
     PerformanceSlave = 12
+    ''' <summary>A machine that sends measured values (SPC) over MQTT.</summary>
+    SpcMqttDevice = 13
 End Enum
 
 ''' <summary>The radio approval region a device is built for.</summary>

@@ -1,9 +1,9 @@
 Namespace DTO
 
-    ''' <summary>An order ([order]); Id is Nothing for a new one.</summary>
+    ''' <summary>An order ([order]); Id is Nothing for a new one. A slave's state names its running order with this.</summary>
     Public Class OrderProperties
         Public Property Id As Integer?
-        Public Property Number As Integer
+        Public Property Number As String = ""
         Public Property Reference As String = ""
         Public Property Description As String = ""
         Public Property SlaveId As Short?
@@ -92,7 +92,7 @@ Namespace DTO
     ''' <summary>The figures of an order, as the reports show them.</summary>
     Public Class OrderStatistic
         Public Property Id As Integer
-        Public Property Number As Integer
+        Public Property Number As String
         Public Property Reference As String
         Public Property Description As String
         Public Property State As OrderState

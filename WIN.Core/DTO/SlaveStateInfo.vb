@@ -34,16 +34,6 @@ Namespace DTO
         Public Property CounterDecimals As Integer
     End Class
 
-    ''' <summary>The order that runs on a slave.</summary>
-    Public Class OrderInfo
-        Public Property Id As Integer
-        Public Property Number As String
-        Public Property Reference As String
-        Public Property Description As String
-        Public Property TargetAmount As Decimal
-        Public Property AmountDecimals As Integer
-    End Class
-
     ''' <summary>Which tiers of a WIN slave control a control rule switches.</summary>
     Public Class ControlTargetState
         Public Property Tier1RuleSwitched As Boolean
@@ -57,7 +47,7 @@ Namespace DTO
         Public Property Config As SlaveInfo
         Public Property SignalState As New SlaveSignalStateInfo
         Public Property CounterInfo As New CounterInfo
-        Public Property OrderInfo As OrderInfo
+        Public Property OrderInfo As OrderProperties
         Public Property ControlTargetState As ControlTargetState
 
         ''' <summary>A shallow copy: the parts are shared with this one.</summary>

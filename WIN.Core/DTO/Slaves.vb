@@ -80,3 +80,14 @@ Namespace DTO
     End Class
 
 End Namespace
+
+Namespace DTO
+
+    Partial Public Class SlaveSignalStateInfo
+        ''' <summary>The slave cannot be reached: its tiers report no 24 V.</summary>
+        Public Function IsErrorState() As Boolean
+            Return {Tier1State, Tier2State, Tier3State, Tier4State}.Contains(SlaveTierState.No24V)
+        End Function
+    End Class
+
+End Namespace

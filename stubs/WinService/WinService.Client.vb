@@ -89,6 +89,12 @@ Partial Public Class WinService
             .ChannelNo = If(IsDBNull(r("channelNo")), 0, CInt(r("channelNo"))), .ReplacementOrdered = Not IsDBNull(r("replacementOrdered")) AndAlso CBool(r("replacementOrdered"))}).ToArray()
     End Function
 
+    ''' <summary>The masters whose firmware their slaves outgrow: a performance slave needs revision 2, a WIN slave control 3.</summary>
+    Public Function GetFWUpdateRequiredMasters() As MasterDevice()
+        Return GetAllMasterDevices().Where(Function(m) mHost.DB.GetSqlResult("SELECT COUNT(*) FROM [slaveDevice] WHERE [masterId]=? AND (([type]=? AND ?<2) OR ([type]=? AND ?<3))", 0,
+                                                                             m.Id, CInt(DeviceTypeEnum.PerformanceSlave), CInt(m.FWRevision), CInt(DeviceTypeEnum.SlaveWinControl), CInt(m.FWRevision)) > 0).ToArray()
+    End Function
+
     Public Sub Connector_KeepAlive()
     End Sub
 

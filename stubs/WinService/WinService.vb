@@ -160,8 +160,10 @@ Partial Public Class WinService
         Dim state As New SlaveStateInfo With {.Config = slave}
         state.SignalState = New SlaveSignalStateInfo With {.Tier1State = device.Tiers(0), .Tier2State = device.Tiers(1), .Tier3State = device.Tiers(2), .Tier4State = device.Tiers(3)}
         state.CounterInfo.RawCounterValue = device.Counter
-        Dim order As DataRow = mHost.DB.GetDataRow("SELECT [id], [number], [reference], [description], [targetAmount] FROM [order] WHERE [id]=?", RunningOrderId(slave.Id))
-        If order IsNot Nothing Then state.OrderInfo = New OrderInfo With {.Id = CInt(order("id")), .Number = order("number").ToString(),
+        state.CounterInfo.SlaveId = slave.Id
+        Dim order As DataRow = mHost.DB.GetDataRow("SELECT [id], [number], [reference], [description], [targetAmount], [piecesPerSignal] FROM [order] WHERE [id]=?", RunningOrderId(slave.Id))
+        state.CounterInfo.CounterValue = device.Counter * If(order Is Nothing, 1D, CDec(order("piecesPerSignal")))
+        If order IsNot Nothing Then state.OrderInfo = New OrderProperties With {.Id = CInt(order("id")), .Number = order("number").ToString(),
             .Reference = order("reference").ToString(), .Description = order("description").ToString(), .TargetAmount = CDec(order("targetAmount"))}
         If slave.DeviceType = DeviceTypeEnum.SlaveWinControl Then
             Dim ruled As List(Of Integer) = mHost.DB.GetDataTable("SELECT t.[pos] FROM [controlRuleSwitchTier] t INNER JOIN [controlRule] r ON r.[id]=t.[ruleId] WHERE t.[slaveId]=? AND r.[enabled]=1", slave.Id).

@@ -32,7 +32,7 @@ Public Class RuleTests
                 .Tier1Solid = New SlaveStateRef With {.Name = "Produktion"}, .Tier1Blink = New SlaveStateRef With {.Name = "Pause"}},
             .SignalState = New SlaveSignalStateInfo With {.Tier1State = SlaveTierState.Blink},
             .CounterInfo = New CounterInfo With {.RawCounterValue = 250},
-            .OrderInfo = New OrderInfo With {.Number = "A-1", .Reference = "R-7", .Description = "Rohr", .TargetAmount = 1000}}
+            .OrderInfo = New OrderProperties With {.Number = "A-1", .Reference = "R-7", .Description = "Rohr", .TargetAmount = 1000}}
         Dim action As New ExecuteProcessTaskAction()
 
         Assert.Equal("-s ""4"" ""Zähler 4"" ""2"" ""Pause"" ""<Nicht belegt>"" ""250"" ""A-1"" ""R-7"" ""Rohr"" ""1000"" ""25""",
