@@ -309,7 +309,7 @@ Public Class ControlPanel
         ' The manual switches appear only for STI devices in the two two-level internal modes, and
         ' never while the slave reports an error.
         If (mnInternalDisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels Or mnInternalDisplayMode = SlaveDisplayMode.StandardBigSizeTwoLevels) _
-        And DeviceType = DeviceTypeEnum.STI And Not SlaveStateErr Then
+        And DeviceType = DeviceTypeEnum.SlaveWinControl And Not SlaveStateErr Then
             bShowSwitches = True
         End If
 
@@ -407,7 +407,7 @@ Public Class ControlPanel
             ' so their numeric values must correspond. ShowSwitchPopup casts one to the other on
             ' the same assumption. An Unknown target never flickers.
             Return ((mnInternalDisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels Or mnInternalDisplayMode = SlaveDisplayMode.StandardBigSizeTwoLevels) _
-                    And (DeviceType = DeviceTypeEnum.STI And Not SlaveStateErr And Tower.HasState1 _
+                    And (DeviceType = DeviceTypeEnum.SlaveWinControl And Not SlaveStateErr And Tower.HasState1 _
                          And TargetSwitchStateTier1 <> SlaveControlTierState.Unknown And CInt(TargetSwitchStateTier1) <> CInt(TierState1)))
         End Get
     End Property
@@ -415,7 +415,7 @@ Public Class ControlPanel
     Private ReadOnly Property SwitchFlickerTier2() As Boolean
         Get
             Return ((mnInternalDisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels Or mnInternalDisplayMode = SlaveDisplayMode.StandardBigSizeTwoLevels) _
-                    And (DeviceType = DeviceTypeEnum.STI And Not SlaveStateErr And Tower.HasState2 _
+                    And (DeviceType = DeviceTypeEnum.SlaveWinControl And Not SlaveStateErr And Tower.HasState2 _
                          And TargetSwitchStateTier2 <> SlaveControlTierState.Unknown And CInt(TargetSwitchStateTier2) <> CInt(TierState2)))
         End Get
     End Property
@@ -423,7 +423,7 @@ Public Class ControlPanel
     Private ReadOnly Property SwitchFlickerTier3() As Boolean
         Get
             Return ((mnInternalDisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels Or mnInternalDisplayMode = SlaveDisplayMode.StandardBigSizeTwoLevels) _
-                    And (DeviceType = DeviceTypeEnum.STI And Not SlaveStateErr And Tower.HasState3 _
+                    And (DeviceType = DeviceTypeEnum.SlaveWinControl And Not SlaveStateErr And Tower.HasState3 _
                          And TargetSwitchStateTier3 <> SlaveControlTierState.Unknown And CInt(TargetSwitchStateTier3) <> CInt(TierState3)))
         End Get
     End Property
@@ -431,7 +431,7 @@ Public Class ControlPanel
     Private ReadOnly Property SwitchFlickerTier4() As Boolean
         Get
             Return ((mnInternalDisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels Or mnInternalDisplayMode = SlaveDisplayMode.StandardBigSizeTwoLevels) _
-                    And (DeviceType = DeviceTypeEnum.STI And Not SlaveStateErr And Tower.HasState4 _
+                    And (DeviceType = DeviceTypeEnum.SlaveWinControl And Not SlaveStateErr And Tower.HasState4 _
                          And TargetSwitchStateTier4 <> SlaveControlTierState.Unknown And CInt(TargetSwitchStateTier4) <> CInt(TierState4)))
         End Get
     End Property
@@ -448,13 +448,13 @@ Public Class ControlPanel
             ' Order matters: error wins over blink, and blink wins over on. A level flagged as
             ' blinking reports Blink_20 even while its SlaveState flag is False.
             If Tower.ErrorState Then
-                Return SlaveTierState.Error_30
+                Return SlaveTierState.No24V
             ElseIf Tower.SlaveState1Blink Then
-                Return SlaveTierState.Blink_20
+                Return SlaveTierState.Blink
             ElseIf Tower.SlaveState1 Then
-                Return SlaveTierState.On_10
+                Return SlaveTierState.On
             Else
-                Return SlaveTierState.Off_00
+                Return SlaveTierState.Off
             End If
         End Get
     End Property
@@ -462,13 +462,13 @@ Public Class ControlPanel
     Private ReadOnly Property TierState2() As SlaveTierState
         Get
             If Tower.ErrorState Then
-                Return SlaveTierState.Error_30
+                Return SlaveTierState.No24V
             ElseIf Tower.SlaveState2Blink Then
-                Return SlaveTierState.Blink_20
+                Return SlaveTierState.Blink
             ElseIf Tower.SlaveState2 Then
-                Return SlaveTierState.On_10
+                Return SlaveTierState.On
             Else
-                Return SlaveTierState.Off_00
+                Return SlaveTierState.Off
             End If
         End Get
     End Property
@@ -476,13 +476,13 @@ Public Class ControlPanel
     Private ReadOnly Property TierState3() As SlaveTierState
         Get
             If Tower.ErrorState Then
-                Return SlaveTierState.Error_30
+                Return SlaveTierState.No24V
             ElseIf Tower.SlaveState3Blink Then
-                Return SlaveTierState.Blink_20
+                Return SlaveTierState.Blink
             ElseIf Tower.SlaveState3 Then
-                Return SlaveTierState.On_10
+                Return SlaveTierState.On
             Else
-                Return SlaveTierState.Off_00
+                Return SlaveTierState.Off
             End If
         End Get
     End Property
@@ -490,13 +490,13 @@ Public Class ControlPanel
     Private ReadOnly Property TierState4() As SlaveTierState
         Get
             If Tower.ErrorState Then
-                Return SlaveTierState.Error_30
+                Return SlaveTierState.No24V
             ElseIf Tower.SlaveState4Blink Then
-                Return SlaveTierState.Blink_20
+                Return SlaveTierState.Blink
             ElseIf Tower.SlaveState4 Then
-                Return SlaveTierState.On_10
+                Return SlaveTierState.On
             Else
-                Return SlaveTierState.Off_00
+                Return SlaveTierState.Off
             End If
         End Get
     End Property
@@ -919,7 +919,7 @@ Public Class ControlPanel
     Private Function GetTextLeft() As Integer
         Dim nStripWidth As Integer
 
-        If DeviceType = DeviceTypeEnum.STI And Not SlaveStateErr Then
+        If DeviceType = DeviceTypeEnum.SlaveWinControl And Not SlaveStateErr Then
             ' Example for the small two-level view with Tower.Left 8 and Tower.Width 30: the strip
             ' is 26 - 8 = 18, so the text starts at 30 + 16 + 18 = 64. In modes with no switch
             ' column the strip is -Tower.Left, which gives Tower.Width + Tower.Left.
@@ -1266,7 +1266,7 @@ Public Class ControlPanel
             End If
 
             If DisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels Then
-                If DeviceType = DeviceTypeEnum.STI Then
+                If DeviceType = DeviceTypeEnum.SlaveWinControl Then
                     layoutRectangle = New RectangleF(
                         mNormalViewLeftOffset + picSwitch1.Width + mSwitchTextLeftOffset,
                         nTop, Me.ClientRectangle.Width - 1 - mNormalViewLeftOffset - picSwitch1.Width - mSwitchTextLeftOffset,
@@ -1279,7 +1279,7 @@ Public Class ControlPanel
                         ViewHandler.GetLineHeight(mnInternalDisplayMode))
                 End If
             Else
-                If (DeviceType = DeviceTypeEnum.STI) Then
+                If (DeviceType = DeviceTypeEnum.SlaveWinControl) Then
                     layoutRectangle = New RectangleF(
                         mBigViewLeftOffset + picSwitch1.Width + mSwitchTextLeftOffset,
                         nTop,

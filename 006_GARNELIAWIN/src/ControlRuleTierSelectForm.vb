@@ -147,9 +147,9 @@ Public Class ControlRuleTierSelectForm
     Private Sub LoadSlaves()
         Dim qry As List(Of SlaveRow)
 
-        Dim qSlaves As Softwork.DTO.DeviceTypeFilter = DeviceTypeFilter.All
+        Dim qSlaves As DeviceTypeFilter = DeviceTypeFilter.Slave
         If Me.FilterMode = SlaveFilterEnum.SlaveControl Then
-            qSlaves = DeviceTypeFilter.MasterRepeater
+            qSlaves = DeviceTypeFilter.WinControl
         End If
 
         Dim info = MainModule.gService.GetAllSlavesConfig(qSlaves)
@@ -298,13 +298,13 @@ Public Class ControlRuleTierSelectForm
             Return list
         End If
 
-        list.Add(New StateRow() With {.StateId = SlaveTierState.TierOn, .Text = Translate._T("An")})
+        list.Add(New StateRow() With {.StateId = SlaveTierState.On, .Text = Translate._T("An")})
         If focusedTier.BlinkEnabled Then
-            list.Add(New StateRow() With {.StateId = SlaveTierState.TierBlink, .Text = Translate._T("Blinken")})
+            list.Add(New StateRow() With {.StateId = SlaveTierState.Blink, .Text = Translate._T("Blinken")})
         End If
         ' Off and connection error texts come from client settings, not from translation.
-        list.Add(New StateRow() With {.StateId = SlaveTierState.TierOff, .Text = cfg.SlaveStateOffText})
-        list.Add(New StateRow() With {.StateId = SlaveTierState.ConnectionError, .Text = cfg.SlaveStateConnectionErrorText})
+        list.Add(New StateRow() With {.StateId = SlaveTierState.Off, .Text = cfg.SlaveStateOffText})
+        list.Add(New StateRow() With {.StateId = SlaveTierState.No24V, .Text = cfg.SlaveStateConnectionErrorText})
 
         Return list
     End Function
@@ -338,7 +338,7 @@ Public Class ControlRuleTierSelectForm
         newResult.Pos = tierItem.Pos
         ' In SlaveTier mode State is always ConnectionError, and the hidden state grid's focus is
         ' ignored.
-        newResult.State = SlaveTierState.ConnectionError
+        newResult.State = SlaveTierState.No24V
         If Me.DialogMode = DialogModeEnum.SlaveTierState Then
             newResult.State = stateItem.StateId
         End If

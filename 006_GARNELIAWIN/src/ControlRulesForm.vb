@@ -73,7 +73,7 @@ Public Class ControlRulesForm
         CONTROL_WEBSITE = CONTROL_WEBSITE.Replace(Translate._C("{VERSION}"), Util.GetAppVersion())
         CONTROL_WEBSITE = CONTROL_WEBSITE.Replace(Translate._C("{LANG}"), Util.GetHyperlinkLanguage())
 
-        If gService.GetAllSlavesConfig(DeviceTypeFilter.Control).ToList().Any Then
+        If gService.GetAllSlavesConfig(DeviceTypeFilter.WinControl).ToList().Any Then
             lblControlSlaveRequired.Visible = False
             grdOverview.Location = New Point(0, 0)
         Else

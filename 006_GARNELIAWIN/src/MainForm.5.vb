@@ -42,12 +42,12 @@ Partial Public Class MainForm
 		Dim ActiveSlaveProperties As SlaveSelection = ActiveSlaveRuntimeForm.GetSelectedSlaveProperties
 
 		If ActiveSlaveProperties Is Nothing Then
-			ActiveSlaveDeviceType = DeviceTypeEnum.UltraSlave
+			ActiveSlaveDeviceType = DeviceTypeEnum.Slave
 		Else
 			ActiveSlaveDeviceType = ActiveSlaveProperties.DeviceType
 		End If
 
-		If ActiveSlaveDeviceType = DeviceTypeEnum.EthernetSlave _
+		If ActiveSlaveDeviceType = DeviceTypeEnum.PerformanceSlave _
 			AndAlso Not ActiveSlaveRuntimeForm.IsMultipleFloatBarActive Then
 			SlaveRuntimeViewRuntimeStateMenuItem.Enabled = True
 			SlaveRuntimeViewRuntimeCounterMenuItem.Enabled = True
@@ -245,7 +245,7 @@ Partial Public Class MainForm
 		' 2. Check showable, connected masters
 		' get all local connected masters
 		Dim mwrConnectedConfigs As List(Of MasterConfig) = mConnectorClient.GetConnectedMasters.Where(Function(qItem) _
-			qItem.DeviceType = DeviceTypeEnum.UsbMaster).ToList
+			qItem.DeviceType = DeviceTypeEnum.CENTRAL).ToList
 
 		If mwrConnectedConfigs.Count = 0 Then
 			HideCommLabel()
@@ -254,7 +254,7 @@ Partial Public Class MainForm
 
 		' Get all known Masters to WIN
 		Dim mwrShowable As List(Of MasterDevice) = _
-			MainModule.gService.GetAllMasterDevices.Where(Function(qItem) qItem.DeviceType = DeviceTypeEnum.UsbMaster).ToList
+			MainModule.gService.GetAllMasterDevices.Where(Function(qItem) qItem.DeviceType = DeviceTypeEnum.CENTRAL).ToList
 
 		' Filter Masters for shown in Tooltips
 		mwrShowable = (From qItem As MasterDevice In mwrShowable
@@ -365,9 +365,9 @@ Partial Public Class MainForm
 				If mCountUsbMaster > 0 Then
 					' über den Setup Assitent den Master-Tausch starten
 					sua.StartMasterReplacement(Me)
-				ElseIf master.DeviceType = DeviceTypeEnum.UsbMaster Then
+				ElseIf master.DeviceType = DeviceTypeEnum.CENTRAL Then
 					MsgBox(Translate._T("Der angeschlossene %master% ist ein Austauschgerät. Für den Austausch ist jedoch kein kompatibler %master% im System konfiguriert."), MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Warning, Me)
-				ElseIf master.DeviceType = DeviceTypeEnum.EthernetMaster Then
+				ElseIf master.DeviceType = DeviceTypeEnum.GATEWAY Then
 					MsgBox(Translate._T("Der angeschlossene %ethernetmaster% ist ein Austauschgerät. Für den Austausch ist jedoch kein kompatibler %ethernetmaster% im System konfiguriert."), MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Warning, Me)
 				Else
 					Throw New ArgumentException

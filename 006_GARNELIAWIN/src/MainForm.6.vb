@@ -690,7 +690,7 @@ Partial Public Class MainForm
         Dim allMaster() As DTO.MasterDevice = MainModule.gService.GetAllMasterDevices()
         ' Slave setup needs at least one stored master of type CDStick or CDStickWhite. Without
         ' one, the module forms are unloaded and the user is told to connect a master first.
-        If Not allMaster.Where(Function(qItem As MasterDevice) ((qItem.DeviceType = DeviceTypeEnum.CDStick) OrElse (qItem.DeviceType = DeviceTypeEnum.CDStickWhite))).Any Then
+        If Not allMaster.Where(Function(qItem As MasterDevice) ((qItem.DeviceType = DeviceTypeEnum.CENTRAL) OrElse (qItem.DeviceType = DeviceTypeEnum.GATEWAY))).Any Then
             UnloadModuleForms()
             GlobalFunctions.MsgBox(Translate._T("Sie müssen zuerst ein %master% anschliessen und konfigurieren."),
                     MsgBoxStyle.Exclamation,
@@ -715,7 +715,7 @@ Partial Public Class MainForm
         ' Because of the Or, a CDStick reaches the new-master dialog even when it is already
         ' configured.
         Dim bMasterNotConfigured As Boolean = MainModule.gService.GetAllMasterDevices.Where(Function(qItem As MasterDevice) (qItem.USBSerial = deviceInfo.MacId)).Count = 0
-        If bMasterNotConfigured Or deviceInfo.DeviceType = DeviceTypeEnum.CDStick Then
+        If bMasterNotConfigured Or deviceInfo.DeviceType = DeviceTypeEnum.CENTRAL Then
             ' Master not configured or CD-Stick  plugged in
             If Configuration.DisableNewMasterDialog Then
                 ' Auto configuration currently disabled by user

@@ -97,7 +97,7 @@ Partial Class NotifyPopupForm
         Me.ctlControlPanel.BackColor = System.Drawing.Color.Azure
         Me.ctlControlPanel.BlinkHidden = False
         Me.ctlControlPanel.CounterShowJumpToButton = False
-        Me.ctlControlPanel.DeviceType = GARNELIA.WIN.DeviceTypeEnum.GarneliaComServer
+        Me.ctlControlPanel.DeviceType = GARNELIA.WIN.DeviceTypeEnum.Slave
         Me.ctlControlPanel.DisplayMode = GARNELIA.WIN.SlaveDisplayMode.StandardSmallSizeTwoLevels
         Me.ctlControlPanel.EnableHotState = False
         resources.ApplyResources(Me.ctlControlPanel, "ctlControlPanel")

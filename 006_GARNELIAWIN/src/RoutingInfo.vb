@@ -24,7 +24,7 @@ Partial Public Class RoutingInfo
         For Each master As RoutingMasterInfo In info.Masters
             ' GMET masters connected by GmetFunk get no tree entry, and neither do their
             ' slaves.
-            If master.DeviceType = DeviceTypeEnum.GMET And master.ConnectionType = ConnectionType.GmetFunk Then
+            If master.DeviceType = DeviceTypeEnum.REPEATER And master.ConnectionType = ConnectionType.GmetFunk Then
                 Continue For
             End If
 

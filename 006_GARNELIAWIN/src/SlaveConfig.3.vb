@@ -13,7 +13,7 @@ Partial Public Class SlaveConfig
         mViewId = nViewId
         ' Only performance slaves are counter slaves. This decides whether the counter design
         ' option is visible and whether a new device starts on the counter design.
-        mCounterSlave = (nDeviceType = DeviceTypeEnum.PERFORMANCE_SLAVE)
+        mCounterSlave = (nDeviceType = DeviceTypeEnum.PerformanceSlave)
         mDeviceType = nDeviceType
         mProductivenessModule = bProductivenessMod
         mStateComboBoxEntries = Nothing
@@ -53,9 +53,9 @@ Partial Public Class SlaveConfig
             ' New Slave, show default!
             Dim nIdent As Integer = gDB.GetSqlResult(_C("SELECT COUNT(*) FROM [slaveDevice]"), 0) + 1
             Dim sTranslated As String
-            If nDeviceType = DeviceTypeEnum.PERFORMANCE_SLAVE Then
+            If nDeviceType = DeviceTypeEnum.PerformanceSlave Then
                 sTranslated = _P(mPerformanceSlaveDefaultName, FormatMAC(sMacId))
-            ElseIf nDeviceType = DeviceTypeEnum.SMART_SLAVE_TOOL_OPERATION_INTERVAL Then
+            ElseIf nDeviceType = DeviceTypeEnum.SlaveWinControl Then
                 sTranslated = _P(mSlaveControlDefaultName, FormatMAC(sMacId))
             Else
                 sTranslated = _P(mSlaveDefaultName, FormatMAC(sMacId))
@@ -64,9 +64,9 @@ Partial Public Class SlaveConfig
             ' does the loop switch to numbered names. It leaves only once no slaveDevice row
             ' carries the name, so the default never duplicates a stored name.
             While gDB.GetSqlResult(_C("SELECT COUNT(*) FROM [slaveDevice] WHERE [name]=?"), 0, sTranslated) > 0
-                If nDeviceType = DeviceTypeEnum.PERFORMANCE_SLAVE Then
+                If nDeviceType = DeviceTypeEnum.PerformanceSlave Then
                     sTranslated = _P(mPerformanceSlaveDefaultName, nIdent)
-                ElseIf nDeviceType = DeviceTypeEnum.SMART_SLAVE_TOOL_OPERATION_INTERVAL Then
+                ElseIf nDeviceType = DeviceTypeEnum.SlaveWinControl Then
                     sTranslated = _P(mSlaveControlDefaultName, nIdent)
                 Else
                     sTranslated = _P(mSlaveDefaultName, nIdent)
@@ -74,7 +74,7 @@ Partial Public Class SlaveConfig
                 nIdent += 1
             End While
             txtSlaveName.Text = sTranslated
-            If nDeviceType = DeviceTypeEnum.SMART_SLAVE_TOOL_OPERATION_INTERVAL Then
+            If nDeviceType = DeviceTypeEnum.SlaveWinControl Then
                 SelectDefaultControlStates()
             Else
                 SelectDefaultConfigStates()
@@ -88,7 +88,7 @@ Partial Public Class SlaveConfig
             ' An empty connection-error rating falls back to UNPRODUCTIVE. The off-state rating
             ' above is passed on as read, even when empty.
             SelectProductive(cboSlavesConnectionErrorProductive, IIf(sProductive = "", ProductiveState.Unproductive, sProductive), False)
-            If nDeviceType = DeviceTypeEnum.PERFORMANCE_SLAVE Then
+            If nDeviceType = DeviceTypeEnum.PerformanceSlave Then
                 If Not nDefaultCounterTier.HasValue Then
                     ' A defSlavePos of 0 on the counter state row is read as "no default tier". In
                     ' that case the tier combos keep their ordinary defaults.

@@ -994,17 +994,17 @@ Public Class frmControlCenter
 			c.SlaveStateErr = slaveState.SignalState.IsErrorState()
 
 			' A tier counts as on when solid or blinking; the blink flag is set only for blinking.
-			c.SlaveState1 = (slaveState.SignalState.Tier1State = SlaveTierState.SolidShinging Or slaveState.SignalState.Tier1State = SlaveTierState.Blinking)
-			c.SlaveState1Blink = (slaveState.SignalState.Tier1State = SlaveTierState.Blinking)
+			c.SlaveState1 = (slaveState.SignalState.Tier1State = SlaveTierState.On Or slaveState.SignalState.Tier1State = SlaveTierState.Blink)
+			c.SlaveState1Blink = (slaveState.SignalState.Tier1State = SlaveTierState.Blink)
 
-			c.SlaveState2 = (slaveState.SignalState.Tier2State = SlaveTierState.SolidShinging Or slaveState.SignalState.Tier2State = SlaveTierState.Blinking)
-			c.SlaveState2Blink = (slaveState.SignalState.Tier2State = SlaveTierState.Blinking)
+			c.SlaveState2 = (slaveState.SignalState.Tier2State = SlaveTierState.On Or slaveState.SignalState.Tier2State = SlaveTierState.Blink)
+			c.SlaveState2Blink = (slaveState.SignalState.Tier2State = SlaveTierState.Blink)
 
-			c.SlaveState3 = (slaveState.SignalState.Tier3State = SlaveTierState.SolidShinging Or slaveState.SignalState.Tier3State = SlaveTierState.Blinking)
-			c.SlaveState3Blink = (slaveState.SignalState.Tier3State = SlaveTierState.Blinking)
+			c.SlaveState3 = (slaveState.SignalState.Tier3State = SlaveTierState.On Or slaveState.SignalState.Tier3State = SlaveTierState.Blink)
+			c.SlaveState3Blink = (slaveState.SignalState.Tier3State = SlaveTierState.Blink)
 
-			c.SlaveState4 = (slaveState.SignalState.Tier4State = SlaveTierState.SolidShinging Or slaveState.SignalState.Tier4State = SlaveTierState.Blinking)
-			c.SlaveState4Blink = (slaveState.SignalState.Tier4State = SlaveTierState.Blinking)
+			c.SlaveState4 = (slaveState.SignalState.Tier4State = SlaveTierState.On Or slaveState.SignalState.Tier4State = SlaveTierState.Blink)
+			c.SlaveState4Blink = (slaveState.SignalState.Tier4State = SlaveTierState.Blink)
 		Else
 			c.SlaveStateErr = True
 		End If

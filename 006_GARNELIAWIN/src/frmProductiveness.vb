@@ -465,7 +465,7 @@ Public Class frmProductiveness
 		If slaveInfo Is Nothing Then
 			slaveInfo = New ViewSlaveInfo()
 			slaveInfo.SlaveId = CShort(slaveId)
-			If pan.SlaveDeviceType = DeviceTypeEnum.Counter Then
+			If pan.SlaveDeviceType = DeviceTypeEnum.PerformanceSlave Then
 				slaveInfo.DisplayMode = SlaveDisplayMode.CounterSmallSize
 			Else
 				slaveInfo.DisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels
@@ -638,7 +638,7 @@ Public Class frmProductiveness
 		pan.SlaveDeviceType = slaveDeviceType
 		pan.MacId = macId
 		pan.DisplayStyle = productiveStyle
-		pan.IsCounter = slaveDeviceType = DeviceTypeEnum.Counter
+		pan.IsCounter = slaveDeviceType = DeviceTypeEnum.PerformanceSlave
 		pan.Zoomed = productiveSize = ProductivePanelSize.ZoomedSize
 
 		' The content position minus the scroll gives the screen location. The location is

@@ -66,7 +66,7 @@ Partial Public Class frmSetupAssistent
                     Dim Master As DeviceComboEntry = DirectCast(txtMasterScanStatus.Tag, DeviceComboEntry)
                     ' An Ethernet receiver still needs its network settings, so it goes to page 13
                     ' before the finish page.
-                    If Master.nDeviceType = DeviceTypeEnum.Ethernet Then
+                    If Master.nDeviceType = DeviceTypeEnum.GATEWAY Then
                         LoadWizardPage(WizardPage.config13ConfigEthernetMaster1)
                     Else
                         LoadWizardPage(WizardPage.config7WINtelligentFinish)
@@ -81,7 +81,7 @@ Partial Public Class frmSetupAssistent
                 If mnConfigMode = ConfigMode.WINtelligent Then
                     If SaveWINtelligent() Then 'only proceed if successfully set config parameters for WINtelligent
                         Dim Master As DeviceComboEntry = DirectCast(txtMasterScanStatus.Tag, DeviceComboEntry)
-                        If Master.nDeviceType = DeviceTypeEnum.Ethernet Then
+                        If Master.nDeviceType = DeviceTypeEnum.GATEWAY Then
                             LoadWizardPage(WizardPage.config13ConfigEthernetMaster1)
                         Else
                             LoadWizardPage(WizardPage.config7WINtelligentFinish)
@@ -105,7 +105,7 @@ Partial Public Class frmSetupAssistent
                 If Not SaveMasterConfig() Then 'save settings for master
                     Exit Sub
                 End If
-                If Master.nDeviceType = DeviceTypeEnum.Ethernet Then
+                If Master.nDeviceType = DeviceTypeEnum.GATEWAY Then
                     ' The Ethernet receiver has to be reachable again before its network page is
                     ' loaded, so the wizard waits for it to reconnect.
                     WaitForDeviceConnect(Master.sMacId, WizardPage.config13ConfigEthernetMaster1)
@@ -123,7 +123,7 @@ Partial Public Class frmSetupAssistent
                 End If
                 ' Only La32 slaves pass through the power-on and external-switch pages. Other
                 ' slaves finish directly.
-                If Slave.nDeviceType = DeviceTypeEnum.La32 Then
+                If Slave.nDeviceType = DeviceTypeEnum.SlaveWinControl Then
                     LoadWizardPage(WizardPage.config10SwitchPowerOn)
                 Else
                     ' True means the master update has taken over the flow. The slave tag stays
@@ -159,7 +159,7 @@ Partial Public Class frmSetupAssistent
                               vbInformation, gsAppTitle)
                     ' An Ethernet replacement still needs its network settings. A USB replacement
                     ' is complete here.
-                    If NewMaster.DeviceType = DeviceTypeEnum.Ethernet Then
+                    If NewMaster.DeviceType = DeviceTypeEnum.GATEWAY Then
                         WaitForDeviceConnect(NewMaster.MacId, WizardPage.config13ConfigEthernetMaster1)
                     Else
                         Me.Close()
@@ -242,13 +242,13 @@ Partial Public Class frmSetupAssistent
             ' The tag may be empty or hold a receiver of the other kind, so both the presence and
             ' the device type are checked.
             If CfgOfUsbMasterToConfigure Is Nothing OrElse
-                CfgOfUsbMasterToConfigure.DeviceType <> DeviceTypeEnum.Usb Then
+                CfgOfUsbMasterToConfigure.DeviceType <> DeviceTypeEnum.CENTRAL Then
 
                 MsgBox(Translate._T("Es ist kein %usbmaster% angeschlossen."), MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Warning, Me)
                 Return False
 
             ElseIf CfgOfExistingEthMasterToConfigure Is Nothing OrElse
-                CfgOfExistingEthMasterToConfigure.DeviceType <> DeviceTypeEnum.Ethernet Then
+                CfgOfExistingEthMasterToConfigure.DeviceType <> DeviceTypeEnum.GATEWAY Then
 
                 MsgBox(Translate._T("Es ist kein %ethernetmaster% angeschlossen."), MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Warning, Me)
                 Return False
@@ -307,7 +307,7 @@ Partial Public Class frmSetupAssistent
             ' Slaves are linked to their master by database id, not by MAC, so the id is looked up
             ' first.
             DbId = conn.GetMasterInfoByMacId(macId).Id
-            Return (From c In conn.GetAllSlavesConfig(DeviceTypeFilter.AllSlaves) _
+            Return (From c In conn.GetAllSlavesConfig(DeviceTypeFilter.Slave) _
                 Where c.IdAsignedMaster = DbId).Any()
         End Using
     End Function
@@ -320,11 +320,11 @@ Partial Public Class frmSetupAssistent
         ' Entries are compared by reference to the shared state objects. No selection or any other
         ' entry counts as off.
         If combo.SelectedItem Is mPowerOnStateOn Then
-            Return SlaveTierState.sA1On
+            Return SlaveTierState.On
         ElseIf combo.SelectedItem Is mPowerOnStateBlink Then
-            Return SlaveTierState.sA1Blink
+            Return SlaveTierState.Blink
         Else
-            Return SlaveTierState.sA1Off
+            Return SlaveTierState.Off
         End If
     End Function
 

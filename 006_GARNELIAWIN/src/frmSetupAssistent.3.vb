@@ -85,11 +85,11 @@ Partial Public Class frmSetupAssistent
         Dim aDeviceType = CType(aSlaveConfig.DeviceType, DeviceTypeEnum)
         Dim aFWRevision = aMaster.FWRevision
 
-        If aDeviceType = DeviceTypeEnum.CounterSlave Then
+        If aDeviceType = DeviceTypeEnum.Slave Then
             Return False
         ElseIf aDeviceType = DeviceTypeEnum.PerformanceSlave And aFWRevision >= 2US Then
             Return False
-        ElseIf aDeviceType = DeviceTypeEnum.ControlSlave And aFWRevision >= 3US Then
+        ElseIf aDeviceType = DeviceTypeEnum.SlaveWinControl And aFWRevision >= 3US Then
             Return False
         End If
 
@@ -272,7 +272,7 @@ Partial Public Class frmSetupAssistent
             Dim _strMasterNames As String = ""
 
             If aMasterInfo IsNot Nothing Then
-                For Each _slave As SlaveInfo In gService.GetAllSlavesConfig(DeviceTypeFilter.All).Where(Function(s) s.MasterId = aMasterInfo.Id)
+                For Each _slave As SlaveInfo In gService.GetAllSlavesConfig(DeviceTypeFilter.Slave).Where(Function(s) s.MasterId = aMasterInfo.Id)
 
                     If _strMasterNames <> "" Then
                         _strMasterNames += Translate._C(", ")
@@ -305,7 +305,7 @@ Partial Public Class frmSetupAssistent
                     aMasterInfo = New DTO.MasterDevice
                     aMasterInfo.ConnectPW = ""
                     'Wenn wir einen Ethenet-Master anlegen, dann auch Default-Eth-Info eintragen
-                    If aDevice.nDeviceType = DeviceTypeEnum.EthernetMaster Then
+                    If aDevice.nDeviceType = DeviceTypeEnum.GATEWAY Then
                         Dim aConfig = aClient.ReadEthernetConfig(aDevice.sMacId)
                         aMasterInfo.UseDHCP = aConfig.UseDHCP
                         aMasterInfo.IPAddress = aConfig.IPAddress.ToString

@@ -178,7 +178,7 @@ Partial Public Class frmSetupAssistent
 
             Case WizardPage.config5ConfigSlave
                 '/* Show master dropdown if slave found */
-                Dim oMastersTmp As MasterDevice() = (From qItem In gService.GetAllMasterDevices() Where qItem.DeviceType = DeviceTypeEnum.nfcModul OrElse qItem.DeviceType = DeviceTypeEnum.ethernetMaster).ToArray()
+                Dim oMastersTmp As MasterDevice() = (From qItem In gService.GetAllMasterDevices() Where qItem.DeviceType = DeviceTypeEnum.CENTRAL OrElse qItem.DeviceType = DeviceTypeEnum.GATEWAY).ToArray()
                 ' Only nfcModul and ethernetMaster devices can be chosen as a slave's master.
                 ' Index 0 is the placeholder.
                 cboMasterForSlave.Items.Clear()
@@ -228,7 +228,7 @@ Partial Public Class frmSetupAssistent
 
                 ' Warns only for already known control modules whose scanned counter tier differs
                 ' from the tier SlaveConfig reports after LoadConfig.
-                If (oCurrentSlave.nDeviceType = VisualConfigClass.DeviceTypeEnum.ControlModul And Not oCurrentSlave.bNewDevice) Then
+                If (oCurrentSlave.nDeviceType = DeviceTypeEnum.SlaveWinControl And Not oCurrentSlave.bNewDevice) Then
                     If oCurrentSlave.nCounterTier <> SlaveConfig.GetCounterTier() Then
                         GlobalFunctions.MsgBox(Translate._T("Achtung: Bitte kontrollieren Sie, ob der Zählereingang der richtigen Stufe zugeordnet ist."), MsgBoxStyle.Exclamation, gsAppTitle)
                     End If
@@ -254,12 +254,12 @@ Partial Public Class frmSetupAssistent
                 ' Only nfcModul and ethernetMaster can be replacement devices. Any other type
                 ' throws after all pages have already been hidden.
                 Select Case oNewMaster.nDeviceType
-                    Case DeviceTypeEnum.nfcModul
+                    Case DeviceTypeEnum.CENTRAL
                         lbl9Title.Text = Translate._T("%master% Austauschgerät gefunden")
                         lbl9Description.Text = Translate._T("Der angeschlossene %master% ist ein Austauschgerät.")
                         lbl9ComboTitle.Text = Translate._T("Folgende Konfiguration übertragen:")
                         lbl9Hint.Text = Translate._T("Mit einem Klick auf Weiter werden die Daten an diesen %master% übertragen. Damit ist die Konfiguration Ihres neuen %master% abgeschlossen.")
-                    Case DeviceTypeEnum.ethernetMaster
+                    Case DeviceTypeEnum.GATEWAY
                         lbl9Title.Text = Translate._T("%ethernetmaster% Austauschgerät gefunden")
                         lbl9Description.Text = Translate._T("Der angeschlossene %ethernetmaster% ist ein Austauschgerät.")
                         lbl9ComboTitle.Text = Translate._T("Folgende Konfiguration übertragen:")

@@ -596,7 +596,7 @@ Partial Public Class frmSetupAssistent
         master.FWRevision = deviceInfo.nFirmwareRevision
         master.ConnectPW = ""
 
-        If deviceInfo.nDeviceType = DeviceTypeEnum.Ethernet Then
+        If deviceInfo.nDeviceType = DeviceTypeEnum.GATEWAY Then
             Dim client As WIN.Connector.ClientBase = New WIN.Connector.ClientBase(Configuration.Language, New WIN.Service.ServiceExceptionHandler(Translate._T("Connector-Dienst")))
             Dim ethernetConfig As WIN.USB.EthernetConfig
             Try
@@ -626,7 +626,7 @@ Partial Public Class frmSetupAssistent
         Dim requiredVersion As UShort
         Dim frmProgress As New frmFWProgress
 
-        If deviceType = DeviceTypeEnum.USB Or deviceType = DeviceTypeEnum.Ethernet Then
+        If deviceType = DeviceTypeEnum.CENTRAL Or deviceType = DeviceTypeEnum.GATEWAY Then
             If txtMasterScanStatus.Tag Is Nothing Then Exit Sub
             device = CType(txtMasterScanStatus.Tag, DeviceComboEntry)
             'required version muss abgefragt werden bevor neues Master Device angelegt wird, da die IP-Adresse noch nicht bekannt ist

@@ -133,7 +133,7 @@ Partial Public Class frmSetupAssistent
             txtMasterScanStatus.Tag = masterDeviceInfo
             mWaitForDeviceConnectedTime += tmrWaitReconnect.Interval
 
-            If masterDeviceInfo.nDeviceType = DeviceTypeEnum.EthernetMaster Then
+            If masterDeviceInfo.nDeviceType = DeviceTypeEnum.GATEWAY Then
                 If (mWaitForDeviceConnectedTime < mWaitForDeviceRequiredTime) Then Return
             End If
 
@@ -219,8 +219,8 @@ Partial Public Class frmSetupAssistent
         Dim connectorClient As New ClientBase(Configuration.Language, New Service.ServiceExceptionHandler(Translate._T("Connector-Dienst")))
         Try
             Dim connectedMasters As List(Of USB.MasterConfig) = connectorClient.GetConnectedMasters()
-            Dim connectedETHMaster = (From qItem In connectedMasters Where qItem.DeviceType = DeviceTypeEnum.EthernetMaster).ToList()
-            Dim connectedUSBMaster = (From qItem In connectedMasters Where qItem.DeviceType = DeviceTypeEnum.MasterClassic).ToList()
+            Dim connectedETHMaster = (From qItem In connectedMasters Where qItem.DeviceType = DeviceTypeEnum.GATEWAY).ToList()
+            Dim connectedUSBMaster = (From qItem In connectedMasters Where qItem.DeviceType = DeviceTypeEnum.CENTRAL).ToList()
 
             txt15EthMaster.Tag = Nothing
             If (connectedETHMaster.Count = 0) Then
@@ -274,9 +274,9 @@ Partial Public Class frmSetupAssistent
         End Try
 
         If masterDevice Is Nothing Then
-            If device.DeviceType = DeviceTypeEnum.EthernetMaster Then
+            If device.DeviceType = DeviceTypeEnum.GATEWAY Then
                 Return Translate._T("%ethernetmaster% %1", Util.FormatMAC(device.MacId))
-            ElseIf device.DeviceType = DeviceTypeEnum.MasterClassic Then
+            ElseIf device.DeviceType = DeviceTypeEnum.CENTRAL Then
                 Return Translate._T("%usbmaster% %1", Util.FormatMAC(device.MacId))
             End If
             Throw New ArgumentException()
@@ -333,7 +333,7 @@ Partial Public Class frmSetupAssistent
                 UpdateMasterServiceConfig(serviceClient, connectorClient, cfgMaster1.MacId)
 
                 Dim connectedMasters As List(Of USB.MasterConfig) = connectorClient.GetConnectedMasters()
-                Dim cfgMaster = connectedMasters.Where(Function(qItem) qItem.DeviceType = DeviceTypeEnum.EthernetMaster).FirstOrDefault()
+                Dim cfgMaster = connectedMasters.Where(Function(qItem) qItem.DeviceType = DeviceTypeEnum.GATEWAY).FirstOrDefault()
                 If (cfgMaster Is Nothing) Then
                     Throw New UserMessageException(Translate._T("Der %ethernetmaster% wurde nach dem Konfigurationsvorgang nicht mehr erkannt."))
                 End If
@@ -385,7 +385,7 @@ Partial Public Class frmSetupAssistent
         masterDevice.DeviceType = config.DeviceType
         masterDevice.ChannelNo = config.ChannelNo
         masterDevice.FWRevision = config.FirmwareRevision
-        If config.DeviceType = DeviceTypeEnum.EthernetMaster Then
+        If config.DeviceType = DeviceTypeEnum.GATEWAY Then
             Log.Debug("Ethernet-Konfiguraiton auslesen")
             ethConfig = connectorClient.ReadEthernetConfig(macId)
         End If

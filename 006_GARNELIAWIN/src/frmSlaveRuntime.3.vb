@@ -306,7 +306,7 @@ Partial Public Class frmSlaveRuntime
         SetFilterAreaVisibilityInternal(Not bFullScreen)
 
         'set datasource for slaves
-        grdSlaves.DataSource = gService.GetAllSlavesConfig(DeviceTypeFilter.AllDevices).Select(Function(s As DTO.SlaveInfo)
+        grdSlaves.DataSource = gService.GetAllSlavesConfig(DeviceTypeFilter.Slave).Select(Function(s As DTO.SlaveInfo)
                                                                                                    Dim sel As New DB.DTO.SlaveSelection()
 
                                                                                                    sel.DeviceType = s.DeviceType

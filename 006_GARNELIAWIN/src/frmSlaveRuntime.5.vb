@@ -142,7 +142,7 @@ Partial Public Class frmSlaveRuntime
         result.ShowOrderTargetProgressLine = ShowOrderTargetProgressLine
         result.ShowShiftTargetProgressLine = ShowShiftTargetProgressLine
 
-        result.ShowOrderRow = Me.IsSingleSelectedSlaveFromType(DeviceTypeEnum.Maschine)
+        result.ShowOrderRow = Me.IsSingleSelectedSlaveFromType(DeviceTypeEnum.PerformanceSlave)
         result.ShowNonWorkingTimeMarks = showNonWorkingTimeMarksBase AndAlso ShowNonWorkingTimeMarks
         result.ShowShiftNames = showNonWorkingTimeMarksBase AndAlso ShowShiftNames
 

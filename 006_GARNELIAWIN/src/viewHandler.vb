@@ -140,7 +140,7 @@ Public NotInheritable Class ViewHandler
       Dim oViewSlaveDt As New DataTable
       Dim oViewSlaveDr As DataRow
       Dim sdp As SlaveDeviceProperties = gApp.BO.SlaveDevice.GetSlaveDevice(nNewSlaveId)
-      Dim bIsMelody As Boolean = sdp.Type = GARNELIA.WIN.DB.DTO.DeviceTypeEnum.Melody3
+      Dim bIsMelody As Boolean = sdp.Type = DeviceTypeEnum.PerformanceSlave
 
       gDB.FillDataTable(oViewSlaveDA, oViewSlaveDt)
 
@@ -272,7 +272,7 @@ Public NotInheritable Class ViewHandler
       Dim viewType As SlaveDisplayMode
       Dim pt As Point
 
-      If drSlave(Translate._C("type")) = DeviceTypeEnum.Melody3 Then
+      If drSlave(Translate._C("type")) = DeviceTypeEnum.PerformanceSlave Then
         viewType = SlaveDisplayMode.CounterSmallSize
       Else
         viewType = SlaveDisplayMode.StandardSmallSizeTwoLevels
@@ -286,7 +286,7 @@ Public NotInheritable Class ViewHandler
       drNew(Translate._C("x")) = pt.X
       drNew(Translate._C("y")) = pt.Y
 
-      If drSlave(Translate._C("type")) = DeviceTypeEnum.Melody3 Then
+      If drSlave(Translate._C("type")) = DeviceTypeEnum.PerformanceSlave Then
         ' Melody3 devices default to the range style, all others to piece.
         drNew(Translate._C("productiveStyle")) = ProductiveDisplayStyle.Range
       Else

@@ -160,7 +160,7 @@ Namespace Helper
                     masterDevice.IPAddress = configNode.Attribute(Translate._C("ipaddress")).Value
                 End If
 
-                If masterDevice.ConnectPW = "" AndAlso masterDevice.DeviceType = DeviceTypeEnum.RS485Master Then
+                If masterDevice.ConnectPW = "" AndAlso masterDevice.DeviceType = DeviceTypeEnum.GATEWAY Then
                     isRS485MasterMissingConfig = True
                 End If
 

@@ -10,7 +10,7 @@ Namespace Helper
 
     Public Property MacId As String = ""
     Public Property Name As String = ""
-    Public Property DeviceType As DeviceTypeEnum = DeviceTypeEnum.LeuchtsäuleDW
+    Public Property DeviceType As DeviceTypeEnum = DeviceTypeEnum.Slave
     Public Property MasterId As Short
     Public Property FWRevision As UInt16 = Data.FieldDefinitions.SlaveFwRevisionDefaultValue
 

@@ -128,7 +128,7 @@ Namespace Reporting
             Dim row As Integer = 0
             ' Only Hubcontrol devices are listed. The progress counter also counts devices that
             ' end up without a row.
-            For Each slaveInfo In viewInfo.SlaveStates.Where(Function(qItem) qItem.Config.DeviceType = DeviceTypeEnum.Hubcontrol)
+            For Each slaveInfo In viewInfo.SlaveStates.Where(Function(qItem) qItem.Config.DeviceType = DeviceTypeEnum.PerformanceSlave)
                 Progress.Report(progressInfo, 0, 0, Nothing, _T("Verarbeite Datensatz %1", CStr(row + 1)))
 
                 Dim dataRow = FromDataRow(app, viewInfo.ViewInfo.NameWithoutHotkey, slaveInfo)

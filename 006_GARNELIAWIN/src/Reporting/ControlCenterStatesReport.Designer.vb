@@ -70,28 +70,28 @@ Partial Class ControlCenterStatesReport
         Me.Tier4StateImage.Color = System.Drawing.Color.Red
         resources.ApplyResources(Me.Tier4StateImage, "Tier4StateImage")
         Me.Tier4StateImage.Name = "Tier4StateImage"
-        Me.Tier4StateImage.State = GARNELIA.WIN.SlaveTierState.Bad
+        Me.Tier4StateImage.State = GARNELIA.WIN.DTO.SlaveTierState.No24V
         '
         'Tier3StateImage
         '
         Me.Tier3StateImage.Color = System.Drawing.Color.Red
         resources.ApplyResources(Me.Tier3StateImage, "Tier3StateImage")
         Me.Tier3StateImage.Name = "Tier3StateImage"
-        Me.Tier3StateImage.State = GARNELIA.WIN.SlaveTierState.Bad
+        Me.Tier3StateImage.State = GARNELIA.WIN.DTO.SlaveTierState.No24V
         '
         'Tier2StateImage
         '
         Me.Tier2StateImage.Color = System.Drawing.Color.Red
         resources.ApplyResources(Me.Tier2StateImage, "Tier2StateImage")
         Me.Tier2StateImage.Name = "Tier2StateImage"
-        Me.Tier2StateImage.State = GARNELIA.WIN.SlaveTierState.Bad
+        Me.Tier2StateImage.State = GARNELIA.WIN.DTO.SlaveTierState.No24V
         '
         'Tier1StateImage
         '
         Me.Tier1StateImage.Color = System.Drawing.Color.Red
         resources.ApplyResources(Me.Tier1StateImage, "Tier1StateImage")
         Me.Tier1StateImage.Name = "Tier1StateImage"
-        Me.Tier1StateImage.State = GARNELIA.WIN.SlaveTierState.Bad
+        Me.Tier1StateImage.State = GARNELIA.WIN.DTO.SlaveTierState.No24V
         '
         'Tier4StateLabel
         '

@@ -121,10 +121,10 @@ Public Class ControlCenterStatesReportProvider
         dataRow1.ViewName = _T("Hauptansicht")
         dataRow1.SlaveName = _T("%slave% 1 An")
         dataRow1.StateError = False
-        dataRow1.State1 = SlaveTierState.Signal
-        dataRow1.State2 = SlaveTierState.Signal
-        dataRow1.State3 = SlaveTierState.Signal
-        dataRow1.State4 = SlaveTierState.Signal
+        dataRow1.State1 = SlaveTierState.On
+        dataRow1.State2 = SlaveTierState.On
+        dataRow1.State3 = SlaveTierState.On
+        dataRow1.State4 = SlaveTierState.On
         dataRow1.Tier1StateDisplayText = GetStateDisplayName(dataRow1.State1, clientSetting)
         dataRow1.Tier2StateDisplayText = GetStateDisplayName(dataRow1.State2, clientSetting)
         dataRow1.Tier3StateDisplayText = GetStateDisplayName(dataRow1.State3, clientSetting)
@@ -140,10 +140,10 @@ Public Class ControlCenterStatesReportProvider
         dataRow2.ViewName = _T("Hauptansicht")
         dataRow2.SlaveName = _T("%slave% 2 Blinken")
         dataRow2.StateError = False
-        dataRow2.State1 = SlaveTierState.SignalBlink
-        dataRow2.State2 = SlaveTierState.SignalBlink
-        dataRow2.State3 = SlaveTierState.SignalBlink
-        dataRow2.State4 = SlaveTierState.SignalBlink
+        dataRow2.State1 = SlaveTierState.Blink
+        dataRow2.State2 = SlaveTierState.Blink
+        dataRow2.State3 = SlaveTierState.Blink
+        dataRow2.State4 = SlaveTierState.Blink
         dataRow2.Tier1StateDisplayText = GetStateDisplayName(dataRow2.State1, clientSetting)
         dataRow2.Tier2StateDisplayText = GetStateDisplayName(dataRow2.State2, clientSetting)
         dataRow2.Tier3StateDisplayText = GetStateDisplayName(dataRow2.State3, clientSetting)
@@ -161,10 +161,10 @@ Public Class ControlCenterStatesReportProvider
         ' The error row sets no state names or colors, like a live row whose LEFT JOINs found
         ' nothing.
         dataRow3.StateError = True
-        dataRow3.State1 = SlaveTierState.Error
-        dataRow3.State2 = SlaveTierState.Error
-        dataRow3.State3 = SlaveTierState.Error
-        dataRow3.State4 = SlaveTierState.Error
+        dataRow3.State1 = SlaveTierState.No24V
+        dataRow3.State2 = SlaveTierState.No24V
+        dataRow3.State3 = SlaveTierState.No24V
+        dataRow3.State4 = SlaveTierState.No24V
         dataRow3.Tier1StateDisplayText = GetStateDisplayName(dataRow3.State1, clientSetting)
         dataRow3.Tier2StateDisplayText = GetStateDisplayName(dataRow3.State2, clientSetting)
         dataRow3.Tier3StateDisplayText = GetStateDisplayName(dataRow3.State3, clientSetting)

@@ -47,7 +47,7 @@ Partial Class ProductivenessSlaveSubreport
         Me.TierStateImage.Color = System.Drawing.Color.Red
         resources.ApplyResources(Me.TierStateImage, "TierStateImage")
         Me.TierStateImage.Name = "TierStateImage"
-        Me.TierStateImage.State = GARNELIA.WIN.SlaveTierState.NotRecalculated
+        Me.TierStateImage.State = GARNELIA.WIN.DTO.SlaveTierState.Undefined
         '
         'ValueLabel
         '

@@ -94,7 +94,7 @@ Friend NotInheritable Class ProductivenessExportToolBox
                 End If
 
                 ' Only ALWIN devices get the target cycle, actual cycle and productivity rows.
-                If item.DeviceType = DeviceTypeEnum.ALWIN Then
+                If item.DeviceType = DeviceTypeEnum.PerformanceSlave Then
                     Dim timePerSignalRaw = New ProductivenessDetailExportDataRow()
                     timePerSignalRaw.SlaveName = item.SlaveName
                     timePerSignalRaw.Description = item.TargetTimePerPiecesLegendText

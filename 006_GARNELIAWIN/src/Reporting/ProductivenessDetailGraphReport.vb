@@ -55,7 +55,7 @@ Public Class ProductivenessDetailGraphReport
             Me.SubBandStates.Visible = True
         End If
 
-        If currentDataRowWrapper.DeviceType = DeviceTypeEnum.S7 Then
+        If currentDataRowWrapper.DeviceType = DeviceTypeEnum.PerformanceSlave Then
             Me.TimePerPiecesPanel.Visible = True
             Me.TimePerSignalDividerLine.Visible = currentDataRowWrapper.TierInfoList.Count > 0
             Me.ProductivityPanel.Visible = True

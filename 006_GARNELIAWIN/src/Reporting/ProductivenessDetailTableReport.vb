@@ -53,7 +53,7 @@ Public Class ProductivenessDetailTableReport
 				SubBandNoSlaveStates.Visible = True
 			End If
 
-			If dataSource.DeviceType = DeviceTypeEnum.BDE Then
+			If dataSource.DeviceType = DeviceTypeEnum.PerformanceSlave Then
 				SubBandTimePerSignal.Visible = True
 				' The divider shows only when the tier subreport prints above it.
 				TimePerSignalDividerLine.Visible = dataSource.TierInfoList.Count > 0

@@ -77,7 +77,7 @@ Public MustInherit Class ProductivenessReportProviderBase(Of ReportType As XtraR
     Private Shared Sub SetDesignerRowProperties(clientSetting As ClientSetting, item1 As ProductivenessDetailDataRow)
 
         item1.SlaveName = Translate._T("%performanceslave% 1")
-        item1.DeviceType = DeviceTypeEnum.CounterType
+        item1.DeviceType = DeviceTypeEnum.PerformanceSlave
         item1.Productivity = 80
         item1.ProductivityChartItems = New List(Of ProductivenessSeries) From {
             New ProductivenessSeries With {.Name = Translate._NT("DesignerDataSource"), .Argument = 1, .Value = 75, .IsHatched = False, .Color = Color.Green},

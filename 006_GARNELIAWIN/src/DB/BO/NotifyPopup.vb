@@ -21,10 +21,10 @@ Public Class NotifyPopup
         result.SlaveName = Me.DB.GetSqlResult(Translate._C("SELECT [name] FROM [slaveDevice] WHERE [id]=?"), "", notify.SlaveId)
 
         ' Blinking counts as on, so a blinking channel has both State and StateBlink set.
-        result.Channel1State = (notify.CurrentStateTier1 = SlaveTierState.Active) Or (notify.CurrentStateTier1 = SlaveTierState.Blink)
-        result.Channel2State = (notify.CurrentStateTier2 = SlaveTierState.Active) Or (notify.CurrentStateTier2 = SlaveTierState.Blink)
-        result.Channel3State = (notify.CurrentStateTier3 = SlaveTierState.Active) Or (notify.CurrentStateTier3 = SlaveTierState.Blink)
-        result.Channel4State = (notify.CurrentStateTier4 = SlaveTierState.Active) Or (notify.CurrentStateTier4 = SlaveTierState.Blink)
+        result.Channel1State = (notify.CurrentStateTier1 = SlaveTierState.On) Or (notify.CurrentStateTier1 = SlaveTierState.Blink)
+        result.Channel2State = (notify.CurrentStateTier2 = SlaveTierState.On) Or (notify.CurrentStateTier2 = SlaveTierState.Blink)
+        result.Channel3State = (notify.CurrentStateTier3 = SlaveTierState.On) Or (notify.CurrentStateTier3 = SlaveTierState.Blink)
+        result.Channel4State = (notify.CurrentStateTier4 = SlaveTierState.On) Or (notify.CurrentStateTier4 = SlaveTierState.Blink)
 
         result.Channel1StateBlink = (notify.CurrentStateTier1 = SlaveTierState.Blink)
         result.Channel2StateBlink = (notify.CurrentStateTier2 = SlaveTierState.Blink)
@@ -32,7 +32,7 @@ Public Class NotifyPopup
         result.Channel4StateBlink = (notify.CurrentStateTier4 = SlaveTierState.Blink)
 
         ' The error flag is taken from tier 1 only.
-        result.StateErr = (notify.CurrentStateTier1 = SlaveTierState.Error)
+        result.StateErr = (notify.CurrentStateTier1 = SlaveTierState.No24V)
 
         ' The appended comparison picks the slaveStateRef row for this position whose blink flag
         ' matches the current blink state. Any nonzero blink counts as blinking. With no match, an

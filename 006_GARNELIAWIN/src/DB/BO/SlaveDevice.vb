@@ -60,7 +60,7 @@ Public Class SlaveDevice
     ''' </summary>
     Public Function GetDefaultProductiveDisplayMode(deviceType As DeviceTypeEnum) As ProductiveDisplayStyle
         Select Case deviceType
-            Case DeviceTypeEnum.MeasurePQS
+            Case DeviceTypeEnum.PerformanceSlave
                 Return ProductiveDisplayStyle.Range
             Case Else
                 Return ProductiveDisplayStyle.Piece
@@ -77,11 +77,11 @@ Public Class SlaveDevice
         Dim i As Integer = 0
 
         Select Case deviceType
-            Case DeviceTypeEnum.SlaveCpu
+            Case DeviceTypeEnum.Slave
                 formatString = Translate._T("%slave% %1")
-            Case DeviceTypeEnum.MeasurePQS
+            Case DeviceTypeEnum.PerformanceSlave
                 formatString = Translate._T("%performanceslave% %1")
-            Case DeviceTypeEnum.SlaveCpuCMR
+            Case DeviceTypeEnum.SlaveWinControl
                 formatString = Translate._T("%slavecontrol% %1")
             Case Else
                 Throw New ArgumentException()

@@ -243,7 +243,7 @@ Public Class EditOrderForm
         Me.cboSlave.Properties.Items.Clear()
         Me.cboSlave.Properties.Items.Add(New NoSlaveEntry())
 
-        Dim slaves As Generic.List(Of SlaveInfo) = MainModule.gService.GetAllSlavesConfig(DeviceTypeFilter.SignalCounters).OrderBy(Function(x As SlaveInfo) x.Name).ToList()
+        Dim slaves As Generic.List(Of SlaveInfo) = MainModule.gService.GetAllSlavesConfig(DeviceTypeFilter.Slave).OrderBy(Function(x As SlaveInfo) x.Name).ToList()
 
         For Each slave In slaves
             Dim entry As SlaveCounterComboBoxEntry = New SlaveCounterComboBoxEntry(slave)

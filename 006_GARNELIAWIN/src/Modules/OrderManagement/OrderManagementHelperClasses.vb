@@ -86,7 +86,7 @@ Public Class OrderTemplateRow
             If SlaveDeviceCache Is Nothing Then
                 ' Only Generation2 devices are loaded, so templates on other devices get an empty
                 ' name. The list is fetched once and reused until InvalidateSlaveCache.
-                SlaveDeviceCache = gService.GetAllSlavesConfig(DeviceTypeFilter.Generation2).ToList()
+                SlaveDeviceCache = gService.GetAllSlavesConfig(DeviceTypeFilter.Slave).ToList()
             End If
             Return SlaveDeviceCache
         End SyncLock

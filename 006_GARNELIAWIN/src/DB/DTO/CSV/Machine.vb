@@ -34,7 +34,7 @@ Public Class Machine
             End If
 
             ' Only Counter devices are accepted; any other type throws with the device name.
-            If slave.Type <> DTO.Enumerations.DeviceTypeEnum.Counter Then
+            If slave.Type <> DeviceTypeEnum.PerformanceSlave Then
                 Throw New NoCounterSlaveException(rowNumber, Name, slaveName)
             End If
 
