@@ -31,12 +31,7 @@ Namespace DTO
 
     Public Class CounterInfo
         Public Property RawCounterValue As Decimal
-    End Class
-
-    ''' <summary>The order that runs on a slave.</summary>
-    Public Class OrderInfo
-        Public Property Id As Integer
-        Public Property Number As String
+        Public Property CounterDecimals As Integer
     End Class
 
     ''' <summary>Which tiers of a WIN slave control a control rule switches.</summary>
@@ -52,8 +47,13 @@ Namespace DTO
         Public Property Config As SlaveInfo
         Public Property SignalState As New SlaveSignalStateInfo
         Public Property CounterInfo As New CounterInfo
-        Public Property OrderInfo As OrderInfo
+        Public Property OrderInfo As OrderProperties
         Public Property ControlTargetState As ControlTargetState
+
+        ''' <summary>A shallow copy: the parts are shared with this one.</summary>
+        Public Function Clone() As Object
+            Return MemberwiseClone()
+        End Function
     End Class
 
     ''' <summary>A tier (1-4) and the state to switch it to.</summary>
