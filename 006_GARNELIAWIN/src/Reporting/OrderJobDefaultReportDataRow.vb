@@ -62,13 +62,13 @@ Namespace Reporting
 
         Public ReadOnly Property RealSetupTimeMinutes As Double?
             Get
-                Return Util.TimeSpanToExcelExportValueMin(RealSetupTime)
+                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueMin(RealSetupTime)
             End Get
         End Property
 
         Public ReadOnly Property TargetSetupTimeMinutes As Double?
             Get
-                Return Util.TimeSpanToExcelExportValueMin(TargetSetupTime)
+                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueMin(TargetSetupTime)
             End Get
         End Property
 
@@ -81,26 +81,26 @@ Namespace Reporting
 
         Public ReadOnly Property RealTotalProductionTimeString As String
             Get
-                Return Util.FormatTimeSpanForDisplay(RealTotalProductionTime)
+                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(RealTotalProductionTime)
             End Get
         End Property
 
         <XlsxExportColumn("Ist Laufzeit (Brutto Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property RealTotalProductionTimeSeconds As Long?
             Get
-                Return Util.TimeSpanToExcelExportValueSec(RealTotalProductionTime)
+                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueSec(RealTotalProductionTime)
             End Get
         End Property
 
         Public ReadOnly Property TargetProductionTimeString As String
             Get
-                Return Util.FormatTimeSpanForDisplay(TargetProductionTime)
+                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(TargetProductionTime)
             End Get
         End Property
         <XlsxExportColumn("Soll Laufzeit (Brutto Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property TargetProductionTimeSeconds As Long?
             Get
-                Return Util.TimeSpanToExcelExportValueSec(TargetProductionTime)
+                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueSec(TargetProductionTime)
             End Get
         End Property
 
@@ -169,12 +169,12 @@ Namespace Reporting
         <XlsxExportColumn("Ist Rüstzeit (Netto Min.)", XlsxExportCellType.Number, XlsxExportCellFormat.Minutes)>
         Public ReadOnly Property RealNetSetupTimeMinutes As Double?
             Get
-                Return Util.TimeSpanToExcelExportValueMin(RealNetSetupTime)
+                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueMin(RealNetSetupTime)
             End Get
         End Property
         Public ReadOnly Property RealNetSetupTimeString As String
             Get
-                Return Util.FormatTimeSpanForDisplay(RealNetSetupTime)
+                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(RealNetSetupTime)
             End Get
         End Property
 
@@ -182,12 +182,12 @@ Namespace Reporting
         <XlsxExportColumn("Soll Rüstzeit (Brutto Min.)", XlsxExportCellType.Number, XlsxExportCellFormat.Minutes)>
         Public ReadOnly Property TargetGrossSetupTimeMinutes As Double?
             Get
-                Return Util.TimeSpanToExcelExportValueMin(TargetGrossSetupTime)
+                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueMin(TargetGrossSetupTime)
             End Get
         End Property
         Public ReadOnly Property TargetGrossSetupTimeString As String
             Get
-                Return Util.FormatTimeSpanForDisplay(TargetGrossSetupTime)
+                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(TargetGrossSetupTime)
             End Get
         End Property
 
@@ -195,12 +195,12 @@ Namespace Reporting
         <XlsxExportColumn("Ist Laufzeit (Netto Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property RealTotalNetProductionTimeSeconds As Long?
             Get
-                Return Util.TimeSpanToExcelExportValueSec(RealTotalNetProductionTime)
+                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueSec(RealTotalNetProductionTime)
             End Get
         End Property
         Public ReadOnly Property RealTotalNetProductionTimeString As String
             Get
-                Return Util.FormatTimeSpanForDisplay(RealTotalNetProductionTime)
+                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(RealTotalNetProductionTime)
             End Get
         End Property
 
@@ -209,12 +209,12 @@ Namespace Reporting
         <XlsxExportColumn("Soll Laufzeit (Netto Sek.)", XlsxExportCellType.Number, XlsxExportCellFormat.Seconds)>
         Public ReadOnly Property TargetNetProductionTimeSeconds As Long?
             Get
-                Return Util.TimeSpanToExcelExportValueSec(TargetNetProductionTime)
+                Return GARNELIA.WIN.Util.TimeSpanToExcelExportValueSec(TargetNetProductionTime)
             End Get
         End Property
         Public ReadOnly Property TargetNetProductionTimeString As String
             Get
-                Return Util.FormatTimeSpanForDisplay(TargetNetProductionTime)
+                Return GARNELIA.WIN.Util.FormatTimeSpanForDisplay(TargetNetProductionTime)
             End Get
         End Property
 #Enable Warning BC42355

@@ -132,15 +132,15 @@ Public MustInherit Class ProductivenessReportProviderBase(Of ReportType As XtraR
 
         Progress.Report(progressInfo, 0, 0, Nothing, Translate._T("Berechne Produktivität der %slaves%"))
 
-        Dim scpt As Task.TaskInfo = app.Service.CalculateSlaveProductivityBegin(scpo)
-        Do Until scpt.State = Task.TaskStateEnum.Finished
+        Dim scpt As Client.Task.TaskInfo = app.Service.CalculateSlaveProductivityBegin(scpo)
+        Do Until scpt.State = Client.Task.TaskStateEnum.Finished
             Progress.Report(progressInfo, 0, 0, Nothing, scpt.Progress?.Info)
             System.Threading.Tasks.Task.Delay(TimeSpan.FromSeconds(2)).Wait()
             scpt = app.Service.GetTaskInfo(scpt.Id)
         Loop
 
         Dim scpr As DTO.SlaveProductivityCalculationResult = Nothing
-        If scpt.State = Task.TaskStateEnum.Finished Then
+        If scpt.State = Client.Task.TaskStateEnum.Finished Then
             scpr = app.Service.CalculateSlaveProductivityEnd(scpt.Id)
         End If
 

@@ -8,7 +8,7 @@ Namespace RuleProviders
 Public MustInherit Class RuleProviderBase
 #Region "Public Methods"
     Public Shared Function GetRuleProviders() As List(Of RuleProviderBase)
-        Dim ruleProvidersTypes As Type() = Reflection.GetTypesWithBaseClass(System.Reflection.Assembly.GetExecutingAssembly(), GetType(RuleProviderBase))
+        Dim ruleProvidersTypes As List(Of Type) = Reflection.GetTypesWithBaseClass(System.Reflection.Assembly.GetExecutingAssembly(), GetType(RuleProviderBase))
         Dim ruleProviders As List(Of RuleProviderBase) = Reflection.CreateInstance(Of RuleProviderBase)(ruleProvidersTypes)
 
         Return ruleProviders
