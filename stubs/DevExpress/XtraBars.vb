@@ -280,7 +280,7 @@ Namespace DevExpress.XtraBars
         Public Property Id As Integer
         Public Property Name As String = ""
         Public Property Tag As Object
-        Public Property Hint As String
+        Public Property Hint As String = ""
         Public Property Description As String
         Public Property Manager As BarManager
         Public Property LargeWidth As Integer
