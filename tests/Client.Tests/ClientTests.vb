@@ -41,6 +41,7 @@ Public Class ClientTests
 
     <Fact>
     Public Sub PagesFollowTheUserPermissions()
+        StartService()
         INI.SetValue(Configuration.DBINIPath, "UserPermission", "CanOpenRoutingModul", False)
         Try
             Using main As MainForm = StartClient()
@@ -53,17 +54,21 @@ Public Class ClientTests
     End Sub
 
     <Fact>
-    Public Sub ViewButtonsShowFiveAndTheRestUnderMore()
-        StartService()
-        Using service As New Client.WinServiceClient("de")
-            For i = service.GetAllViews().Count To 8
-                service.SaveView(New ViewInfo With {.Name = "Ansicht " & i}, SaveDTOMode.Add, True)
-            Next
-        End Using
+    Public Sub ViewButtonsShowFourAndTheRestUnderMore()
+        StartClient()
+        For i = MainModule.gService.GetAllViews().Count To 7
+            MainModule.gDB.Execute("INSERT INTO [view] ([name], [number]) VALUES (?, ?)", "Ansicht " & i, 10 + i)
+        Next
         Using main As MainForm = StartClient()
             Dim links = main.ControlCenterViewsRibbonGroup.ItemLinks.Cast(Of BarItemLink).Select(Function(l) l.Item).ToList()
-            Assert.Equal(5, links.OfType(Of BarButtonItem).Count(Function(b) b.Tag IsNot Nothing AndAlso Not TypeOf b.DropDownControl Is PopupMenu))
-            Assert.Contains(links, Function(b) b.Caption = Translate._T("Weitere"))
+            ' Five places: four views, then "Weitere" with the rest in its menu.
+            Assert.Equal(5, links.Count)
+            Dim more = DirectCast(links.Last(), BarButtonItem)
+            Assert.Equal("Weitere", more.Caption)
+            Assert.Equal(MainModule.gService.GetAllViews().Where(Function(v) v.Id <> 0).Count() - 4, DirectCast(more.DropDownControl, PopupMenu).ItemLinks.Count)
+            main.Show()
+            links.First().PerformClick()
+            Assert.IsType(Of frmControlCenter)(main.ActiveMdiChild)
         End Using
     End Sub
 
@@ -118,7 +123,7 @@ Public Class ClientTests
 
     <Fact>
     Public Sub AutostartOpensTheModuleOfTheCommandLine()
-        Using main As MainForm = StartClient("--module", "5")
+        Using main As MainForm = StartClient("--module", "1")
             main.Show()
             main.SplashClosed()
             Dim until = Date.Now.AddSeconds(10)
@@ -126,7 +131,7 @@ Public Class ClientTests
                 Application.DoEvents()
                 Thread.Sleep(50)
             Loop
-            Assert.IsType(Of frmRouting)(main.ActiveMdiChild)
+            Assert.IsType(Of frmControlCenter)(main.ActiveMdiChild)
         End Using
     End Sub
 

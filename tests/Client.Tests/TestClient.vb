@@ -25,6 +25,7 @@ Friend Module TestClient
     ''' <summary>WMain's steps after the licence check, up to the main window (not yet shown).</summary>
     Public Function StartClient(ParamArray args() As String) As MainForm
         StartService()
+        StopClient()
         MainModule.Startup = New StartupOptions({"GARNELIA-WIN.exe"}.Concat(args).ToArray())
         MainModule.gService = New WinServiceClient(Configuration.Language, New Service.ServiceExceptionHandler("Serverdienst"))
         MainModule.ConnectDB()
@@ -72,7 +73,8 @@ Friend Module TestClient
 
     Private Function FindButton(parent As Control, text As String) As Button
         For Each c As Control In parent.Controls
-            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text Then Return DirectCast(c, Button)
+            ' A button of the Softwork command panels carries its caption on the panel.
+            If TypeOf c Is Button AndAlso (c.Text.Replace("&", "") = text OrElse c.Parent.Text = text) Then Return DirectCast(c, Button)
             Dim inner = FindButton(c, text)
             If inner IsNot Nothing Then Return inner
         Next
