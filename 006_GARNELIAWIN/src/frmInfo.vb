@@ -13,7 +13,7 @@ Public Class frmInfo
         ClientSize = New Size(380, 170)
         Dim lblInfo As New Label With {.Location = New Point(12, 12), .Size = New Size(356, 110), .Name = "lblInfo",
             .Text = Application.ProductName & vbCrLf & Translate._T("Version %1", Util.GetAppVersion()) & vbCrLf &
-                    FileVersionInfo.GetVersionInfo(Application.ExecutablePath).LegalCopyright & vbCrLf & Util.GetReleaseTypeWarning(True)}
+                    FileVersionInfo.GetVersionInfo(GetType(frmInfo).Assembly.Location).LegalCopyright & vbCrLf & Util.GetReleaseTypeWarning(True)}
         Dim btnOk As New Button With {.Text = Translate._T("OK"), .Location = New Point(293, 132), .DialogResult = DialogResult.OK, .Name = "btnOk"}
         Controls.AddRange({lblInfo, btnOk})
         AcceptButton = btnOk

@@ -8,7 +8,6 @@ Partial Class frmSettings
         ReloadViews()
         ReloadMarkerTemplates(0)
         grdReports.DataSource = GetReportDataSource()
-        ShiftAdministration.ReloadShifts(0)
         LoadCompanyLogo()
         SetDialogState()
     End Sub

@@ -95,15 +95,20 @@ Partial Public Class frmSlaveRuntime
     ''' These ReadOnly fields can be assigned only in a constructor, so the painter and the display
     ''' texts cannot change while the form is open.
     ''' </summary>
-    ReadOnly mSlavesStatusPainter As SlaveRuntimeSlavesStatusPainter
+    ReadOnly mSlavesStatusPainter As New SlaveRuntimeSlavesStatusPainter
     ReadOnly mNoDataText As String
     ReadOnly mLoadDataText As String
     ReadOnly mProgressText As String
     ReadOnly mDataNeedUpdateText As String
     ReadOnly mSelectionEmptyText As String
     ReadOnly mExceptionText As String
-    ReadOnly mDisplayStatusTypeToTextMapping As Dictionary(Of Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType, String)
-    Private SoftExceptionTypes As IEnumerable(Of Type)
+    ReadOnly mDisplayStatusTypeToTextMapping As New Dictionary(Of Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType, String) From {
+        {Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType.LoadingVisibleSlaves, Translate._T("Die Daten werden geladen ...")},
+        {Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType.PleaseSelectSlaveToDisplay, Translate._T("Bitte wählen Sie einen %slave% aus.")},
+        {Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType.PleaseClickRefreshButton, Translate._T("Bitte klicken Sie auf Aktualisieren.")},
+        {Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType.Cancelled, Translate._T("Die Berechnung wurde abgebrochen.")},
+        {Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType.CalculationError, Translate._T("Bei der Berechnung ist ein Fehler aufgetreten.")}}
+    Private SoftExceptionTypes As IEnumerable(Of Type) = {GetType(UserMessageException)}
     Private IsSelectAllSlavesCheckBoxClicked As Boolean
     Private IsSelectAllSlavesCheckBoxKeyPress As Boolean
     Private IsReDrawNeeded As Boolean
@@ -118,7 +123,7 @@ Partial Public Class frmSlaveRuntime
     ''' ReadOnly keeps this lock object from being replaced after construction, so every thread that
     ''' locks on it uses the same instance.
     ''' </summary>
-    Private ReadOnly mStartRefreshLock As Object
+    Private ReadOnly mStartRefreshLock As New Object
     Private mRefreshRequests As Integer
     Private mLastCalculationResult As frmSlaveRuntime.CalculationsResult
 
