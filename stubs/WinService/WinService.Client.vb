@@ -21,6 +21,31 @@ Partial Public Class WinService
         Return If(row Is Nothing, Nothing, ReadView(row))
     End Function
 
+    ''' <summary>Adds (mode Add) or updates the view and keeps its slaves as given; of view 0 only the slaves' places.</summary>
+    Public Function SaveView(view As ViewInfo, mode As SaveDTOMode, reloadCache As Boolean) As ViewInfo
+        If mode = SaveDTOMode.Add Then
+            mHost.DB.Execute("INSERT INTO [view] ([name], [number], [backgroundImage], [backgroundImageScale]) VALUES (?, ?, ?, ?)",
+                             view.Name, mHost.DB.GetSqlResult("SELECT MAX([number]) FROM [view]", 0) + 1, view.BackgroundImage, view.BackgroundImageScale)
+            view.Id = mHost.DB.GetLastInsertId()
+        ElseIf view.Id <> 0 Then
+            mHost.DB.Execute("UPDATE [view] SET [name]=?, [backgroundImage]=?, [backgroundImageScale]=? WHERE [id]=?", view.Name, view.BackgroundImage, view.BackgroundImageScale, view.Id)
+        End If
+        mHost.DB.Execute("DELETE FROM [viewSlaves] WHERE [viewId]=?", view.Id)
+        For Each s As ViewSlaveInfo In view.ViewSlaves
+            mHost.DB.Execute("INSERT INTO [viewSlaves] ([viewId], [slaveId], [x], [y], [displayMode], [productiveStyle], [productiveSize]) VALUES (?, ?, ?, ?, ?, ?, ?)",
+                             view.Id, s.SlaveId, s.X, s.Y, CInt(s.DisplayMode), If(s.ProductiveStyle.HasValue, CInt(s.ProductiveStyle.Value), CObj(DBNull.Value)), CInt(s.ProductiveSize))
+        Next
+        Return GetViewById(view.Id)
+    End Function
+
+    ''' <summary>The stand-in reads the views at each call and keeps none to reload.</summary>
+    Public Sub CacheReloadView(viewId As Integer)
+    End Sub
+
+    Public Sub FireViewChangedEvent(viewId As Integer, reloadData As Boolean)
+        mHost.QueueEvent(GetType(Client.Events.ViewChangedEvent), viewId, reloadData)
+    End Sub
+
     Private Function ReadView(row As DataRow) As ViewInfo
         Return New ViewInfo With {.Id = CInt(row("id")), .Name = row("name").ToString(), .Number = CInt(row("number")), .BackgroundImage = row("backgroundImage").ToString(),
                                   .BackgroundImageScale = CInt(row("backgroundImageScale")), .ViewSlaves = ReadViewSlaves(CInt(row("id")))}
