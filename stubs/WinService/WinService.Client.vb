@@ -120,6 +120,16 @@ Partial Public Class WinService
                                                                              m.Id, CInt(DeviceTypeEnum.PerformanceSlave), CInt(m.FWRevision), CInt(DeviceTypeEnum.SlaveWinControl), CInt(m.FWRevision)) > 0).ToArray()
     End Function
 
+    ''' <summary>The stand-in's slaves send straight to their master ([slaveDevice].[masterId]); a slave of no master is not connected.</summary>
+    Public Function GetRoutingInfo() As RoutingInfo
+        Dim slaves = mHost.DB.GetDataTable("SELECT [id], [macId], [name], [masterId] FROM [slaveDevice] ORDER BY [id]").Rows.Cast(Of DataRow).ToList()
+        Dim toInfo = Function(r As DataRow) New RoutingSlaveInfo With {.Id = CInt(r("id")), .MacId = r("macId").ToString(), .Name = r("name").ToString(), .HopMacId = ""}
+        Dim info As New RoutingInfo With {.Masters = GetAllMasterDevices().Select(Function(m) New RoutingMasterInfo With {.Id = m.Id, .MacId = m.MacId, .Name = m.Name, .DeviceType = m.DeviceType,
+            .ConnectedSlaves = slaves.Where(Function(s) CInt(s("masterId")) = m.Id).Select(toInfo).ToList()}).ToList()}
+        info.NotConnectedSlaves = slaves.Where(Function(s) Not info.Masters.Any(Function(m) m.Id = CInt(s("masterId")))).Select(toInfo).ToList()
+        Return info
+    End Function
+
     Public Sub Connector_KeepAlive()
     End Sub
 

@@ -217,7 +217,7 @@ Partial Public Class WinService
             Case "order"
                 mHost.DB.Execute("INSERT INTO [order] ([number], [slaveId], [targetAmount]) VALUES (?, ?, ?)", fields(1), GetSlaveId(fields(2)), Decimal.Parse(fields(3), CultureInfo.InvariantCulture))
             Case "master"
-                mHost.DB.Execute("INSERT INTO [masterDevice] ([name], [macId], [type]) VALUES (?, ?, ?)", fields(1), fields(2), CInt([Enum].Parse(GetType(DeviceTypeEnum), fields(3))))
+                mHost.DB.Execute("INSERT INTO [masterDevice] ([name], [macId], [type], [fwrevision]) VALUES (?, ?, ?, ?)", fields(1), fields(2), CInt([Enum].Parse(GetType(DeviceTypeEnum), fields(3))), CInt(fields(4)))
             Case "view"
                 mHost.DB.Execute("INSERT INTO [view] ([name], [number]) VALUES (?, ?)", fields(1), mHost.DB.GetSqlResult("SELECT COUNT(*) FROM [view]", 0) + 1)
                 Dim viewId As Integer = mHost.DB.GetLastInsertId()
@@ -231,7 +231,7 @@ Partial Public Class WinService
 
     ''' <summary>A new slave reports itself: tiers are "-", "solid", "blink" or "signal", each showing the default state of its position.</summary>
     Private Sub AddSlave(name As String, macId As String, type As DeviceTypeEnum, tiers As String())
-        mHost.DB.Execute("INSERT INTO [slaveDevice] ([macId], [name], [type]) VALUES (?, ?, ?)", macId, name, CInt(type))
+        mHost.DB.Execute("INSERT INTO [slaveDevice] ([macId], [name], [type], [masterId]) VALUES (?, ?, ?, ?)", macId, name, CInt(type), mHost.DB.GetSqlResult("SELECT MAX([id]) FROM [masterDevice]", 0))
         Dim id As Short = CShort(mHost.DB.GetLastInsertId())
         For pos As Integer = 1 To 4
             If tiers(pos - 1) = "-" Then Continue For
