@@ -48,7 +48,8 @@ Namespace Client
                     Try
                         Raise(JsonConvert.DeserializeObject(Of ServiceMessage)(ReadLine()))
                     Catch ex As Exception When IsConnectionError(ex)
-                        If mClosed Then Return
+                        ' Mono reports a thread aborted in the read (the program or its test host ending) as a broken connection.
+                        If mClosed OrElse Thread.CurrentThread.ThreadState.HasFlag(ThreadState.AbortRequested) Then Return
                         HandleConnectionError(ex, 1, False)
                         Connect("Listen")
                         mHandler.ReconnectEvent(True)
