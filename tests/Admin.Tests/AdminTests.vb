@@ -181,7 +181,7 @@ Public Class AdminTests
         SaveSettings(ExportTo(file, True), New XmlImportSetting)
         Using form = ShowDialogForm()
             Assert.Equal("Exportiere", Answer(AddressOf form.ExportManualExportButton.PerformClick, Nothing, Sub(waitDialog) Return))
-            Assert.Equal(3, XDocument.Load(file).Root.Elements("SlaveState").Count())
+            Assert.Equal(4, XDocument.Load(file).Root.Elements("SlaveState").Count())
             Assert.Equal("SYS1", XDocument.Load(file).Root.@systemId)
             IO.File.Delete(file)
             Directory.CreateDirectory(file)
