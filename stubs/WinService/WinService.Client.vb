@@ -21,6 +21,31 @@ Partial Public Class WinService
         Return If(row Is Nothing, Nothing, ReadView(row))
     End Function
 
+    ''' <summary>Adds (mode Add) or updates the view and keeps its slaves as given; of view 0 only the slaves' places.</summary>
+    Public Function SaveView(view As ViewInfo, mode As SaveDTOMode, reloadCache As Boolean) As ViewInfo
+        If mode = SaveDTOMode.Add Then
+            mHost.DB.Execute("INSERT INTO [view] ([name], [number], [backgroundImage], [backgroundImageScale]) VALUES (?, ?, ?, ?)",
+                             view.Name, mHost.DB.GetSqlResult("SELECT MAX([number]) FROM [view]", 0) + 1, view.BackgroundImage, view.BackgroundImageScale)
+            view.Id = mHost.DB.GetLastInsertId()
+        ElseIf view.Id <> 0 Then
+            mHost.DB.Execute("UPDATE [view] SET [name]=?, [backgroundImage]=?, [backgroundImageScale]=? WHERE [id]=?", view.Name, view.BackgroundImage, view.BackgroundImageScale, view.Id)
+        End If
+        mHost.DB.Execute("DELETE FROM [viewSlaves] WHERE [viewId]=?", view.Id)
+        For Each s As ViewSlaveInfo In view.ViewSlaves
+            mHost.DB.Execute("INSERT INTO [viewSlaves] ([viewId], [slaveId], [x], [y], [displayMode], [productiveStyle], [productiveSize]) VALUES (?, ?, ?, ?, ?, ?, ?)",
+                             view.Id, s.SlaveId, s.X, s.Y, CInt(s.DisplayMode), If(s.ProductiveStyle.HasValue, CInt(s.ProductiveStyle.Value), CObj(DBNull.Value)), CInt(s.ProductiveSize))
+        Next
+        Return GetViewById(view.Id)
+    End Function
+
+    ''' <summary>The stand-in reads the views at each call and keeps none to reload.</summary>
+    Public Sub CacheReloadView(viewId As Integer)
+    End Sub
+
+    Public Sub FireViewChangedEvent(viewId As Integer, reloadData As Boolean)
+        mHost.QueueEvent(GetType(Client.Events.ViewChangedEvent), viewId, reloadData)
+    End Sub
+
     Private Function ReadView(row As DataRow) As ViewInfo
         Return New ViewInfo With {.Id = CInt(row("id")), .Name = row("name").ToString(), .Number = CInt(row("number")), .BackgroundImage = row("backgroundImage").ToString(),
                                   .BackgroundImageScale = CInt(row("backgroundImageScale")), .ViewSlaves = ReadViewSlaves(CInt(row("id")))}
@@ -93,6 +118,16 @@ Partial Public Class WinService
     Public Function GetFWUpdateRequiredMasters() As MasterDevice()
         Return GetAllMasterDevices().Where(Function(m) mHost.DB.GetSqlResult("SELECT COUNT(*) FROM [slaveDevice] WHERE [masterId]=? AND (([type]=? AND ?<2) OR ([type]=? AND ?<3))", 0,
                                                                              m.Id, CInt(DeviceTypeEnum.PerformanceSlave), CInt(m.FWRevision), CInt(DeviceTypeEnum.SlaveWinControl), CInt(m.FWRevision)) > 0).ToArray()
+    End Function
+
+    ''' <summary>The stand-in's slaves send straight to their master ([slaveDevice].[masterId]); a slave of no master is not connected.</summary>
+    Public Function GetRoutingInfo() As RoutingInfo
+        Dim slaves = mHost.DB.GetDataTable("SELECT [id], [macId], [name], [masterId] FROM [slaveDevice] ORDER BY [id]").Rows.Cast(Of DataRow).ToList()
+        Dim toInfo = Function(r As DataRow) New RoutingSlaveInfo With {.Id = CInt(r("id")), .MacId = r("macId").ToString(), .Name = r("name").ToString(), .HopMacId = ""}
+        Dim info As New RoutingInfo With {.Masters = GetAllMasterDevices().Select(Function(m) New RoutingMasterInfo With {.Id = m.Id, .MacId = m.MacId, .Name = m.Name, .DeviceType = m.DeviceType,
+            .ConnectedSlaves = slaves.Where(Function(s) CInt(s("masterId")) = m.Id).Select(toInfo).ToList()}).ToList()}
+        info.NotConnectedSlaves = slaves.Where(Function(s) Not info.Masters.Any(Function(m) m.Id = CInt(s("masterId")))).Select(toInfo).ToList()
+        Return info
     End Function
 
     Public Sub Connector_KeepAlive()
