@@ -136,6 +136,16 @@ Public Class ClientTests
     End Sub
 
     <Fact>
+    Public Sub CtrlF12OpensTheRuntimeOfTheFirstSlave()
+        Using main As MainForm = StartClient()
+            main.Show()
+            GetType(Control).GetMethod("OnKeyDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(main, {New KeyEventArgs(Keys.Control Or Keys.F12)})
+            Dim runtime = Assert.IsType(Of frmSlaveRuntime)(main.ActiveMdiChild)
+            Assert.EndsWith(MainModule.gDB.GetSqlResult("SELECT TOP 1 [name] FROM [slaveDevice] ORDER BY [name]", ""), runtime.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StartupOptionsReadTheCommandLine()
         StartService()
         Dim startup As New StartupOptions({"GARNELIA-WIN.exe", "--NoSplash", "--noruncheck", "--waitforprocess", "42", "--module", "3", "--view", "2", "--time", "5"})
