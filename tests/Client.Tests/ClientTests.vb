@@ -146,6 +146,16 @@ Public Class ClientTests
     End Sub
 
     <Fact>
+    Public Sub LostServiceConnectionAsksToRetry()
+        Using main As MainForm = StartClient()
+            main.Show()
+            MainModule.gService.Close()
+            Assert.Equal("Verbindungsfehler", Answer(AddressOf main.RefreshMasterPollingState, "Wiederholen"))
+            Assert.True(MainModule.gService.Connected)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StartupOptionsReadTheCommandLine()
         StartService()
         Dim startup As New StartupOptions({"GARNELIA-WIN.exe", "--NoSplash", "--noruncheck", "--waitforprocess", "42", "--module", "3", "--view", "2", "--time", "5"})
