@@ -27,11 +27,16 @@ Friend Module TestClient
         StartService()
         StopClient()
         MainModule.Startup = New StartupOptions({"GARNELIA-WIN.exe"}.Concat(args).ToArray())
+        If MainModule.Startup.Splash Then
+            MainModule.gfSplash = New frmSplash
+            MainModule.gfSplash.Show()
+        End If
         MainModule.gService = New WinServiceClient(Configuration.Language, New Service.ServiceExceptionHandler("Serverdienst"))
         MainModule.ConnectDB()
         Assert.True(CBool(GetType(MainForm).Assembly.GetType("GARNELIA.WIN.MainModule").GetMethod("CheckSameDatabase", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)))
         MainModule.gEventService = New WinEventServiceClient(Configuration.Language, New Service.ServiceExceptionHandler("Serverdienst"))
         Reporting.DbStorage.Register()
+        MainModule.gbAllSplashUnload = True
         MainModule.gfMain = New MainForm With {.Text = MainModule.gsMainWindowTitle}
         NotifyPopupHandler.LoadConfig()
         NotifyPopupHandler.InitializeCurrentSlaveState(MainModule.gService)
@@ -41,6 +46,8 @@ Friend Module TestClient
 
     ''' <summary>WMain's clean-up.</summary>
     Public Sub StopClient()
+        MainModule.gfSplash?.Close()
+        MainModule.gfSplash = Nothing
         MainModule.gfMain?.CloseConnectorEventListener()
         MainModule.gfMain?.Close()
         MainModule.gfMain = Nothing
