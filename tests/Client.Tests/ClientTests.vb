@@ -156,6 +156,27 @@ Public Class ClientTests
     End Sub
 
     <Fact>
+    Public Sub LampStateOfTheNotifyConfigurationQueuesAPopup()
+        Using main As MainForm = StartClient()
+            Dim config As New DB.DTO.SlaveNotifyConfig(1)
+            config.NotifyStateTier1.NotifyValue = NotifySlaveState.On
+            NotifyPopupHandler.SetSlaveNotifyConfig(config)
+            NotifyPopupFormHandler.Clear()
+            ServiceCommand("state 1 0 1 0 0")
+            ServiceCommand("state 1 1 0 0 0")
+            Dim until = Date.Now.AddSeconds(5)
+            Do Until NotifyPopupFormHandler.GetNotifyCount() > 0 OrElse Date.Now > until
+                Thread.Sleep(100)
+                NotifyPopupHandler.CheckSlaves()
+            Loop
+            Dim data = NotifyPopupFormHandler.DequeueNextNotify()
+            Assert.True(data.Channel1State)
+            Assert.Equal(MainModule.gService.GetSlaveConfigById(1).Name, data.SlaveName)
+            Assert.Null(NotifyPopupFormHandler.DequeueNextNotify())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StartupOptionsReadTheCommandLine()
         StartService()
         Dim startup As New StartupOptions({"GARNELIA-WIN.exe", "--NoSplash", "--noruncheck", "--waitforprocess", "42", "--module", "3", "--view", "2", "--time", "5"})

@@ -11,6 +11,11 @@ Friend Module TestClient
     Public ReadOnly DataDir As String = Path.Combine(Path.GetTempPath(), "Client.Tests-" & Guid.NewGuid().ToString("N"))
     Private mHost As WinService.ServiceHost
 
+    ''' <summary>A line for the stand-in's console (state, count ...).</summary>
+    Public Sub ServiceCommand(line As String)
+        mHost.Command(line)
+    End Sub
+
     Public Sub StartService()
         If mHost IsNot Nothing Then Return
         Environment.SetEnvironmentVariable(Configuration.DATA_DIR_VARIABLE, DataDir)
