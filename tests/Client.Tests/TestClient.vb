@@ -31,6 +31,11 @@ Friend Module TestClient
     Public Function StartClient(ParamArray args() As String) As MainForm
         StartService()
         StopClient()
+        Dim languages As New List(Of String) From {Configuration.Language}
+        For Each file In {"WIN.Core.dll", "WIN.Core.Types.dll", "WIN.Client.dll", "WIN.Connector.Client.dll", "WIN.Reporting.Controls.dll", "GARNELIA-WIN.exe"}
+            Translation.InitAssemblyFrom(file, languages)
+        Next
+        Translation.SetThreadLanguage(Configuration.Language)
         MainModule.Startup = New StartupOptions({"GARNELIA-WIN.exe"}.Concat(args).ToArray())
         If MainModule.Startup.Splash Then
             MainModule.gfSplash = New frmSplash
