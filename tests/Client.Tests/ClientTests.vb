@@ -177,6 +177,23 @@ Public Class ClientTests
     End Sub
 
     <Fact>
+    Public Sub StatusBarNamesTheConnectedMaster()
+        StartService()
+        Dim devices = Path.Combine(DataDir, "Devices.xml")
+        File.Copy(Path.Combine(Configuration.ApplicationDir, "../../../../stubs/Devices/Devices.sample.xml"), devices, True)
+        Environment.SetEnvironmentVariable("GARNELIA_WIN_DEVICES", devices)
+        Try
+            Using main As MainForm = StartClient()
+                main.Show()
+                main.RefreshMasterPollingState()
+                Assert.Contains("Master 1", main.MainFormStatusBarCommStatusItem.Caption)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("GARNELIA_WIN_DEVICES", Nothing)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub StartupOptionsReadTheCommandLine()
         StartService()
         Dim startup As New StartupOptions({"GARNELIA-WIN.exe", "--NoSplash", "--noruncheck", "--waitforprocess", "42", "--module", "3", "--view", "2", "--time", "5"})
