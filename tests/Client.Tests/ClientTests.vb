@@ -179,7 +179,7 @@ Public Class ClientTests
     <Fact>
     Public Sub StatusBarNamesTheConnectedMaster()
         StartService()
-        Dim devices = Path.Combine(DataDir, "Devices.xml")
+        Dim devices = Path.Combine(DataDir, "Devices.sample.xml")
         File.Copy(Path.Combine(Configuration.ApplicationDir, "../../../../stubs/Devices/Devices.sample.xml"), devices, True)
         Environment.SetEnvironmentVariable("GARNELIA_WIN_DEVICES", devices)
         Try
@@ -190,6 +190,7 @@ Public Class ClientTests
             End Using
         Finally
             Environment.SetEnvironmentVariable("GARNELIA_WIN_DEVICES", Nothing)
+            File.Delete(devices)
         End Try
     End Sub
 
