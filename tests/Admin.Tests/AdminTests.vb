@@ -29,7 +29,7 @@ Public Class AdminTests
                 Using tree As Process = Process.Start(New ProcessStartInfo("xwininfo", "-root -tree") With {.UseShellExecute = False, .RedirectStandardOutput = True})
                     windows = tree.StandardOutput.ReadToEnd()
                 End Using
-                If windows.Contains("""OK""") Then Exit For
+                If windows.Contains("""GARNELIA-WIN Administrationskonsole""") Then Exit For
             Next
             p.Kill()
             Assert.Contains("""GARNELIA-WIN Administrationskonsole""", windows)
