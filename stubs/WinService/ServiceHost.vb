@@ -39,6 +39,8 @@ Public Class ServiceHost
     Friend ReadOnly SyncRoot As New Object
     Friend ReadOnly Devices As New Dictionary(Of Short, SimulatedDevice)
     Friend DB As SqlDatabase
+    ''' <summary>Keeps the slaves' current state spans ending at the present moment.</summary>
+    Private mSpanTimer As Timer
 
     ''' <summary>The database lives in dataFolder\SqlServer; a new one gets the schema and the seed file's lines.</summary>
     Public Sub New(dataFolder As String, database As String, seedFile As String)
@@ -72,9 +74,15 @@ Public Class ServiceHost
         mListener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         mListener.Start()
         Call New Thread(AddressOf Accept) With {.IsBackground = True}.Start()
+        mSpanTimer = New Timer(Sub()
+                                   SyncLock SyncRoot
+                                       DB.Execute("UPDATE [slaveData] SET [datEnd]=? WHERE [id] IN (SELECT [slaveDataId] FROM [currentSlaveState])", DateTime.Now)
+                                   End SyncLock
+                               End Sub, Nothing, 0, 10000)
     End Sub
 
     Public Sub [Stop]()
+        mSpanTimer.Dispose()
         mListener.Stop()
         SyncLock mClients
             mClients.ForEach(Sub(c) c.Close())

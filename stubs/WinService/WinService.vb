@@ -1,4 +1,4 @@
-' Stand-in for the WIN service's calls: one public method per call of WinServiceClient, same name.
+﻿' Stand-in for the WIN service's calls: one public method per call of WinServiceClient, same name.
 Imports System.Collections.Concurrent
 Imports System.Globalization
 Imports GARNELIA.WIN
@@ -181,8 +181,22 @@ Partial Public Class WinService
         Dim signal As Boolean = Enumerable.Range(1, 4).Any(Function(pos) states(pos - 1) <> SlaveTierState.Off AndAlso device.Tiers(pos - 1) = SlaveTierState.Off AndAlso
             mHost.DB.GetSqlResult("SELECT COUNT(*) FROM [slaveStateRef] WHERE [slaveId]=? AND [pos]=? AND [color]=?", 0, slaveId, pos, ORDER_SIGNAL_COLOR) > 0)
         device.Tiers = states
+        RecordStates(slaveId, states)
         If signal Then StartWaitingOrder(slaveId, OrderWaitForStartMode.OrderSignal)
         FireSlaveStateChangedEvent(slaveId)
+    End Sub
+
+    ''' <summary>The state history: the slave's current span of [slaveData] ends now and a new one begins (channel n: the state of tier n, 0 off).</summary>
+    Private Sub RecordStates(slaveId As Short, states As SlaveTierState())
+        Dim time As DateTime = DateTime.Now
+        mHost.DB.Execute("UPDATE [slaveData] SET [datEnd]=? WHERE [id]=(SELECT [slaveDataId] FROM [currentSlaveState] WHERE [slaveId]=?)", time, slaveId)
+        Dim channels As Integer() = Enumerable.Range(1, 4).Select(Function(pos) If(states(pos - 1) = SlaveTierState.Off, 0,
+            mHost.DB.GetSqlResult("SELECT [stateId] FROM [slaveStateRef] WHERE [slaveId]=? AND [pos]=? AND [blink]=?", 0, slaveId, pos, states(pos - 1) = SlaveTierState.Blink))).ToArray()
+        mHost.DB.Execute("INSERT INTO [slaveData] ([slaveId], [datStart], [datEnd], [channel1], [channel2], [channel3], [channel4], [error]) VALUES (?, ?, ?, ?, ?, ?, ?, 0)",
+                         slaveId, time, time, channels(0), channels(1), channels(2), channels(3))
+        Dim spanId As Integer = mHost.DB.GetLastInsertId()
+        mHost.DB.Execute("DELETE FROM [currentSlaveState] WHERE [slaveId]=?", slaveId)
+        mHost.DB.Execute("INSERT INTO [currentSlaveState] ([slaveId], [slaveDataId]) VALUES (?, ?)", slaveId, spanId)
     End Sub
 
     Friend Sub CountSignals(slaveId As Short, count As Integer)
