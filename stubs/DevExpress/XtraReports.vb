@@ -861,8 +861,27 @@ Namespace DevExpress.XtraReports.UI
         Public Property PaperKind As PaperKind = PaperKind.Letter
         Public Property Landscape As Boolean
         Public Property Margins As New Margins(100, 100, 100, 100)
+        Private mPageWidth As Integer
+        Private mPageHeight As Integer
+
+        ''' <summary>The page's width in report units: the paper's, or the one set for a custom paper.</summary>
         Public Property PageWidth As Integer
+            Get
+                Return If(PaperKind = PaperKind.Custom, mPageWidth, CInt(PageSize().Width / 96 * UnitsPerInch))
+            End Get
+            Set(value As Integer)
+                mPageWidth = value
+            End Set
+        End Property
+
         Public Property PageHeight As Integer
+            Get
+                Return If(PaperKind = PaperKind.Custom, mPageHeight, CInt(PageSize().Height / 96 * UnitsPerInch))
+            End Get
+            Set(value As Integer)
+                mPageHeight = value
+            End Set
+        End Property
         Public Property Version As String = ""
         Public Property ScriptsSource As String = ""
         Public Property ScriptLanguage As ScriptLanguage
@@ -891,7 +910,7 @@ Namespace DevExpress.XtraReports.UI
                 Case PaperKind.A4 : inches = New SizeF(8.27F, 11.69F)
                 Case PaperKind.A3 : inches = New SizeF(11.69F, 16.54F)
                 Case PaperKind.A2 : inches = New SizeF(16.54F, 23.39F)
-                Case PaperKind.Custom : inches = New SizeF(PageWidth / UnitsPerInch, PageHeight / UnitsPerInch)
+                Case PaperKind.Custom : inches = New SizeF(mPageWidth / UnitsPerInch, mPageHeight / UnitsPerInch)
                 Case Else : inches = New SizeF(8.5F, 11.0F)
             End Select
             Return If(Landscape, New SizeF(inches.Height * 96, inches.Width * 96), New SizeF(inches.Width * 96, inches.Height * 96))
@@ -1043,6 +1062,8 @@ Namespace DevExpress.XtraReports.UI
         End Sub
 
         Friend Function Print() As List(Of Page)
+            ' The first page header sees the first row.
+            If mReport.LoadRows().Count > 0 Then mReport.SetCurrentRow(0)
             NewPage()
             PrintBand(mReport.Bands(BandKind.ReportHeader), mReport.Margins.Left)
             PrintRows(mReport, mReport.Margins.Left)

@@ -1,7 +1,12 @@
 Namespace Reporting
 ''' <summary>
-''' Band events run from resource scripts named by string, not here.
+''' Rows are SlaveRuntimeFaultContitionDataRow; the header and detail texts come from the current row.
 ''' </summary>
 Public Class SlaveRuntimeFaultConditionReport
+
+    Private Sub PrintRow(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles PageHeaderBand.BeforePrint, Detail.BeforePrint
+        SlaveRuntimeReportTexts.PrintRow(Me)
+    End Sub
+
 End Class
 End Namespace

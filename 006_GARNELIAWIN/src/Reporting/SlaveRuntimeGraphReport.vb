@@ -1,9 +1,12 @@
-Imports DevExpress.XtraReports.UI
-
 Namespace Reporting
 ''' <summary>
-''' Layout and bindings live in the designer part; rows are SlaveRuntimeGraphDataRow.
+''' Rows are SlaveRuntimeGraphDataRow; the header and detail texts come from the current row.
 ''' </summary>
 Public Class SlaveRuntimeGraphReport
+
+    Private Sub PrintRow(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles PageHeader.BeforePrint, Detail.BeforePrint
+        SlaveRuntimeReportTexts.PrintRow(Me)
+    End Sub
+
 End Class
 End Namespace

@@ -2,7 +2,12 @@ Imports DevExpress.XtraReports.UI
 
 Namespace Reporting
 Public Class SlaveRuntimeJobsReport
+    Private Sub PageHeader_BeforePrint(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles PageHeader.BeforePrint
+        SlaveRuntimeReportTexts.PrintRow(Me)
+    End Sub
+
     Private Sub Detail_BeforePrint(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles Detail.BeforePrint
+        SlaveRuntimeReportTexts.PrintRow(Me)
         Dim reportRow = GetCurrentRow()
         If reportRow Is Nothing Then
             Detail.Visible = False
