@@ -318,6 +318,7 @@ Implements Export.ICustomXlsxExport
                 detailLabel.DataBindings.Add(New XRBinding(_C("Text"), dataSource, fm.PropertyName, fm.FormatString))
                 detailLabel.TextAlignment = fm.TextAlignment
                 detailLabel.Font = detailLabelDummy.GetEffectiveFont
+                detailLabel.Tag = fm
                 detailBand.Controls.Add(detailLabel)
 
 

@@ -1,0 +1,73 @@
+Imports System.IO
+Imports DevExpress.XtraPrinting
+Imports DevExpress.XtraPrinting.Preview
+Imports GARNELIA.WIN.Reporting
+Imports Xunit
+
+''' <summary>GARNELIA-WIN.exe (006): the reports of the modules, as Util.ShowReport shows them, and their exports.</summary>
+Public Class ReportsTests
+    Implements IDisposable
+
+    Private ReadOnly mMain As MainForm = StartClient()
+    Private ReadOnly mFile As String = Path.Combine(DataDir, "export.x")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        File.Delete(mFile)
+        StopClient()
+    End Sub
+
+    Private Function Runtime() As SlaveRuntimeDataSourceArgument
+        Return New SlaveRuntimeDataSourceArgument With {.SlaveIds = {1, 2}, .StartDate = Now.AddHours(-3), .EndDate = Now, .Selection = "Halle 1",
+            .ShiftFilterInfo = New DTO.ResolveSlaveShiftOptions}
+    End Function
+
+    ''' <summary>
+    ''' Shows the module's reports with the provider chosen; at idle time the dialogs are answered (OK,
+    ''' the export file's name, no to opening it) and the preview runs the commands, then closes.
+    ''' Returns the printed texts.
+    ''' </summary>
+    Private Function ShowReport(moduleInterface As Type, argument As Object, provider As String, ParamArray commands() As PrintingSystemCommand) As String
+        INI.SetValue(Configuration.UserConfigPath, "DefaultReport", moduleInterface.Name, provider)
+        Dim texts As String = Nothing
+        Dim answered As New HashSet(Of Form)
+        Dim handler As EventHandler =
+            Sub()
+                For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso answered.Add(x)).ToList()
+                    If TypeOf f Is ReportSelectionForm Then
+                        DirectCast(f, ReportSelectionForm).cmdOK.PerformClick()
+                    ElseIf TypeOf f Is PrintPreviewRibbonFormEx Then
+                        Dim preview = DirectCast(f, PrintPreviewRibbonFormEx)
+                        texts = String.Join("|", preview.PrintingSystem.Document.Pages.SelectMany(Function(p) p.Texts).Select(Function(t) t.Text))
+                        For Each cmd In commands
+                            preview.ExecCommand(cmd)
+                        Next
+                        preview.Close()
+                    ElseIf f.GetType().Name = "MessageBoxForm" Then
+                        f.DialogResult = DialogResult.No
+                    ElseIf f.AcceptButton IsNot Nothing Then
+                        For Each box In f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Concat({c})).OfType(Of ComboBox)().Where(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                            box.Text = mFile
+                        Next
+                        f.AcceptButton.PerformClick()
+                    End If
+                Next
+            End Sub
+        AddHandler Application.Idle, handler
+        Try
+            Reporting.Util.ShowReport(moduleInterface, argument, mMain)
+        Finally
+            RemoveHandler Application.Idle, handler
+        End Try
+        Return texts
+    End Function
+
+    <Fact>
+    Public Sub NotesReportListsTheCommentsAndExportsThemAsCsv()
+        MainModule.gDB.Execute("INSERT INTO [slaveStateMarker] ([slaveId], [datStart], [datEnd], [text], [color]) VALUES (?, ?, ?, ?, ?)", 2, Now.AddHours(-2), Now.AddHours(-1), "Werkzeug gewechselt", "FF0000")
+        Dim texts = ShowReport(GetType(ISlaveRuntimeReport), Runtime(), "SlaveRuntimeNotesReport", PrintingSystemCommand.ExportCsv)
+        Assert.StartsWith("Halle 1|Laufzeit - Kommentare|", texts)
+        Assert.Contains("|Werkzeug gewechselt|", texts)
+        Assert.Contains("Werkzeug gewechselt", File.ReadAllText(mFile))
+    End Sub
+
+End Class
