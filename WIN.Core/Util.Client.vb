@@ -7,7 +7,9 @@ Imports Newtonsoft.Json
 Partial Public Class Util
 
     ''' <summary>A colour of the database ("RRGGBB"), opaque.</summary>
+    ''' <summary>An empty text (no colour stored) gives Color.Empty.</summary>
     Public Shared Function ColorFromString(rgb As String) As Color
+        If String.IsNullOrEmpty(rgb) Then Return Color.Empty
         Return Color.FromArgb(&HFF000000 Or Integer.Parse(rgb, NumberStyles.HexNumber))
     End Function
 

@@ -50,7 +50,7 @@ CREATE TABLE [markerTemplate] ([id] INT IDENTITY(1,1) PRIMARY KEY, [name] NVARCH
 CREATE TABLE [slaveStateMarker] ([id] INT IDENTITY(1,1) PRIMARY KEY, [slaveId] INT, [datStart] DATETIME, [datEnd] DATETIME,
     [markerTemplateId] INT, [text] NVARCHAR(255), [color] NVARCHAR(8));
 
-CREATE TABLE [report] ([internalName] NVARCHAR(200) PRIMARY KEY, [definition] NTEXT, [displayName] NVARCHAR(200), [reportType] INT DEFAULT 0);
+CREATE TABLE [report] ([internalName] NVARCHAR(200) PRIMARY KEY, [definition] IMAGE, [displayName] NVARCHAR(200), [reportType] INT DEFAULT 0);
 
 -- [orderState]: the service's OrderState values; [waitMode]: the wait mode of a start on signal.
 CREATE TABLE [order] ([id] INT IDENTITY(1,1) PRIMARY KEY, [number] NVARCHAR(100), [reference] NVARCHAR(100),

@@ -932,7 +932,7 @@ Namespace DevExpress.XtraReports.UI
             Dim writer As New StreamWriter(stream)
             writer.WriteLine([GetType]().AssemblyQualifiedName)
             For Each c As XRControl In AllControls(Of XRControl)().Where(Function(x) x.Name <> "")
-                writer.WriteLine(String.Join(vbTab, c.Name, c.LeftF, c.TopF, c.WidthF, c.HeightF, c.Visible, c.Text.Replace(vbCr, "\r").Replace(vbLf, "\n")))
+                writer.WriteLine(String.Join(vbTab, c.Name, c.LeftF, c.TopF, c.WidthF, c.HeightF, c.Visible, If(c.Text, "").Replace(vbCr, "\r").Replace(vbLf, "\n")))
             Next
             writer.Flush()
         End Sub

@@ -9,10 +9,12 @@ Public Class ReportsTests
     Implements IDisposable
 
     Private ReadOnly mMain As MainForm = StartClient()
-    Private ReadOnly mFile As String = Path.Combine(DataDir, "export.x")
+    Private ReadOnly mFile As String = Path.Combine(DataDir, "export")
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        File.Delete(mFile)
+        For Each exported In Directory.GetFiles(DataDir, "export.*")
+            File.Delete(exported)
+        Next
         StopClient()
     End Sub
 
@@ -67,7 +69,63 @@ Public Class ReportsTests
         Dim texts = ShowReport(GetType(ISlaveRuntimeReport), Runtime(), "SlaveRuntimeNotesReport", PrintingSystemCommand.ExportCsv)
         Assert.StartsWith("Halle 1|Laufzeit - Kommentare|", texts)
         Assert.Contains("|Werkzeug gewechselt|", texts)
-        Assert.Contains("Werkzeug gewechselt", File.ReadAllText(mFile))
+        Assert.Contains("Werkzeug gewechselt", File.ReadAllText(mFile & ".csv"))
+    End Sub
+
+    <Fact>
+    Public Sub FaultConditionReportSumsTheMarkersPerFault()
+        MainModule.gDB.Execute("INSERT INTO [markerTemplate] ([name]) VALUES (?)", "Materialmangel")
+        Dim id = MainModule.gDB.GetSqlResult("SELECT MAX([id]) FROM [markerTemplate]", 0)
+        For Each hours In {2, 1}
+            MainModule.gDB.Execute("INSERT INTO [slaveStateMarker] ([slaveId], [datStart], [datEnd], [markerTemplateId]) VALUES (?, ?, ?, ?)", 1, Now.AddHours(-hours), Now.AddHours(-hours).AddMinutes(30), id)
+        Next
+        Dim texts = ShowReport(GetType(ISlaveRuntimeReport), Runtime(), "SlaveRuntimeFaultConditionReport")
+        Assert.Contains("|2|Materialmangel|1:00:00|" & MainModule.gService.GetSlaveConfigById(1).Name & "|", texts)
+    End Sub
+
+    <Fact>
+    Public Sub JobsReportShowsTheOrdersRunInThePeriodAndExportsThemAsXlsx()
+        MainModule.gDB.Execute("INSERT INTO [order] ([number], [reference], [slaveId], [targetAmount]) VALUES (?, ?, ?, ?)", "4711", "Welle 12", 1, 80)
+        MainModule.gService.StartOrder(MainModule.gDB.GetSqlResult("SELECT MAX([id]) FROM [order]", 0))
+        Dim texts = ShowReport(GetType(ISlaveRuntimeReport), Runtime(), "SlaveRuntimeJobsReport", PrintingSystemCommand.ExportXlsx)
+        Assert.Contains("|Welle 12|80|", texts)
+        Using book As New ClosedXML.Excel.XLWorkbook(mFile & ".xlsx")
+            Assert.Contains("Welle 12", book.Worksheet(1).CellsUsed().Select(Function(c) c.GetString()))
+        End Using
+    End Sub
+
+    Private Class GraphGenerator
+        Implements ISlaveRuntimeGraphGenerator
+
+        Public Function GetImages(size As Size, progressInfo As IProgress) As Image() Implements ISlaveRuntimeGraphGenerator.GetImages
+            Return {New Bitmap(size.Width, size.Height), New Bitmap(size.Width, size.Height)}
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub GraphReportPrintsAPictureOfEachGraphAndOffersNoExport()
+        Dim argument = Runtime()
+        argument.GraphGenerator = New GraphGenerator
+        Dim texts = ShowReport(GetType(ISlaveRuntimeReport), argument, "SlaveRuntimeGraphReport")
+        Assert.Contains("|Halle 1|Laufzeit - Grafik|", texts)
+    End Sub
+
+    <Fact>
+    Public Sub ControlCenterStatesReportShowsTheSlavesOfTheView()
+        Dim states = ShowReport(GetType(IControlCenterReport), New ControlCenterDataSourceArgument(1), "ControlCenterStatesReport")
+        Assert.Contains("|" & MainModule.gService.GetSlaveConfigById(1).Name & "|", states)
+    End Sub
+
+    <Fact>
+    Public Sub SavedLayoutIsTheCustomReportUntilReset()
+        Dim provider = Reporting.Util.GetReportProvider("SlaveRuntimeNotesReport")
+        Dim report = provider.GetPreparedReport(Nothing)
+        report.FindControl("CommentTitle", True).Text = "Bemerkung"
+        provider.SaveReport(report)
+        Assert.True(provider.IsCustomReport)
+        Assert.Contains("|Bemerkung|", ShowReport(GetType(ISlaveRuntimeReport), Runtime(), "SlaveRuntimeNotesReport"))
+        provider.ResetReport()
+        Assert.Equal("Kommentar", provider.GetPreparedReport(Nothing).FindControl("CommentTitle", True).Text)
     End Sub
 
 End Class

@@ -4,7 +4,11 @@ Namespace Reporting
 ''' </summary>
 Public Class SlaveRuntimeFaultConditionReport
 
-    Private Sub PrintRow(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles PageHeaderBand.BeforePrint, Detail.BeforePrint
+    Private Sub PrintHeader(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles PageHeaderBand.BeforePrint
+        SlaveRuntimeReportTexts.PrintHeader(Me)
+    End Sub
+
+    Private Sub PrintRow(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles Detail.BeforePrint
         SlaveRuntimeReportTexts.PrintRow(Me)
     End Sub
 

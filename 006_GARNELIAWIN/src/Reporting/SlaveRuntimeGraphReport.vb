@@ -1,11 +1,11 @@
 Namespace Reporting
 ''' <summary>
-''' Rows are SlaveRuntimeGraphDataRow; the header and detail texts come from the current row.
+''' Rows are SlaveRuntimeGraphDataRow; the header texts come from the current row.
 ''' </summary>
 Public Class SlaveRuntimeGraphReport
 
-    Private Sub PrintRow(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles PageHeader.BeforePrint, Detail.BeforePrint
-        SlaveRuntimeReportTexts.PrintRow(Me)
+    Private Sub PrintHeader(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles PageHeader.BeforePrint
+        SlaveRuntimeReportTexts.PrintHeader(Me)
     End Sub
 
 End Class

@@ -3,7 +3,7 @@ Imports DevExpress.XtraReports.UI
 Namespace Reporting
 Public Class SlaveRuntimeJobsReport
     Private Sub PageHeader_BeforePrint(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles PageHeader.BeforePrint
-        SlaveRuntimeReportTexts.PrintRow(Me)
+        SlaveRuntimeReportTexts.PrintHeader(Me)
     End Sub
 
     Private Sub Detail_BeforePrint(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles Detail.BeforePrint

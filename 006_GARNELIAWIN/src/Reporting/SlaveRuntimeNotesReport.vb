@@ -4,7 +4,11 @@ Namespace Reporting
 ''' </summary>
 Public Class SlaveRuntimeNotesReport
 
-    Private Sub PrintRow(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles PageHeader.BeforePrint, Detail.BeforePrint
+    Private Sub PrintHeader(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles PageHeader.BeforePrint
+        SlaveRuntimeReportTexts.PrintHeader(Me)
+    End Sub
+
+    Private Sub PrintRow(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles Detail.BeforePrint
         SlaveRuntimeReportTexts.PrintRow(Me)
     End Sub
 

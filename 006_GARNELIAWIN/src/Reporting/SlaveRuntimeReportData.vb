@@ -150,8 +150,8 @@ Namespace Reporting
             result.FaultConditionDuration = result.EndDate.Subtract(result.StartDate)
             ' The LEFT JOIN leaves this column null for markers without a template.
             result.FaultCondition = UtilOld.NTS(dr.Item(Translate._C("faultContition")))
-            result.Text = CStr(dr.Item(Translate._C("text")))
-            result.Color = GARNELIA.WIN.Util.ColorFromString(CStr(dr.Item(Translate._C("color"))))
+            result.Text = UtilOld.NTS(dr.Item(Translate._C("text")))
+            result.Color = GARNELIA.WIN.Util.ColorFromString(UtilOld.NTS(dr.Item(Translate._C("color"))))
             Return result
         End Function
 

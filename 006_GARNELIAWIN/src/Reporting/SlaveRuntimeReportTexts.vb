@@ -9,15 +9,20 @@ Namespace Reporting
     ''' </summary>
     Friend Module SlaveRuntimeReportTexts
 
-        Public Sub PrintRow(report As XtraReport)
+        Public Sub PrintHeader(report As XtraReport)
             Dim row As Object = report.GetCurrentRow()
             If row Is Nothing Then Return
             Dim header As Object = If(GetValue(row, "HeaderInfo"), row)
             SetText(report, "ViewNameLabel", If(GetValue(row, "Selection"), GetValue(header, "ViewName")))
             SetText(report, "ReportOptionsLabel", _T("Zeitraum: %1 - %2", GetValue(header, "ViewStartDate"), GetValue(header, "ViewEndDate")))
-            SetText(report, "SlaveNameLabel", GetValue(row, "SlaveName"))
             Dim clipWarning As XRControl = report.FindControl("ClipWarningLabel", True)
             If clipWarning IsNot Nothing Then clipWarning.Visible = CBool(If(GetValue(header, "AnyClipping"), False))
+        End Sub
+
+        Public Sub PrintRow(report As XtraReport)
+            Dim row As Object = report.GetCurrentRow()
+            If row Is Nothing Then Return
+            SetText(report, "SlaveNameLabel", GetValue(row, "SlaveName"))
             report.Bands(BandKind.Detail).Visible = CBool(GetValue(row, "IsDataRow"))
         End Sub
 
