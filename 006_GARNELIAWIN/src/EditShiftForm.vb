@@ -97,7 +97,7 @@ Public Class EditShiftForm
         ' A UserMessageException keeps the dialog open with DialogResult still Cancel. Any other
         ' exception propagates.
         Try
-            gService.SaveShiftCore(clonedDto, mode)
+            mShift.Id = gService.SaveShiftCore(clonedDto, mode).Id
         Catch ex As UserMessageException
             GlobalFunctions.MsgBox(ex.Message, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, Me)
             Return

@@ -422,14 +422,14 @@ Partial Public Class MainForm
 		ReloadMenuConfig()
 
 		' Falls auf Wunsch des Users ein Neustart der Applikation erforderlich ist:
-		If fSettings.mbRequireRestart Then
+		If fSettings.RequireRestart Then
 			Dim opt As New StartupOptions()
 			opt.WaitForProcess = Process.GetCurrentProcess.Id
 
 			Process.Start(Process.GetCurrentProcess.MainModule.FileName, opt.ToString)
 			Me.Close()
 
-		ElseIf fSettings.mbRequireExit Then
+		ElseIf fSettings.RequireExit Then
 			Me.Close()
 		End If
 	End Sub

@@ -136,9 +136,9 @@ Public Class ShiftAdministration
 		Next
 		Me.ShiftListBoxControl.DataSource = rows
 		Me.ShiftListBoxControl.TopIndex = currentTopIndex
-		' The offset moves the selection after a move. A result below 0 is clamped to the
-		' first row.
-		newSelectIndex = oldSelIndex + relativeFocusOffset
+		' The offset moves the selection after a move. The result is clamped to the last row,
+		' then a result below 0 to the first row.
+		newSelectIndex = Math.Min(oldSelIndex + relativeFocusOffset, rows.Count - 1)
 		If newSelectIndex < 0 Then newSelectIndex = 0
 		Me.ShiftListBoxControl.SelectedIndex = newSelectIndex
 		Me.ShiftListBoxControl.MakeItemVisible(Me.ShiftListBoxControl.SelectedIndex)

@@ -493,7 +493,7 @@ Partial Public Class frmSettings
 
 #End Region
 
-    Private Sub SaveLinkFileButton_Click(sender As Object, e As EventArgs)
+    Private Sub SaveLinkFileButton_Click(sender As Object, e As EventArgs) Handles SaveLinkFileButton.Click
         Dim connExport = Util.GetConnectInfoExport()
         ' The link file receives the encrypted form of the password.
         connExport.Password = Encryption.EncryptSymmetricPW(connExport.Password)
@@ -510,11 +510,11 @@ Partial Public Class frmSettings
         End Try
     End Sub
 
-    Private Sub Page09OffTextColorButton_Click(sender As Object, e As EventArgs)
+    Private Sub Page09OffTextColorButton_Click(sender As Object, e As EventArgs) Handles Page09OffTextColorButton.Click
         SetBackColorFromPicker(Page09OffTextColor)
     End Sub
 
-    Private Sub Page09ErrorTextColorButton_Click(sender As Object, e As EventArgs)
+    Private Sub Page09ErrorTextColorButton_Click(sender As Object, e As EventArgs) Handles Page09ErrorTextColorButton.Click
         SetBackColorFromPicker(Page09ErrorTextColor)
     End Sub
 
@@ -575,7 +575,7 @@ Partial Public Class frmSettings
         Return stateNames
     End Function
 
-    Private Sub RgSchichtComboboxDefault_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub RgSchichtComboboxDefault_SelectedIndexChanged(sender As Object, e As EventArgs) Handles SchichtComboboxDefaultRadioGroup.SelectedIndexChanged
         Dim nsel = SchichtComboboxDefaultRadioGroup.SelectedIndex
         ' The stored setting is the item's Value, not its position in the radio group.
         Dim sel = CInt(SchichtComboboxDefaultRadioGroup.Properties.Items.Item(nsel).Value)

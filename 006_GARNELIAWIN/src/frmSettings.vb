@@ -38,11 +38,11 @@ Partial Public Class frmSettings
     '========================================================================================================='
     ' Deklarationen für Systemdaten 
     '========================================================================================================='
-    Friend mbRequireRestart As Boolean
+    Private mbRequireRestart As Boolean
     ''' <summary>
     ''' Both flags start False with each new form instance.
     ''' </summary>
-    Friend mbRequireExit As Boolean
+    Private mbRequireExit As Boolean
 
     Private msViewMain As Object
     Private msViewN As Object

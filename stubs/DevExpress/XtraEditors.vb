@@ -1149,6 +1149,16 @@ Namespace DevExpress.XtraEditors
             End Get
         End Property
 
+        ''' <summary>An index outside the list selects nothing.</summary>
+        Public Overrides Property SelectedIndex As Integer
+            Get
+                Return MyBase.SelectedIndex
+            End Get
+            Set(value As Integer)
+                MyBase.SelectedIndex = If(value >= 0 AndAlso value < Items.Count, value, -1)
+            End Set
+        End Property
+
         Public Sub MakeItemVisible(index As Integer)
             If index >= 0 AndAlso index < Items.Count AndAlso (index < TopIndex OrElse index >= TopIndex + Math.Max(ClientSize.Height \ Math.Max(ItemHeight, 1), 1)) Then TopIndex = index
         End Sub

@@ -64,8 +64,9 @@ Public NotInheritable Class Server
         Return da
     End Function
 
-    ''' <summary>T-SQL to SQLite: TOP n, ISNULL, identity, NEWID, qualified SET targets and the DDL types.</summary>
+    ''' <summary>T-SQL to SQLite: DBCC SHRINKDATABASE, TOP n, ISNULL, identity, NEWID, qualified SET targets and the DDL types.</summary>
     Public Shared Function Rewrite(sql As String) As String
+        If Regex.IsMatch(sql, "^\s*DBCC\s+SHRINKDATABASE\b", RegexOptions.IgnoreCase) Then Return "VACUUM"
         Dim top As Match = Regex.Match(sql, "^(\s*SELECT\s+)TOP\s*\(?\s*(\d+)\s*\)?\s", RegexOptions.IgnoreCase)
         If top.Success Then sql = top.Groups(1).Value & sql.Substring(top.Length) & " LIMIT " & top.Groups(2).Value
         sql = Regex.Replace(sql, "^(\s*UPDATE\s+\[?(\w+)\]?\s+SET\s+)\[?\2\]?\.", "$1", RegexOptions.IgnoreCase)
