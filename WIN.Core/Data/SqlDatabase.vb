@@ -106,7 +106,9 @@ Namespace Data
         End Function
 
         Public Function FillDataTable(da As DbDataAdapter, dt As DataTable) As Integer
-            Return Run(Function() da.Fill(dt))
+            Dim count As Integer = Run(Function() da.Fill(dt))
+            SqlServer.Server.UseInt32(dt)
+            Return count
         End Function
 
         Public Function UpdateDataTable(da As DbDataAdapter, dt As DataTable) As Integer

@@ -64,6 +64,20 @@ Public NotInheritable Class Server
         Return da
     End Function
 
+    ''' <summary>SQL Server reads INT columns as Int32; SQLite reads its integers (the keys too) as Int64.</summary>
+    Public Shared Sub UseInt32(dt As DataTable)
+        For Each c As DataColumn In dt.Columns.Cast(Of DataColumn).Where(Function(col) col.DataType Is GetType(Long)).ToList()
+            Dim int32 As DataColumn = dt.Columns.Add(c.ColumnName & "#", GetType(Integer))
+            For Each r As DataRow In dt.Rows
+                r(int32) = If(IsDBNull(r(c)), DBNull.Value, CObj(CInt(r(c))))
+            Next
+            int32.SetOrdinal(c.Ordinal)
+            dt.Columns.Remove(c)
+            int32.ColumnName = c.ColumnName
+            dt.AcceptChanges()
+        Next
+    End Sub
+
     ''' <summary>T-SQL to SQLite: DBCC SHRINKDATABASE, TOP n, ISNULL, identity, NEWID, qualified SET targets and the DDL types.</summary>
     Public Shared Function Rewrite(sql As String) As String
         If Regex.IsMatch(sql, "^\s*DBCC\s+SHRINKDATABASE\b", RegexOptions.IgnoreCase) Then Return "VACUUM"

@@ -31,8 +31,11 @@ Partial Public Class WinService
         WriteXmlConfig("NotifyMailSetting", setting)
     End Sub
 
+    ''' <summary>Port 8080 until one is saved.</summary>
     Public Function GetSslProxyConfiguration() As ProxyConfiguration
-        Return ReadXmlConfig(Of ProxyConfiguration)("SslProxyConfiguration")
+        Dim config As ProxyConfiguration = ReadXmlConfig(Of ProxyConfiguration)("SslProxyConfiguration")
+        If config.Port = 0 Then config.Port = 8080
+        Return config
     End Function
 
     ''' <summary>The stand-in checks only that the proxy accepts a connection.</summary>

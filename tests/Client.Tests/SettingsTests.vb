@@ -1,0 +1,266 @@
+Imports System.ComponentModel
+Imports System.IO
+Imports System.Xml.Linq
+Imports GARNELIA.WIN.DB.DTO
+Imports GARNELIA.WIN.DTO
+Imports Xunit
+
+''' <summary>GARNELIA-WIN.exe (006): the settings dialog's pages and the shift administration.</summary>
+Public Class SettingsTests
+    Implements IDisposable
+
+    Private ReadOnly mIniFiles As New Dictionary(Of String, String)
+
+    Public Sub New()
+        StartClient()
+        For Each file In {Configuration.UserConfigPath, Configuration.DBINIPath}
+            mIniFiles(file) = If(IO.File.Exists(file), IO.File.ReadAllText(file), Nothing)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each file In mIniFiles
+            If file.Value Is Nothing Then IO.File.Delete(file.Key) Else IO.File.WriteAllText(file.Key, file.Value)
+        Next
+        StopClient()
+    End Sub
+
+    ''' <summary>Shows the dialog on the page (a button clicks only while it can be seen).</summary>
+    Private Shared Function OpenSettings(Optional page As Func(Of frmSettings, TabPage) = Nothing) As frmSettings
+        Dim form As New frmSettings
+        form.Show()
+        If page IsNot Nothing Then form.tabSettings.SelectedTab = page(form)
+        Return form
+    End Function
+
+    ''' <summary>Runs the action; the first new window is handed to fill at idle time (which closes it).</summary>
+    Private Shared Sub Fill(action As Action, fill As Action(Of Form))
+        Dim known = Application.OpenForms.Cast(Of Form).ToList()
+        Dim handler As EventHandler = Nothing
+        handler = Sub()
+                      Dim dialog = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible AndAlso Not known.Contains(f))
+                      If dialog Is Nothing Then Return
+                      RemoveHandler Application.Idle, handler
+                      fill(dialog)
+                  End Sub
+        AddHandler Application.Idle, handler
+        Try
+            action()
+        Finally
+            RemoveHandler Application.Idle, handler
+        End Try
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(form As Form, name As String) As T
+        Return DirectCast(form.Controls.Find(name, True).First(), T)
+    End Function
+
+    <Fact>
+    Public Sub SettingsAreSavedAndShownAgain()
+        Using f = OpenSettings()
+            f.chkShowOnlyTray.Checked = True
+            f.PageCommomAutostartModuleComboBox.SelectedIndex = 2
+            f.PageCommonAutostartTimeComboBox.SelectedIndex = 3
+            f.chkAutostartFullscreen.Checked = True
+            f.Page01AutostartViewListBox.SelectedIndex = 1
+            f.SchichtComboboxDefaultRadioGroup.SelectedIndex = 1
+            f.Page09OffTextCombo.EditValue = "Stillstand"
+            f.Page09OffTextColor.BackColor = Color.Blue
+            f.optCustomSound.Checked = True
+            f.txtSoundFile.Text = "/tmp/signal.wav"
+            f.txtCompanyName.Text = "Muster GmbH"
+            f.chkUseMarkerTouchUI.Checked = True
+            DirectCast(f.grdHideModule.DataSource, IList)(5).Enabled = False
+            f.cmdOK.PerformClick()
+        End Using
+        Dim startup As New StartupOptions()
+        Assert.Equal(StartupOptions.AutostartModules.Productiveness, startup.AutostartModule)
+        Assert.True(startup.AutostartFullscreen)
+        Assert.Equal("3", startup.AutostartTime)
+        Assert.Equal(DefaultShiftComboboxEntryOldOptions.ApplyNone, ConfigurationOld.DefaultShiftComboboxEntry)
+        Assert.Equal("Stillstand", MainModule.gService.GetClientSetting(False).SlaveStateOffText)
+        Assert.False(Configuration.UserPermission.CanOpenRoutingModul)
+        Using f = OpenSettings()
+            Assert.True(f.chkShowOnlyTray.Checked)
+            Assert.Equal("Produktivität", f.PageCommomAutostartModuleComboBox.Text)
+            Assert.Equal(1, f.Page01AutostartViewListBox.SelectedIndex)
+            Assert.Equal("Stillstand", f.Page09OffTextCombo.Text)
+            Assert.Equal(Color.Blue.ToArgb(), f.Page09OffTextColor.BackColor.ToArgb())
+            Assert.True(f.optCustomSound.Checked AndAlso f.txtSoundFile.Enabled)
+            Assert.Equal("/tmp/signal.wav", f.txtSoundFile.Text)
+            Assert.Equal("Muster GmbH", f.txtCompanyName.Text)
+            Assert.True(f.chkUseMarkerTouchUI.Checked)
+            Assert.False(DirectCast(f.grdHideModule.DataSource, IList)(5).Enabled)
+            f.Page09OffTextCombo.EditValue = "Aus"
+            f.cmdOK.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LanguageChangeRequiresARestart()
+        Using f = OpenSettings()
+            f.PageCommonLanguageSelectComboBox.SelectedItem = "English"
+            Assert.Contains("Neustart", Answer(AddressOf f.cmdOK.PerformClick, "Yes"))
+            Assert.True(f.RequireRestart)
+        End Using
+        Assert.Equal("en", INI.GetValue(Configuration.UserConfigPath, "Settings", "Language", ""))
+    End Sub
+
+    <Fact>
+    Public Sub ViewsAreCopiedMovedAndDeleted()
+        Using f = OpenSettings(Function(s) s.Page02Views)
+            Dim names = Function() DirectCast(f.Page02ViewGrid.DataSource, List(Of ViewInfo)).Select(Function(v) v.Name).ToList()
+            Dim before = names()
+            f.Page02ViewGridView.FocusedRowHandle = 0
+            Fill(AddressOf f.Page02CopyViewButton.PerformClick, Sub(d) Find(Of Button)(d, "btnOk").PerformClick())
+            Assert.Equal(before.Concat({"Kopie von " & before(0)}), names())
+            Assert.Equal(before.Count, f.Page02ViewGridView.FocusedRowHandle)
+            f.Page02MoveViewUpButton.PerformClick()
+            Assert.Equal("Kopie von " & before(0), names()(before.Count - 1))
+            f.Page02ViewGridView.FocusedRowHandle = before.Count - 1
+            Answer(AddressOf f.Page02DeleteViewButton.PerformClick, "Yes")
+            Assert.Equal(before, names())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MailAndProxySettingsAreKeptByTheService()
+        Using f = OpenSettings(Function(s) s.tabNotifies)
+            Fill(AddressOf f.btnEditSmtp.PerformClick, Sub(d)
+                                                          Find(Of CheckBox)(d, "chkEnabled").Checked = True
+                                                          Find(Of TextBox)(d, "txtServer").Text = "mail.example"
+                                                          Find(Of TextBox)(d, "txtSender").Text = "win@example.de"
+                                                          Find(Of TextBox)(d, "txtReceiver").Text = "kein Empfänger"
+                                                          Assert.Contains("gültige", Answer(AddressOf Find(Of Button)(d, "btnOk").PerformClick, "OK"))
+                                                          Find(Of TextBox)(d, "txtReceiver").Text = "a@example.de; b@example.de"
+                                                          Find(Of Button)(d, "btnOk").PerformClick()
+                                                      End Sub)
+            Assert.True(f.chkEnableSmtp.Checked)
+            Assert.Equal("win@example.de", f.txtSmtpSender.Text)
+            Assert.True(MainModule.gService.IsNotifyMailEnabled())
+            Dim port = INI.GetValue(Configuration.DBConfigPath, "Service", "Port", 0)
+            Fill(Sub() DirectCast(f.tabNotifies.Controls("btnProxy"), Button).PerformClick(), Sub(d)
+                                                                                 Dim proxy = DirectCast(d, WebAPIProxyForm)
+                                                                                 proxy.txtServer.Text = "127.0.0.1"
+                                                                                 proxy.txtPort.Value = port
+                                                                                 Assert.Contains("erfolgreich", Answer(AddressOf proxy.btnCheck.PerformClick, "OK"))
+                                                                                 proxy.btnOk.PerformClick()
+                                                                             End Sub)
+            Assert.Equal(port, MainModule.gService.GetSslProxyConfiguration().Port)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SoundOptionsEnableTheirButtons()
+        Using f = OpenSettings(Function(s) s.tabSound)
+            f.optNoSound.Checked = True
+            Assert.False(f.btnPlaySoundFile.Enabled OrElse f.btnSearchSoundFile.Enabled)
+            f.optSystemSound.Checked = True
+            Assert.True(f.btnPlaySoundFile.Enabled)
+            Assert.False(f.txtSoundFile.Enabled)
+            f.optCustomSound.Checked = True
+            f.btnPlaySoundFile.PerformClick()
+            f.btnStopSoundFile.PerformClick()
+            Assert.True(f.btnSearchSoundFile.Enabled AndAlso f.btnStopSoundFile.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DevicesAreExportedDeletedAndImportedAgain()
+        Dim file = Path.Combine(DataDir, "devices.xml")
+        frmSettings.ExportDevices(file)
+        ' The slaves stay in the database, and reading an existing slave (SlaveDevice's Short id) fails on the stand-in's Int32 ids.
+        Dim xml = XDocument.Load(file)
+        Assert.Equal(MainModule.gDB.GetSqlResult("SELECT COUNT(*) FROM [slaveDevice]", 0), xml.Root.Elements("slave").Count())
+        xml.Root.Elements("slave").Remove()
+        xml.Save(file)
+        Dim master = MainModule.gService.GetAllMasterDevices().Single()
+        Using f = OpenSettings(Function(s) s.tabSlaves)
+            Assert.Equal(master.Name, DirectCast(f.grdDevices.DataSource, IList)(0).DeviceName)
+            Answer(AddressOf f.btnDeleteDevice.PerformClick, "Yes")
+            Assert.Empty(DirectCast(f.grdDevices.DataSource, IList))
+        End Using
+        Assert.Equal(0, MainModule.gDB.GetSqlResult("SELECT COUNT(*) FROM [slaveDevice] WHERE [masterId]<>0", 0))
+        Dim result = New Helper.DeviceImportHandler().ImportFile(file)
+        Assert.True(result.ImportSuccessfull, result.Error?.ToString())
+        Dim imported = MainModule.gService.GetAllMasterDevices().Single()
+        Assert.Equal(master.MacId, imported.MacId)
+        Assert.Equal(master.Name, imported.Name)
+        MainModule.gDB.Execute("UPDATE [slaveDevice] SET [masterId]=? WHERE [masterId]=0", imported.Id)
+    End Sub
+
+    <Fact>
+    Public Sub CompressShrinksTheDatabase()
+        Using f = OpenSettings(Function(s) s.tabMaintain)
+            Assert.Contains("komprimiert", Answer(AddressOf f.cmdCompress.PerformClick, "OK"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MarkerTemplatesMoveUpAndDownAndAreDeleted()
+        For Each name In {"Rüsten A", "Rüsten B", "Rüsten C"}
+            MainModule.gApp.BO.MarkerTemplate.Save(New MarkerTemplateProperties With {.Name = name, .Text = name, .Color = Color.Red})
+        Next
+        Using f = OpenSettings(Function(s) s.tabMarkerTemplate)
+            Dim names = Function() DirectCast(f.grdMarkerTemplate.DataSource, List(Of MarkerTemplateProperties)).Select(Function(t) t.Name).Where(Function(n) n.StartsWith("Rüsten")).ToList()
+            f.viewMarkerTemplate.FocusedRowHandle = DirectCast(f.grdMarkerTemplate.DataSource, List(Of MarkerTemplateProperties)).FindIndex(Function(t) t.Name = "Rüsten A")
+            f.btnMoveDownMarkerTemplate.PerformClick()
+            Assert.Equal({"Rüsten B", "Rüsten A", "Rüsten C"}, names())
+            f.btnMoveDownMarkerTemplate.PerformClick()
+            f.btnMoveUpMarkerTemplate.PerformClick()
+            f.btnMoveUpMarkerTemplate.PerformClick()
+            Assert.Equal({"Rüsten A", "Rüsten B", "Rüsten C"}, names())
+            Answer(AddressOf f.btnDeleteMarkerTemplate.PerformClick, "Yes")
+            Assert.Equal({"Rüsten B", "Rüsten C"}, names())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShiftsAreAddedCopiedMovedAndDeleted()
+        Using f = OpenSettings(Function(s) s.tabShift)
+            Dim admin = f.ShiftAdministration
+            Dim save = Sub(d As Form, name As String)
+                           Dim edit = DirectCast(d, EditShiftForm)
+                           edit.ShiftNameText.EditValue = name
+                           If name = "Früh" Then DirectCast(edit.ShiftTimesGridControl.DataSource, IBindingList).Add(New EditShiftForm.ShiftTimeRow(New ShiftTime With {.StartTime = #6:00:00 AM#, .EndTime = #2:00:00 PM#}))
+                           edit.AcceptDialogButton.PerformClick()
+                       End Sub
+            Fill(AddressOf admin.AddShiftButton.PerformClick, Sub(d) save(d, "Früh"))
+            Assert.Equal("Früh", admin.ShiftListBoxControl.SelectedItem.Name)
+            Fill(AddressOf admin.CopyShiftButton.PerformClick, Sub(d) save(d, "Spät"))
+            Assert.Equal("Spät", admin.ShiftListBoxControl.SelectedItem.Name)
+            Assert.Equal(1, MainModule.gService.GetShiftById(admin.ShiftListBoxControl.SelectedItem.ShiftId).ShiftTimes.Count)
+            admin.MoveUpShiftButton.PerformClick()
+            Assert.Equal({"Spät", "Früh"}, MainModule.gService.GetShiftAdministrationInfo().Select(Function(s) s.ShiftName))
+            Answer(AddressOf admin.DeleteShiftButton.PerformClick, "Yes")
+            admin.ShiftListBoxControl.SelectedIndex = 0
+            Answer(AddressOf admin.DeleteShiftButton.PerformClick, "Yes")
+            Assert.Empty(MainModule.gService.GetShiftAdministrationInfo())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShiftTimesMustBeInOrderAndMustNotOverlap()
+        Using edit As New EditShiftForm
+            Dim times = DirectCast(edit.ShiftTimesGridControl.DataSource, IBindingList)
+            Dim messages As New List(Of String)
+            Fill(Sub() edit.ShowDialog(EditShiftForm.EditMode.AddNew, Nothing, Nothing),
+                 Sub(d)
+                     Dim first As New ShiftTime With {.StartTime = #2:00:00 PM#, .EndTime = #6:00:00 AM#}
+                     times.Add(New EditShiftForm.ShiftTimeRow(first))
+                     times.Add(New EditShiftForm.ShiftTimeRow(New ShiftTime With {.StartTime = #6:00:00 AM#, .EndTime = #2:00:00 PM#}))
+                     ' Leaving a row checks all times: first misordered, then (13:00-22:00) overlapping.
+                     edit.ShiftTimesGridControl.RefreshDataSource()
+                     edit.ViewShiftTimes.FocusedRowHandle = 0
+                     messages.Add(Answer(Sub() edit.ViewShiftTimes.FocusedRowHandle = 1, "No"))
+                     first.StartTime = #1:00:00 PM#
+                     first.EndTime = #10:00:00 PM#
+                     messages.Add(Answer(Sub() edit.ViewShiftTimes.FocusedRowHandle = 0, "No"))
+                     edit.Close()
+                 End Sub)
+            Assert.Contains("Endzeit darf nicht vor der Startzeit", messages(0))
+            Assert.Contains("überschneidet", messages(1))
+        End Using
+    End Sub
+
+End Class
