@@ -240,6 +240,40 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub ConfigurationPasswordIsSetAndDeleted()
+        Using f = OpenSettings(Function(s) s.tabHideModule)
+            Assert.False(f.btnDeletePassword.Enabled)
+            Fill(AddressOf f.btnEnterPassword.PerformClick, Sub(d)
+                                                               Find(Of TextBox)(d, "txtNew").Text = "geheim"
+                                                               Find(Of TextBox)(d, "txtRepeat").Text = "geheim"
+                                                               Find(Of Button)(d, "btnOk").PerformClick()
+                                                           End Sub)
+            Assert.Equal(PasswordUtil.GetPasswordChecksum("geheim"), ConfigurationOld.GetConfigPassword(MainModule.gDB))
+            Answer(AddressOf f.btnDeletePassword.PerformClick, "Yes")
+            Assert.Equal("", ConfigurationOld.GetConfigPassword(MainModule.gDB))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShiftsAreAssignedToASlave()
+        Dim night = MainModule.gService.SaveShiftCore(New Shift With {.Name = "Nacht", .ShiftTimes = {New ShiftTime With {.StartTime = #10:00:00 PM#, .EndDayOfWeek = 2, .EndTime = #6:00:00 AM#}}.ToList()}, SaveDTOMode.SimpleSave)
+        Dim saw = MainModule.gService.GetSlaveConfigByMacId("0483A1")
+        Using config As New frmConfigSlave
+            Fill(Sub() config.ShowSlaveConfig(saw.MacId, saw.DeviceType, 0, Nothing, False, Nothing, 30),
+                 Sub(d)
+                     config.SlaveConfig.tabSlaveConfig.SelectedTab = config.SlaveConfig.tabShiftAssignment
+                     Fill(AddressOf config.SlaveConfig.EditShiftAssignmentButton.PerformClick, Sub(a)
+                                                                                                  Find(Of CheckedListBox)(a, "lstShifts").SetItemChecked(0, True)
+                                                                                                  Find(Of Button)(a, "btnOk").PerformClick()
+                                                                                              End Sub)
+                     d.Close()
+                 End Sub)
+        End Using
+        Assert.Equal(night.Id, MainModule.gService.GetSlaveConfigShiftInfo(saw.Id).Single(Function(s) s.ValidTo Is Nothing).ShiftId)
+        MainModule.gService.DeleteShift(night.Id.Value)
+    End Sub
+
+    <Fact>
     Public Sub ShiftTimesMustBeInOrderAndMustNotOverlap()
         Using edit As New EditShiftForm
             Dim times = DirectCast(edit.ShiftTimesGridControl.DataSource, IBindingList)
