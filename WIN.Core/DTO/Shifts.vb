@@ -17,11 +17,11 @@ Namespace DTO
         End Function
     End Class
 
-    ''' <summary>A working time of a shift: days 1 = Monday ... 7 = Sunday.</summary>
+    ''' <summary>A working time of a shift: days 1 = Monday ... 7 = Sunday (0 in a new one: not chosen yet).</summary>
     Public Class ShiftTime
         Public Property Id As Integer?
-        Public Property StartDayOfWeek As Integer = 1
-        Public Property EndDayOfWeek As Integer = 1
+        Public Property StartDayOfWeek As Integer
+        Public Property EndDayOfWeek As Integer
         ''' <summary>The time of day (the date is not used).</summary>
         Public Property StartTime As DateTime
         Public Property EndTime As DateTime

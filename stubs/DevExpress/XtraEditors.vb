@@ -1131,6 +1131,10 @@ Namespace DevExpress.XtraEditors
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
 
+        Public Sub New()
+            FormattingEnabled = True
+        End Sub
+
         Public ReadOnly Property AppearanceSelected As New AppearanceObject
         Public ReadOnly Property Appearance As New AppearanceObject
         Public ReadOnly Property LookAndFeel As New LookAndFeel.UserLookAndFeel
@@ -1148,6 +1152,15 @@ Namespace DevExpress.XtraEditors
                 Return Items.Count
             End Get
         End Property
+
+        ''' <summary>Without a DisplayMember an item shows the field of its template's first element.</summary>
+        Protected Overrides Sub OnFormat(e As ListControlConvertEventArgs)
+            Dim field As String = Templates.SelectMany(Function(t) t.Elements).Select(Function(el) el.FieldName).FirstOrDefault()
+            If DisplayMember = "" AndAlso field <> "" AndAlso e.ListItem IsNot Nothing Then
+                e.Value = TypeDescriptor.GetProperties(e.ListItem).Find(field, True)?.GetValue(e.ListItem)
+            End If
+            MyBase.OnFormat(e)
+        End Sub
 
         ''' <summary>An index outside the list selects nothing.</summary>
         Public Overrides Property SelectedIndex As Integer

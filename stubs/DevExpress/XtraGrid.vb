@@ -92,7 +92,9 @@ Namespace DevExpress.XtraGrid
                 Return mDataSource
             End Get
             Set(value As Object)
+                If TypeOf mDataSource Is IBindingList Then RemoveHandler DirectCast(mDataSource, IBindingList).ListChanged, AddressOf DataSourceListChanged
                 mDataSource = value
+                If TypeOf value Is IBindingList Then AddHandler DirectCast(value, IBindingList).ListChanged, AddressOf DataSourceListChanged
                 If MainView IsNot Nothing Then MainView.RefreshData()
             End Set
         End Property
@@ -105,6 +107,11 @@ Namespace DevExpress.XtraGrid
 
         Public Sub RefreshDataSource()
             If MainView IsNot Nothing Then MainView.RefreshData()
+        End Sub
+
+        ''' <summary>A binding list's added and removed rows show at once (a changed value is shown where it was edited).</summary>
+        Private Sub DataSourceListChanged(sender As Object, e As ListChangedEventArgs)
+            If e.ListChangedType <> ListChangedType.ItemChanged AndAlso Not (MainView?.AddingRow).GetValueOrDefault() Then RefreshDataSource()
         End Sub
 
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
@@ -865,8 +872,15 @@ Namespace DevExpress.XtraGrid.Views.Grid
             RefreshData()
         End Sub
 
+        ''' <summary>The column's field; a nested one ("Dto.StartTime") through the outer property's value.</summary>
         Private Function FindProperty(column As GridColumn) As PropertyDescriptor
-            Return If(mProps Is Nothing OrElse column Is Nothing, Nothing, mProps.Find(column.FieldName, True))
+            If mProps Is Nothing OrElse column Is Nothing Then Return Nothing
+            Dim path As String() = If(column.FieldName, "").Split("."c)
+            Dim prop As PropertyDescriptor = mProps.Find(path(0), True)
+            For Each name As String In path.Skip(1)
+                If prop IsNot Nothing Then prop = NestedProperty.Create(prop, name)
+            Next
+            Return prop
         End Function
 
         Private Sub SetFocus(rowHandle As Integer)
@@ -903,24 +917,51 @@ Namespace DevExpress.XtraGrid.Views.Grid
             End If
         End Sub
 
-        ''' <summary>Takes an edited grid cell's text into the row.</summary>
+        Friend Property AddingRow As Boolean
+
+        ''' <summary>The empty row under the rows that adds one to a binding list when a cell of it is edited.</summary>
+        Private ReadOnly Property ShowsNewItemRow As Boolean
+            Get
+                Return OptionsView.NewItemRowPosition <> NewItemRowPosition.None AndAlso IsEditable AndAlso TypeOf mList Is IBindingList AndAlso DirectCast(mList, IBindingList).AllowNew
+            End Get
+        End Property
+
+        ''' <summary>Takes an edited grid cell's text into the row (a lookup's text as its value); in the new-item row into a new row.</summary>
         Friend Sub PostCell(gridRow As Integer, gridColumn As Integer)
-            If Not IsDataRow(gridRow) Then Return
+            Dim newRow As Boolean = gridRow = mIndex.Count AndAlso ShowsNewItemRow
+            If Not IsDataRow(gridRow) AndAlso Not newRow Then Return
             Dim column As GridColumn = DirectCast(GridControl.Columns(gridColumn).Tag, GridColumn)
             Dim prop As PropertyDescriptor = FindProperty(column)
             If prop Is Nothing Then Return
             Dim cell As Object = GridControl.Rows(gridRow).Cells(gridColumn).Value
             Dim value As Object = cell
+            Dim lookUp As RepositoryItemLookUpEdit = TryCast(column.ColumnEdit, RepositoryItemLookUpEdit)
             Try
                 Dim target As Type = If(Nullable.GetUnderlyingType(prop.PropertyType), prop.PropertyType)
                 If cell Is Nothing OrElse cell.ToString() = "" Then
                     value = Nothing
+                ElseIf lookUp IsNot Nothing Then
+                    value = lookUp.GetRows().Cast(Of Object).Select(Function(r) lookUp.GetValue(r)).FirstOrDefault(Function(v) lookUp.GetDisplayText(v) = cell.ToString())
+                    If value Is Nothing Then Return
                 ElseIf Not target.IsInstanceOfType(cell) Then
                     value = TypeDescriptor.GetConverter(target).ConvertFromString(cell.ToString())
                 End If
             Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex.InnerException Is FormatException
                 Return
             End Try
+            If newRow Then
+                If value Is Nothing Then Return
+                AddingRow = True
+                Dim item As Object = DirectCast(mList, IBindingList).AddNew()
+                TryCast(mList, ICancelAddNew)?.EndNew(mList.Count - 1)
+                AddingRow = False
+                prop.SetValue(item, value)
+                GridControl.BeginInvoke(New MethodInvoker(Sub()
+                                                              RefreshData()
+                                                              FocusedRowHandle = mIndex.IndexOf(mList.IndexOf(item))
+                                                          End Sub))
+                Return
+            End If
             SetRowCellValue(gridRow, column, value)
         End Sub
 
@@ -1051,6 +1092,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 If Not style.Appearance.ForeColor.IsEmpty Then grid.Rows(index).DefaultCellStyle.ForeColor = style.Appearance.ForeColor
                 ApplyFormatRules(grid.Rows(index), mList(i))
             Next
+            If shown.Count > 0 AndAlso ShowsNewItemRow Then grid.Rows.Add()
             If mIndex.Count > 0 OrElse mFocused <> GridControl.InvalidRowHandle Then
                 SetFocus(If(mIndex.Count > 0, Math.Min(Math.Max(mFocused, 0), mIndex.Count - 1), GridControl.InvalidRowHandle))
             End If
@@ -1149,6 +1191,67 @@ Namespace DevExpress.XtraGrid.Views.BandedGrid
         Inherits GridView
 
         Public ReadOnly Property Bands As New GridBandCollection
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraGrid.Views.Base
+
+    ''' <summary>A nested field of a grid column: the inner property of the outer property's value.</summary>
+    Friend Class NestedProperty
+        Inherits PropertyDescriptor
+
+        Private ReadOnly mOuter As PropertyDescriptor
+        Private ReadOnly mInner As PropertyDescriptor
+
+        Public Shared Function Create(outer As PropertyDescriptor, name As String) As PropertyDescriptor
+            Dim inner As PropertyDescriptor = TypeDescriptor.GetProperties(outer.PropertyType).Find(name, True)
+            Return If(inner Is Nothing, Nothing, New NestedProperty(outer, inner))
+        End Function
+
+        Private Sub New(outer As PropertyDescriptor, inner As PropertyDescriptor)
+            MyBase.New(outer.Name & "." & inner.Name, Nothing)
+            mOuter = outer
+            mInner = inner
+        End Sub
+
+        Public Overrides ReadOnly Property ComponentType As Type
+            Get
+                Return mOuter.ComponentType
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property IsReadOnly As Boolean
+            Get
+                Return mInner.IsReadOnly
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property PropertyType As Type
+            Get
+                Return mInner.PropertyType
+            End Get
+        End Property
+
+        Public Overrides Function GetValue(component As Object) As Object
+            Dim outer As Object = mOuter.GetValue(component)
+            Return If(outer Is Nothing, Nothing, mInner.GetValue(outer))
+        End Function
+
+        Public Overrides Sub SetValue(component As Object, value As Object)
+            mInner.SetValue(mOuter.GetValue(component), value)
+        End Sub
+
+        Public Overrides Function CanResetValue(component As Object) As Boolean
+            Return False
+        End Function
+
+        Public Overrides Sub ResetValue(component As Object)
+        End Sub
+
+        Public Overrides Function ShouldSerializeValue(component As Object) As Boolean
+            Return False
+        End Function
     End Class
 
 End Namespace

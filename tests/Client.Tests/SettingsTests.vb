@@ -51,6 +51,11 @@ Public Class SettingsTests
         End Try
     End Sub
 
+    ''' <summary>A working time from Monday.</summary>
+    Private Shared Function Time(start As Date, [end] As Date, Optional endDay As Integer = 1) As ShiftTime
+        Return New ShiftTime With {.StartDayOfWeek = 1, .StartTime = start, .EndDayOfWeek = endDay, .EndTime = [end]}
+    End Function
+
     Private Shared Function Find(Of T As Control)(form As Form, name As String) As T
         Return DirectCast(form.Controls.Find(name, True).First(), T)
     End Function
@@ -222,7 +227,7 @@ Public Class SettingsTests
             Dim save = Sub(d As Form, name As String)
                            Dim edit = DirectCast(d, EditShiftForm)
                            edit.ShiftNameText.EditValue = name
-                           If name = "Früh" Then DirectCast(edit.ShiftTimesGridControl.DataSource, IBindingList).Add(New EditShiftForm.ShiftTimeRow(New ShiftTime With {.StartTime = #6:00:00 AM#, .EndTime = #2:00:00 PM#}))
+                           If name = "Früh" Then DirectCast(edit.ShiftTimesGridControl.DataSource, IBindingList).Add(New EditShiftForm.ShiftTimeRow(Time(#6:00:00 AM#, #2:00:00 PM#)))
                            edit.AcceptDialogButton.PerformClick()
                        End Sub
             Fill(AddressOf admin.AddShiftButton.PerformClick, Sub(d) save(d, "Früh"))
@@ -256,7 +261,7 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub ShiftsAreAssignedToASlave()
-        Dim night = MainModule.gService.SaveShiftCore(New Shift With {.Name = "Nacht", .ShiftTimes = {New ShiftTime With {.StartTime = #10:00:00 PM#, .EndDayOfWeek = 2, .EndTime = #6:00:00 AM#}}.ToList()}, SaveDTOMode.SimpleSave)
+        Dim night = MainModule.gService.SaveShiftCore(New Shift With {.Name = "Nacht", .ShiftTimes = {Time(#10:00:00 PM#, #6:00:00 AM#, 2)}.ToList()}, SaveDTOMode.SimpleSave)
         Dim saw = MainModule.gService.GetSlaveConfigByMacId("0483A1")
         Using config As New frmConfigSlave
             Fill(Sub() config.ShowSlaveConfig(saw.MacId, saw.DeviceType, 0, Nothing, False, Nothing, 30),
@@ -280,9 +285,9 @@ Public Class SettingsTests
             Dim messages As New List(Of String)
             Fill(Sub() edit.ShowDialog(EditShiftForm.EditMode.AddNew, Nothing, Nothing),
                  Sub(d)
-                     Dim first As New ShiftTime With {.StartTime = #2:00:00 PM#, .EndTime = #6:00:00 AM#}
+                     Dim first = Time(#2:00:00 PM#, #6:00:00 AM#)
                      times.Add(New EditShiftForm.ShiftTimeRow(first))
-                     times.Add(New EditShiftForm.ShiftTimeRow(New ShiftTime With {.StartTime = #6:00:00 AM#, .EndTime = #2:00:00 PM#}))
+                     times.Add(New EditShiftForm.ShiftTimeRow(Time(#6:00:00 AM#, #2:00:00 PM#)))
                      ' Leaving a row checks all times: first misordered, then (13:00-22:00) overlapping.
                      edit.ShiftTimesGridControl.RefreshDataSource()
                      edit.ViewShiftTimes.FocusedRowHandle = 0
