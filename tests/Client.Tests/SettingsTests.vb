@@ -33,24 +33,6 @@ Public Class SettingsTests
         Return form
     End Function
 
-    ''' <summary>Runs the action; the first new window is handed to fill at idle time (which closes it).</summary>
-    Private Shared Sub Fill(action As Action, fill As Action(Of Form))
-        Dim known = Application.OpenForms.Cast(Of Form).ToList()
-        Dim handler As EventHandler = Nothing
-        handler = Sub()
-                      Dim dialog = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible AndAlso Not known.Contains(f))
-                      If dialog Is Nothing Then Return
-                      RemoveHandler Application.Idle, handler
-                      fill(dialog)
-                  End Sub
-        AddHandler Application.Idle, handler
-        Try
-            action()
-        Finally
-            RemoveHandler Application.Idle, handler
-        End Try
-    End Sub
-
     ''' <summary>A working time from Monday.</summary>
     Private Shared Function Time(start As Date, [end] As Date, Optional endDay As Integer = 1) As ShiftTime
         Return New ShiftTime With {.StartDayOfWeek = 1, .StartTime = start, .EndDayOfWeek = endDay, .EndTime = [end]}
@@ -117,7 +99,7 @@ Public Class SettingsTests
             Dim names = Function() DirectCast(f.Page02ViewGrid.DataSource, List(Of ViewInfo)).Select(Function(v) v.Name).ToList()
             Dim before = names()
             f.Page02ViewGridView.FocusedRowHandle = 0
-            Fill(AddressOf f.Page02CopyViewButton.PerformClick, Sub(d) Find(Of Button)(d, "btnOk").PerformClick())
+            Answer(AddressOf f.Page02CopyViewButton.PerformClick, "OK")
             Assert.Equal(before.Concat({"Kopie von " & before(0)}), names())
             Assert.Equal(before.Count, f.Page02ViewGridView.FocusedRowHandle)
             f.Page02MoveViewUpButton.PerformClick()
@@ -131,25 +113,23 @@ Public Class SettingsTests
     <Fact>
     Public Sub MailAndProxySettingsAreKeptByTheService()
         Using f = OpenSettings(Function(s) s.tabNotifies)
-            Fill(AddressOf f.btnEditSmtp.PerformClick, Sub(d)
+            Answer(AddressOf f.btnEditSmtp.PerformClick, "OK", Sub(d)
                                                           Find(Of CheckBox)(d, "chkEnabled").Checked = True
                                                           Find(Of TextBox)(d, "txtServer").Text = "mail.example"
                                                           Find(Of TextBox)(d, "txtSender").Text = "win@example.de"
                                                           Find(Of TextBox)(d, "txtReceiver").Text = "kein Empfänger"
                                                           Assert.Contains("gültige", Answer(AddressOf Find(Of Button)(d, "btnOk").PerformClick, "OK"))
                                                           Find(Of TextBox)(d, "txtReceiver").Text = "a@example.de; b@example.de"
-                                                          Find(Of Button)(d, "btnOk").PerformClick()
                                                       End Sub)
             Assert.True(f.chkEnableSmtp.Checked)
             Assert.Equal("win@example.de", f.txtSmtpSender.Text)
             Assert.True(MainModule.gService.IsNotifyMailEnabled())
             Dim port = INI.GetValue(Configuration.DBConfigPath, "Service", "Port", 0)
-            Fill(Sub() DirectCast(f.tabNotifies.Controls("btnProxy"), Button).PerformClick(), Sub(d)
+            Answer(Sub() DirectCast(f.tabNotifies.Controls("btnProxy"), Button).PerformClick(), "OK", Sub(d)
                                                                                  Dim proxy = DirectCast(d, WebAPIProxyForm)
                                                                                  proxy.txtServer.Text = "127.0.0.1"
                                                                                  proxy.txtPort.Value = port
                                                                                  Assert.Contains("erfolgreich", Answer(AddressOf proxy.btnCheck.PerformClick, "OK"))
-                                                                                 proxy.btnOk.PerformClick()
                                                                              End Sub)
             Assert.Equal(port, MainModule.gService.GetSslProxyConfiguration().Port)
         End Using
@@ -228,11 +208,10 @@ Public Class SettingsTests
                            Dim edit = DirectCast(d, EditShiftForm)
                            edit.ShiftNameText.EditValue = name
                            If name = "Früh" Then DirectCast(edit.ShiftTimesGridControl.DataSource, IBindingList).Add(New EditShiftForm.ShiftTimeRow(Time(#6:00:00 AM#, #2:00:00 PM#)))
-                           edit.AcceptDialogButton.PerformClick()
                        End Sub
-            Fill(AddressOf admin.AddShiftButton.PerformClick, Sub(d) save(d, "Früh"))
+            Answer(AddressOf admin.AddShiftButton.PerformClick, "OK", Sub(d) save(d, "Früh"))
             Assert.Equal("Früh", admin.ShiftListBoxControl.SelectedItem.Name)
-            Fill(AddressOf admin.CopyShiftButton.PerformClick, Sub(d) save(d, "Spät"))
+            Answer(AddressOf admin.CopyShiftButton.PerformClick, "OK", Sub(d) save(d, "Spät"))
             Assert.Equal("Spät", admin.ShiftListBoxControl.SelectedItem.Name)
             Assert.Equal(1, MainModule.gService.GetShiftById(admin.ShiftListBoxControl.SelectedItem.ShiftId).ShiftTimes.Count)
             admin.MoveUpShiftButton.PerformClick()
@@ -248,10 +227,9 @@ Public Class SettingsTests
     Public Sub ConfigurationPasswordIsSetAndDeleted()
         Using f = OpenSettings(Function(s) s.tabHideModule)
             Assert.False(f.btnDeletePassword.Enabled)
-            Fill(AddressOf f.btnEnterPassword.PerformClick, Sub(d)
+            Answer(AddressOf f.btnEnterPassword.PerformClick, "OK", Sub(d)
                                                                Find(Of TextBox)(d, "txtNew").Text = "geheim"
                                                                Find(Of TextBox)(d, "txtRepeat").Text = "geheim"
-                                                               Find(Of Button)(d, "btnOk").PerformClick()
                                                            End Sub)
             Assert.Equal(PasswordUtil.GetPasswordChecksum("geheim"), ConfigurationOld.GetConfigPassword(MainModule.gDB))
             Answer(AddressOf f.btnDeletePassword.PerformClick, "Yes")
@@ -264,14 +242,10 @@ Public Class SettingsTests
         Dim night = MainModule.gService.SaveShiftCore(New Shift With {.Name = "Nacht", .ShiftTimes = {Time(#10:00:00 PM#, #6:00:00 AM#, 2)}.ToList()}, SaveDTOMode.SimpleSave)
         Dim saw = MainModule.gService.GetSlaveConfigByMacId("0483A1")
         Using config As New frmConfigSlave
-            Fill(Sub() config.ShowSlaveConfig(saw.MacId, saw.DeviceType, 0, Nothing, False, Nothing, 30),
+            Answer(Sub() config.ShowSlaveConfig(saw.MacId, saw.DeviceType, 0, Nothing, False, Nothing, 30), "Abbrechen",
                  Sub(d)
                      config.SlaveConfig.tabSlaveConfig.SelectedTab = config.SlaveConfig.tabShiftAssignment
-                     Fill(AddressOf config.SlaveConfig.EditShiftAssignmentButton.PerformClick, Sub(a)
-                                                                                                  Find(Of CheckedListBox)(a, "lstShifts").SetItemChecked(0, True)
-                                                                                                  Find(Of Button)(a, "btnOk").PerformClick()
-                                                                                              End Sub)
-                     d.Close()
+                     Answer(AddressOf config.SlaveConfig.EditShiftAssignmentButton.PerformClick, "OK", Sub(a) Find(Of CheckedListBox)(a, "lstShifts").SetItemChecked(0, True))
                  End Sub)
         End Using
         Assert.Equal(night.Id, MainModule.gService.GetSlaveConfigShiftInfo(saw.Id).Single(Function(s) s.ValidTo Is Nothing).ShiftId)
@@ -283,7 +257,7 @@ Public Class SettingsTests
         Using edit As New EditShiftForm
             Dim times = DirectCast(edit.ShiftTimesGridControl.DataSource, IBindingList)
             Dim messages As New List(Of String)
-            Fill(Sub() edit.ShowDialog(EditShiftForm.EditMode.AddNew, Nothing, Nothing),
+            Answer(Sub() edit.ShowDialog(EditShiftForm.EditMode.AddNew, Nothing, Nothing), "Abbrechen",
                  Sub(d)
                      Dim first = Time(#2:00:00 PM#, #6:00:00 AM#)
                      times.Add(New EditShiftForm.ShiftTimeRow(first))
@@ -295,7 +269,6 @@ Public Class SettingsTests
                      first.StartTime = #1:00:00 PM#
                      first.EndTime = #10:00:00 PM#
                      messages.Add(Answer(Sub() edit.ViewShiftTimes.FocusedRowHandle = 0, "No"))
-                     edit.Close()
                  End Sub)
             Assert.Contains("Endzeit darf nicht vor der Startzeit", messages(0))
             Assert.Contains("überschneidet", messages(1))

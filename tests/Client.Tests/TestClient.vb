@@ -66,8 +66,8 @@ Friend Module TestClient
         MainModule.gService?.Close()
     End Sub
 
-    ''' <summary>Runs the action; the first new window (with the button) is answered at idle time by a click on the button. Returns its text (a message box's message).</summary>
-    Public Function Answer(action As Action, button As String) As String
+    ''' <summary>Runs the action; the first new window (with the button) is answered at idle time (after prepare, if given) by a click on the button. Returns its text (a message box's message).</summary>
+    Public Function Answer(action As Action, button As String, Optional prepare As Action(Of Form) = Nothing) As String
         Dim known = Application.OpenForms.Cast(Of Form).ToList()
         Dim message As String = Nothing
         Dim handler As EventHandler = Nothing
@@ -77,6 +77,7 @@ Friend Module TestClient
                       RemoveHandler Application.Idle, handler
                       Dim text = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                       message = If(text Is Nothing, dialog.Text, CStr(text.GetValue(dialog)))
+                      prepare?.Invoke(dialog)
                       FindButton(dialog, button).PerformClick()
                   End Sub
         AddHandler Application.Idle, handler
