@@ -58,7 +58,7 @@ Partial Class frmSettings
 
         ' Benachrichtigungen
         ShowMailSetting(gService.GetNotifyMailSetting())
-        Dim btnProxy As New Button With {.Text = Translate._T("Proxy-Einstellungen ..."), .Location = New Point(422, 100), .AutoSize = True, .Name = "btnProxy"}
+        Dim btnProxy As New Button With {.Text = Translate._T("Proxy-Einstellungen ..."), .Location = New Point(10, 256), .AutoSize = True, .Name = "btnProxy"}
         AddHandler btnProxy.Click, Sub()
                                        Using form As New WebAPIProxyForm
                                            form.ShowDialog(Me)
