@@ -79,6 +79,7 @@ Public Class SettingsTests
             Assert.True(f.chkUseMarkerTouchUI.Checked)
             Assert.False(DirectCast(f.grdHideModule.DataSource, IList)(5).Enabled)
             f.Page09OffTextCombo.EditValue = "Aus"
+            f.Page09OffTextColor.BackColor = Color.White
             f.cmdOK.PerformClick()
         End Using
     End Sub
