@@ -128,4 +128,19 @@ Public Class ReportsTests
         Assert.Equal("Kommentar", provider.GetPreparedReport(Nothing).FindControl("CommentTitle", True).Text)
     End Sub
 
+    <Fact>
+    Public Sub DesignerSavesTheLayoutThroughTheProvider()
+        Dim provider = Reporting.Util.GetReportProvider("SlaveRuntimeFaultConditionReport")
+        Using designer As New ReportUserDesignerForm()
+            designer.OpenReport(provider)
+            AddHandler designer.Shown, Sub()
+                                           designer.ReportDesigner1.ActiveDesignPanel.ExecCommand(DevExpress.XtraReports.UserDesigner.ReportCommand.SaveFile)
+                                           designer.Close()
+                                       End Sub
+            designer.ShowDialog(mMain)
+        End Using
+        Assert.True(provider.IsCustomReport)
+        provider.ResetReport()
+    End Sub
+
 End Class
