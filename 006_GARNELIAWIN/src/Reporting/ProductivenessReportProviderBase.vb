@@ -209,7 +209,7 @@ Public MustInherit Class ProductivenessReportProviderBase(Of ReportType As XtraR
         result = GetDataRowPrototype(options.DisplayTimeInPercent, headerInfo)
 
         'setup row
-        result.SlaveName = Translate._T("", viewName)
+        result.SlaveName = viewName
         result.IsTotalProductivity = options.CalcTotalProductivity
         result.ProductivityConfigured = Not ppi.IsNoProductiveStateConfigured
         result.DisplayTimeInPercent = options.DisplayTimeInPercent
@@ -271,28 +271,28 @@ Public MustInherit Class ProductivenessReportProviderBase(Of ReportType As XtraR
         result.IsShiftSelectionSupported = ppi.ShiftFilterSupported
 
         'add tier info items
-        If IsTierToAdd(ppi.State1Solid, StateDisplayMask.Tier1, options.IgnoreNotEvaluated) Then
+        If IsTierToAdd(ppi.State1Solid, StateDisplayMask.Tier1, displayMask, options.IgnoreNotEvaluated) Then
             result.TierInfoList.Add(GetTierDataRow(1, ppi.State1Solid, options))
         End If
-        If IsTierToAdd(ppi.State1Blink, StateDisplayMask.Tier1Blink, options.IgnoreNotEvaluated) Then
+        If IsTierToAdd(ppi.State1Blink, StateDisplayMask.Tier1Blink, displayMask, options.IgnoreNotEvaluated) Then
             result.TierInfoList.Add(GetTierDataRow(1, ppi.State1Blink, options))
         End If
-        If IsTierToAdd(ppi.State2Solid, StateDisplayMask.Tier2, options.IgnoreNotEvaluated) Then
+        If IsTierToAdd(ppi.State2Solid, StateDisplayMask.Tier2, displayMask, options.IgnoreNotEvaluated) Then
             result.TierInfoList.Add(GetTierDataRow(2, ppi.State2Solid, options))
         End If
-        If IsTierToAdd(ppi.State2Blink, StateDisplayMask.Tier2Blink, options.IgnoreNotEvaluated) Then
+        If IsTierToAdd(ppi.State2Blink, StateDisplayMask.Tier2Blink, displayMask, options.IgnoreNotEvaluated) Then
             result.TierInfoList.Add(GetTierDataRow(2, ppi.State2Blink, options))
         End If
-        If IsTierToAdd(ppi.State3Solid, StateDisplayMask.Tier3, options.IgnoreNotEvaluated) Then
+        If IsTierToAdd(ppi.State3Solid, StateDisplayMask.Tier3, displayMask, options.IgnoreNotEvaluated) Then
             result.TierInfoList.Add(GetTierDataRow(3, ppi.State3Solid, options))
         End If
-        If IsTierToAdd(ppi.State3Blink, StateDisplayMask.Tier3Blink, options.IgnoreNotEvaluated) Then
+        If IsTierToAdd(ppi.State3Blink, StateDisplayMask.Tier3Blink, displayMask, options.IgnoreNotEvaluated) Then
             result.TierInfoList.Add(GetTierDataRow(3, ppi.State3Blink, options))
         End If
-        If IsTierToAdd(ppi.State4Solid, StateDisplayMask.Tier4, options.IgnoreNotEvaluated) Then
+        If IsTierToAdd(ppi.State4Solid, StateDisplayMask.Tier4, displayMask, options.IgnoreNotEvaluated) Then
             result.TierInfoList.Add(GetTierDataRow(4, ppi.State4Solid, options))
         End If
-        If IsTierToAdd(ppi.State4Blink, StateDisplayMask.Tier4Blink, options.IgnoreNotEvaluated) Then
+        If IsTierToAdd(ppi.State4Blink, StateDisplayMask.Tier4Blink, displayMask, options.IgnoreNotEvaluated) Then
             result.TierInfoList.Add(GetTierDataRow(4, ppi.State4Blink, options))
         End If
 
@@ -378,11 +378,11 @@ Public MustInherit Class ProductivenessReportProviderBase(Of ReportType As XtraR
         Return ptri
     End Function
 
-    Private Function IsTierToAdd(tier As DB.DTO.ProductivityPanelTierInfo, displayMask As StateDisplayMask, ignoreNotEvaluated As Boolean) As Boolean
+    Private Function IsTierToAdd(tier As DB.DTO.ProductivityPanelTierInfo, tierMask As StateDisplayMask, displayMask As StateDisplayMask, ignoreNotEvaluated As Boolean) As Boolean
         If tier Is Nothing Then
             Return False
         End If
-        If Not displayMask.HasFlag(displayMask) Then
+        If Not displayMask.HasFlag(tierMask) Then
             Return False
         End If
         If ignoreNotEvaluated AndAlso tier.StateProductive = ProductiveState.Undefined Then

@@ -23,7 +23,7 @@ Public Class ProductivenessTotalGraphReport
         End If
 
         Dim DataRow = TryCast(Data, ProductivenessDetailDataRow)
-        If Data Is Nothing Then
+        If DataRow Is Nothing Then
             Detail.Visible = False
             Return
         End If

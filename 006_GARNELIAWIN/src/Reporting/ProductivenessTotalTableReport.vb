@@ -10,7 +10,7 @@ Public Class ProductivenessTotalTableReport
             Me.Detail.Visible = False
         Else
             Dim dataRow As ProductivenessDetailDataRow = TryCast(currentRow, ProductivenessDetailDataRow)
-            If currentRow Is Nothing Then
+            If dataRow Is Nothing Then
                 Me.Detail.Visible = False
             Else
 
