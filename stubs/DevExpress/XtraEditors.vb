@@ -993,7 +993,9 @@ Namespace DevExpress.XtraEditors
         End Sub
 
         Public Function CalcBestSize() As Size
-            Return GetPreferredSize(Size.Empty)
+            ' The box and its text on one line.
+            Dim measured As Size = TextRenderer.MeasureText(Text, Font)
+            Return New Size(measured.Width + 24, Math.Max(measured.Height, 17) + 4)
         End Function
     End Class
 
