@@ -24,6 +24,11 @@ Partial Public Class Util
     End Function
 
     ''' <summary>Hours (all of them), minutes and seconds: 26:05:09.</summary>
+    ''' <summary>No time span (a report's empty value) gives an empty text.</summary>
+    Public Shared Function FormatTimeSpanForDisplay(value As TimeSpan?) As String
+        Return If(value.HasValue, FormatTimeSpanForDisplay(value.Value), "")
+    End Function
+
     Public Shared Function FormatTimeSpanForDisplay(value As TimeSpan) As String
         Dim sign As String = If(value < TimeSpan.Zero, "-", "")
         value = value.Duration()

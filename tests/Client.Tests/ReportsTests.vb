@@ -36,7 +36,9 @@ Public Class ReportsTests
             Sub()
                 For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso answered.Add(x)).ToList()
                     If TypeOf f Is ReportSelectionForm Then
+                        ' "Weiter" leads to the field selection of a custom report, answered at the next idle time.
                         DirectCast(f, ReportSelectionForm).cmdOK.PerformClick()
+                        answered.Remove(f)
                     ElseIf TypeOf f Is PrintPreviewRibbonFormEx Then
                         Dim preview = DirectCast(f, PrintPreviewRibbonFormEx)
                         texts = String.Join("|", preview.PrintingSystem.Document.Pages.SelectMany(Function(p) p.Texts).Select(Function(t) t.Text))
