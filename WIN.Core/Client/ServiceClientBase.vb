@@ -29,6 +29,8 @@ Namespace Client
         Public Property Result As JToken
         Public Property ErrorType As String
         Public Property ErrorMessage As String
+        ''' <summary>The exception's own properties (SlaveWorkingException.OrderId).</summary>
+        Public Property ErrorData As JObject
     End Class
 
     ''' <summary>
@@ -118,6 +120,10 @@ Namespace Client
                     If exType IsNot Nothing Then ex = DirectCast(Activator.CreateInstance(exType, answer.ErrorMessage), Exception)
                 Catch e As MissingMethodException
                 End Try
+                For Each value As JProperty In If(ex Is Nothing OrElse answer.ErrorData Is Nothing, Enumerable.Empty(Of JProperty), answer.ErrorData.Properties())
+                    Dim prop = exType.GetProperty(value.Name)
+                    If prop IsNot Nothing AndAlso prop.CanWrite Then prop.SetValue(ex, value.Value.ToObject(prop.PropertyType))
+                Next
                 Throw If(ex, New Exception(answer.ErrorMessage))
             End If
             If answer.Result Is Nothing OrElse answer.Result.Type = JTokenType.Null Then Return Nothing

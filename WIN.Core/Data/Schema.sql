@@ -107,3 +107,22 @@ INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [i
 INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [internalState]) VALUES ('Verbindungsfehler', 'FFFFFF', 2, 0, 1);
 INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [internalState]) VALUES ('Aus', 'FFFFFF', 2, 0, 2);
 INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [internalState]) VALUES ('Zähler', '808080', 3, 0, 3);
+
+-- Orders (006): the schedule and figures of a series order (columns named like OrderTemplateProperties).
+ALTER TABLE [orderTemplate] ADD [amountCorrection] DECIMAL(18,4) DEFAULT 0;
+ALTER TABLE [orderTemplate] ADD [realSetupTime] INT DEFAULT 0;
+ALTER TABLE [orderTemplate] ADD [scheduleEnabled] BIT DEFAULT 0;
+ALTER TABLE [orderTemplate] ADD [targetBeginTime] DATETIME;
+ALTER TABLE [orderTemplate] ADD [targetEndTime] DATETIME;
+ALTER TABLE [orderTemplate] ADD [dayMon] BIT DEFAULT 0;
+ALTER TABLE [orderTemplate] ADD [dayTue] BIT DEFAULT 0;
+ALTER TABLE [orderTemplate] ADD [dayWed] BIT DEFAULT 0;
+ALTER TABLE [orderTemplate] ADD [dayThu] BIT DEFAULT 0;
+ALTER TABLE [orderTemplate] ADD [dayFri] BIT DEFAULT 0;
+ALTER TABLE [orderTemplate] ADD [daySat] BIT DEFAULT 0;
+ALTER TABLE [orderTemplate] ADD [daySun] BIT DEFAULT 0;
+ALTER TABLE [orderTemplate] ADD [scheduleBeginDate] DATETIME;
+ALTER TABLE [orderTemplate] ADD [scheduleEndDate] DATETIME;
+ALTER TABLE [orderTemplate] ADD [autoStopTimeEnabled] BIT DEFAULT 0;
+ALTER TABLE [orderTemplate] ADD [autoStopTime] DATETIME;
+ALTER TABLE [orderTemplate] ADD [autoStopTargetAmount] BIT DEFAULT 0;

@@ -186,7 +186,8 @@ Public Class ServiceHost
         Catch ex As Exception
             If TypeOf ex Is TargetInvocationException Then ex = ex.InnerException
             Console.WriteLine("Fehler in {0}: {1}", message.Method, ex.Message)
-            Return New ServiceAnswer With {.ErrorType = ex.GetType().AssemblyQualifiedName, .ErrorMessage = ex.Message}
+            Return New ServiceAnswer With {.ErrorType = ex.GetType().AssemblyQualifiedName, .ErrorMessage = ex.Message,
+                .ErrorData = JObject.FromObject(ex.GetType().GetProperties(BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly).Where(Function(p) p.CanWrite).ToDictionary(Function(p) p.Name, Function(p) p.GetValue(ex)))}
         End Try
     End Function
 

@@ -42,7 +42,7 @@ Partial Public Class WinService
         Dim slaveId As Short = GetOrderSlaveId(id)
         Dim running As Integer = RunningOrderId(slaveId)
         If running <> 0 AndAlso running <> id Then
-            Throw New InvalidOperationException(String.Format("Auf dem Slave {0} läuft bereits der Auftrag {1}.", slaveId, running))
+            Throw New SlaveWorkingException(String.Format("Auf dem Slave {0} läuft bereits der Auftrag {1}.", slaveId, running)) With {.OrderId = running}
         End If
         mHost.DB.Execute("UPDATE [order] SET [orderState]=?, [waitMode]=?, [realBeginTime]=ISNULL([realBeginTime], ?), [realEndTime]=NULL WHERE [id]=?",
                          CInt(OrderState.Working), CInt(OrderWaitForStartMode.None), Now, id)
@@ -229,7 +229,7 @@ Partial Public Class WinService
                 mHost.DB.Execute("INSERT INTO [controlRule] ([name]) VALUES (?)", fields(1))
                 mHost.DB.Execute("INSERT INTO [controlRuleSwitchTier] ([ruleId], [slaveId], [pos]) VALUES (?, ?, ?)", mHost.DB.GetLastInsertId(), GetSlaveId(fields(2)), CInt(fields(3)))
             Case "order"
-                mHost.DB.Execute("INSERT INTO [order] ([number], [slaveId], [targetAmount]) VALUES (?, ?, ?)", fields(1), GetSlaveId(fields(2)), Decimal.Parse(fields(3), CultureInfo.InvariantCulture))
+                SaveOrder(New OrderProperties With {.Number = fields(1), .SlaveId = GetSlaveId(fields(2)), .TargetAmount = Decimal.Parse(fields(3), CultureInfo.InvariantCulture), .AutoStopTime = Date.Today}, True, Nothing)
             Case "master"
                 mHost.DB.Execute("INSERT INTO [masterDevice] ([name], [macId], [type], [fwrevision]) VALUES (?, ?, ?, ?)", fields(1), fields(2), CInt([Enum].Parse(GetType(DeviceTypeEnum), fields(3))), CInt(fields(4)))
             Case "view"

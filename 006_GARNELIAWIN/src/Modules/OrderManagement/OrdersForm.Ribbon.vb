@@ -3,8 +3,8 @@ Imports GARNELIA.WIN.DTO
 Namespace Modules.OrderManagement
 
 ''' <summary>
-''' What the main window's order ribbon asks of the order list: the focused order, what may be done with it,
-''' and the ribbon's commands on it.
+''' What the main window's order ribbon asks of the order list: the focused order (or series order),
+''' what may be done with it, and the ribbon's commands on it.
 ''' </summary>
 Partial Public Class OrdersForm
 
@@ -14,15 +14,16 @@ Partial Public Class OrdersForm
 
     Public Function GetSelectedOrder() As OrderProperties
         Dim row = TryCast(viewOrders.GetFocusedRow(), XPO.Order)
-        Return If(row Is Nothing, Nothing, gService.GetOrderById(row.Id))
+        Return If(row Is Nothing OrElse mFocusList <> OrderTypeEnum.Order, Nothing, gService.GetOrderById(row.Id))
     End Function
 
     Public Function GetSelectedOrderTemplate() As OrderTemplateProperties
-        Return Nothing
+        Dim row = TryCast(viewOrderTemplate.GetFocusedRow(), OrderTemplateRow)
+        Return If(row Is Nothing OrElse mFocusList <> OrderTypeEnum.OrderTemplate, Nothing, gService.GetOrderTemplateById(row.Id))
     End Function
 
     Public Function CanStart(order As OrderProperties) As Boolean
-        Return order IsNot Nothing AndAlso order.SlaveId.HasValue AndAlso order.OrderState = OrderState.Stopped
+        Return order IsNot Nothing AndAlso order.SlaveId.HasValue AndAlso (order.OrderState = OrderState.Stopped OrElse order.OrderState = OrderState.Suspended)
     End Function
 
     Public Function CanStop(order As OrderProperties) As Boolean
@@ -50,48 +51,67 @@ Partial Public Class OrdersForm
     End Function
 
     Public Function CanWaitForStartOnCounter(order As OrderProperties) As Boolean
-        Return CanStart(order)
+        Return CanStart(order) AndAlso Configuration.UserPermission.CanStartOrder
     End Function
 
     Public Function CanWaitForStartOnOrderSignal(order As OrderProperties) As Boolean
-        Return CanStart(order) AndAlso gApp.BO.Order.CanWaitForStartOnOrderSignal(order)
+        Return CanWaitForStartOnCounter(order) AndAlso gApp.BO.Order.CanWaitForStartOnOrderSignal(order)
     End Function
 
     Public Sub ForceRefresh()
-        OrderSource.Reload()
-        viewOrders.RefreshData()
+        FormAutoRefreshHandler1.ForceRefresh()
     End Sub
 
-    ''' <summary>Opens the order dialog in the given mode; a saved order is refreshed into the list.</summary>
-    Private Sub EditOrder(mode As EditMode, order As OrderProperties)
+    ''' <summary>Opens the order dialog; a saved order is focused, a saved series order reloads the series list.</summary>
+    Private Sub EditOrder(options As EditOrderOptions)
         Using form As New EditOrderForm
-            If form.ShowDialog(New EditOrderOptions With {.Mode = mode, .OrderId = order?.Id}, Me).Success Then ForceRefresh()
+            Dim result = form.ShowDialog(options, Me)
+            If Not result.Success Then Return
+            LoadOrderTemplates()
+            If result.Order IsNot Nothing Then ShowOrder(result.Order.Id.Value, False) Else ReloadData()
         End Using
     End Sub
 
     Public Sub RibbonAddNewPressed()
-        EditOrder(EditMode.CreateNewOrderOrOrderTemplate, Nothing)
+        EditOrder(New EditOrderOptions With {.Mode = EditMode.CreateNewOrderOrOrderTemplate})
     End Sub
 
     Public Sub RibbonEditPressed()
-        Dim order = GetSelectedOrder()
-        If order IsNot Nothing Then EditOrder(EditMode.EditOrder, order)
+        Dim template = GetSelectedOrderTemplate()
+        If template IsNot Nothing Then
+            EditOrder(New EditOrderOptions With {.Mode = EditMode.EditOrderTemplate, .OrderTemplateId = template.Id})
+        ElseIf GetSelectedOrder() IsNot Nothing Then
+            EditOrder(New EditOrderOptions With {.Mode = EditMode.EditOrder, .OrderId = GetSelectedOrder().Id})
+        End If
     End Sub
 
     Private Sub RunOnSelected(action As Action(Of OrderProperties))
         Dim order = GetSelectedOrder()
         If order Is Nothing Then Return
-        action(order)
-        ForceRefresh()
-        gfMain.ReloadRibbonState()
+        Try
+            action(order)
+        Catch ex As UserMessageException
+            GlobalFunctions.MsgBox(ex.Message, MsgBoxStyle.Exclamation, gsAppTitle)
+        End Try
+        ReloadData()
     End Sub
 
+    ''' <summary>Another order running on the slave is stopped first when the user agrees.</summary>
     Public Sub RibbonStartPressed()
-        RunOnSelected(Sub(o) gService.StartOrder(o.Id.Value))
+        RunOnSelected(Sub(o)
+                          Try
+                              gService.StartOrder(o.Id.Value)
+                          Catch ex As SlaveWorkingException When Configuration.UserPermission.CanStopOrder
+                              If GlobalFunctions.MsgBox(ex.Message & vbCrLf & vbCrLf & Translate._T("Möchten Sie den laufenden Auftrag beenden und diesen Auftrag starten?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, gsAppTitle) <> MsgBoxResult.Yes Then Return
+                              gService.StopOrder(ex.OrderId)
+                              gService.StartOrder(o.Id.Value)
+                          End Try
+                      End Sub)
     End Sub
 
+    ''' <summary>Ends a running order, or the wait of a waiting one.</summary>
     Public Sub RibbonStopPressed()
-        RunOnSelected(Sub(o) gService.StopOrder(o.Id.Value))
+        RunOnSelected(Sub(o) If o.OrderState = OrderState.Working Then gService.StopOrder(o.Id.Value) Else gService.StartOrderOnSignal(o.Id.Value, OrderWaitForStartMode.None))
     End Sub
 
     Public Sub RibbonStartOnCounterPressed()
@@ -103,6 +123,13 @@ Partial Public Class OrdersForm
     End Sub
 
     Public Sub RibbonDeletePressed()
+        Dim template = GetSelectedOrderTemplate()
+        If template IsNot Nothing Then
+            If GlobalFunctions.MsgBox(Translate._T("Möchten Sie den Serienauftrag '%1' wirklich löschen?", template.Reference), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, gsAppTitle) <> MsgBoxResult.Yes Then Return
+            gService.DeleteOrderTemplate(template.Id.Value)
+            LoadOrderTemplates()
+            Return
+        End If
         Dim order = GetSelectedOrder()
         If order Is Nothing OrElse GlobalFunctions.MsgBox(Translate._T("Möchten Sie den Auftrag '%1' wirklich löschen?", CStr(order.Number)), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, gsAppTitle) <> MsgBoxResult.Yes Then Return
         RunOnSelected(Sub(o) gService.DeleteOrder(o.Id.Value, New OrderDeleteOptions))
@@ -117,25 +144,27 @@ Partial Public Class OrdersForm
 
     Public Sub RibbonCSVImportPressed()
         Using form As New CSVImportForm
-            If form.ShowDialog(Me) = DialogResult.OK Then ForceRefresh()
+            If form.ShowDialog(Me) = DialogResult.OK Then ReloadData()
         End Using
     End Sub
 
+    ''' <summary>The series list is the second panel of the split; its collapse event keeps ShowOrderTemplates.</summary>
     Public Sub RibbonShowTemplatesPressed()
-        ShowOrderTemplates = Not ShowOrderTemplates
-        gfMain.ReloadRibbonState()
+        splOrderTemplate.Collapsed = ShowOrderTemplates
     End Sub
 
     Public Sub Print()
-        Reporting.Util.ShowReport(GetType(Reporting.IOrderReport), New Reporting.OrderDataSourceArgument With {.Filter = New DB.DTO.OrderFilter}, Me)
+        Reporting.Util.ShowReport(GetType(Reporting.IOrderReport), New Reporting.OrderDataSourceArgument With {.Filter = GetFilter()}, Me)
     End Sub
 
     ''' <summary>Focuses the order in the list (and brings the list to the front when asked).</summary>
     Public Sub ShowOrder(orderId As Integer, bringToFront As Boolean)
-        ForceRefresh()
+        ReloadData()
         For i = 0 To viewOrders.RowCount - 1
             If TryCast(viewOrders.GetRow(i), XPO.Order)?.Id = orderId Then viewOrders.FocusedRowHandle = i
         Next
+        mFocusList = OrderTypeEnum.Order
+        LoadOrderDetail()
         If bringToFront Then Activate()
     End Sub
 
