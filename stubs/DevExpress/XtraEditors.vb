@@ -864,9 +864,10 @@ Namespace DevExpress.XtraEditors
                 Return mValue
             End Get
             Set(value As Date)
+                Dim changed As Boolean = value <> mValue
                 mValue = value
                 SetText(value.ToString(TimeFormat))
-                OnEditValueChanged()
+                If changed Then OnEditValueChanged()
             End Set
         End Property
 

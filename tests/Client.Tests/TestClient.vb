@@ -88,7 +88,7 @@ Friend Module TestClient
         Return message
     End Function
 
-    Private Function FindButton(parent As Control, text As String) As Button
+    Friend Function FindButton(parent As Control, text As String) As Button
         For Each c As Control In parent.Controls
             ' A button of the Softwork command panels carries its caption on the panel.
             If TypeOf c Is Button AndAlso (c.Text.Replace("&", "") = text OrElse c.Parent.Text = text) Then Return DirectCast(c, Button)

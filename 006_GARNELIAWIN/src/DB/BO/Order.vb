@@ -273,7 +273,7 @@ Public Class Order
     ''' Only the date part is written, so the time of day in the filter bound is dropped.
     ''' </summary>
     Private Function PrepareXpoDateFilterText(value As DateTime) As String
-        Return "#" & value.ToString(Translate._C("MM/dd/yyyy")) & "#"
+        Return "#" & value.ToString(Translate._C("MM/dd/yyyy"), Globalization.CultureInfo.InvariantCulture) & "#"
     End Function
 
 End Class

@@ -137,7 +137,8 @@ Partial Public Class OrdersForm
 
     Private Sub viewOrders_FocusedRowChanged(sender As Object, e As FocusedRowChangedEventArgs) Handles viewOrders.FocusedRowChanged
         mFocusList = OrderTypeEnum.Order
-        LoadOrderDetail()
+        ' The designer's sorting reads the rows before Load.
+        If mOrderStateNames IsNot Nothing Then LoadOrderDetail()
     End Sub
 
     Private Sub viewOrders_CustomColumnDisplayText(sender As Object, e As CustomColumnDisplayTextEventArgs) Handles viewOrders.CustomColumnDisplayText

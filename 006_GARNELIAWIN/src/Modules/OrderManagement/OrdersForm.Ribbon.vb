@@ -144,7 +144,8 @@ Partial Public Class OrdersForm
 
     Public Sub RibbonCSVImportPressed()
         Using form As New CSVImportForm
-            If form.ShowDialog(Me) = DialogResult.OK Then ReloadData()
+            form.ShowDialog(Me)
+            ReloadData()
         End Using
     End Sub
 
