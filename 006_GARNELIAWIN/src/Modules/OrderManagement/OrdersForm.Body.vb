@@ -202,7 +202,7 @@ Partial Public Class OrdersForm
         If row Is Nothing Then Return
         If Configuration.UserPermission.CanEditOrder Then
             Dim template = gService.GetOrderTemplateById(row.Id)
-            template.ScheduleEnabled = CBool(TryCast(sender, BaseEdit)?.EditValue)
+            template.ScheduleEnabled = row.ScheduleEnabled
             gService.SaveOrderTemplate(template, False)
         End If
         LoadOrderTemplates()
