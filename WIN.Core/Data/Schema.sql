@@ -54,7 +54,7 @@ CREATE TABLE [report] ([internalName] NVARCHAR(200) PRIMARY KEY, [definition] NT
 
 -- [orderState]: the service's OrderState values; [waitMode]: the wait mode of a start on signal.
 CREATE TABLE [order] ([id] INT IDENTITY(1,1) PRIMARY KEY, [number] NVARCHAR(100), [reference] NVARCHAR(100),
-    [description] NVARCHAR(255), [slaveId] INT, [orderState] INT DEFAULT 0, [waitMode] INT DEFAULT 0, [orderTemplateId] INT,
+    [description] NVARCHAR(255), [slaveId] SMALLINT, [orderState] INT DEFAULT 0, [waitMode] INT DEFAULT 0, [orderTemplateId] INT,
     [piecesPerSignal] DECIMAL(18,4) DEFAULT 1, [timePerSignal] DECIMAL(18,4) DEFAULT 0, [amountCorrection] DECIMAL(18,4) DEFAULT 0,
     [targetBeginTime] DATETIME, [targetEndTime] DATETIME, [targetAmount] DECIMAL(18,4) DEFAULT 0, [targetSetupTime] INT DEFAULT 0,
     [realBeginTime] DATETIME, [realEndTime] DATETIME, [realSignals] INT DEFAULT 0, [realSetupTime] INT DEFAULT 0,

@@ -169,12 +169,15 @@ Public Class OrdersTests
     End Sub
 
     <Fact>
-    Public Sub OrderSwitchesToTheRuntimeOfItsSpan()
+    Public Sub OrderSwitchesToItsRuntimeAndIsFoundByItsSlave()
         Dim form = OpenOrders()
         Focus(form, "A-1001")
         form.RibbonStartPressed()
         form.mnuSwitchToRuntime.PerformClick()
         Assert.IsType(Of frmSlaveRuntime)(MainModule.gfMain.ActiveMdiChild)
+        MainModule.gfMain.ShowProcessingOrders(State("A-1001").SlaveId.Value)
+        Assert.Same(form, MainModule.gfMain.ActiveMdiChild)
+        Assert.Equal("A-1001", form.GetSelectedOrder().Number)
     End Sub
 
     <Fact>
