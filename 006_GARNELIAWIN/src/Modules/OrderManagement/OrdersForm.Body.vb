@@ -159,12 +159,9 @@ Partial Public Class OrdersForm
         tmrFilterReload.Start()
     End Sub
 
-
-
     Private Sub cboSlaveFilter_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboSlaveFilter.SelectedIndexChanged, cboStateFilter.EditValueChanged, cboDateStart.EditValueChanged, cboDateEnd.EditValueChanged
         If mOrderStateNames IsNot Nothing Then tmrFilterReload_Tick(sender, e)
     End Sub
-
 
     Private Sub btnResetDateFilter_Click(sender As Object, e As EventArgs) Handles btnResetDateFilter.Click
         cboDateStart.EditValue = Nothing
@@ -193,7 +190,6 @@ Partial Public Class OrdersForm
         mFocusList = If(sender Is viewOrderTemplate, OrderTypeEnum.OrderTemplate, OrderTypeEnum.Order)
         If Configuration.UserPermission.CanEditOrder AndAlso CanEdit(GetSelectedOrder(), GetSelectedOrderTemplate()) Then RibbonEditPressed()
     End Sub
-
 
     ''' <summary>The schedule switch of a series order is saved at once; without the right to edit it is put back.</summary>
     Private Sub chkOrderTemplateEnabled_EditValueChanged(sender As Object, e As EventArgs) Handles chkOrderTemplateEnabled.EditValueChanged
