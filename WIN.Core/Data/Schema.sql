@@ -16,7 +16,7 @@ CREATE TABLE [masterDevice] ([id] INT IDENTITY(1,1) PRIMARY KEY, [macId] NVARCHA
     [type] TINYINT DEFAULT 0, [fwrevision] INT DEFAULT 0, [ipAddress] NVARCHAR(50), [useDhcp] BIT DEFAULT 1,
     [tcpPort] INT, [hostname] NVARCHAR(100), [connectPW] NVARCHAR(100), [channelNo] INT, [replacementOrdered] BIT DEFAULT 0);
 
-CREATE TABLE [slaveDevice] ([id] INT IDENTITY(1,1) PRIMARY KEY, [macId] NVARCHAR(20), [name] NVARCHAR(100),
+CREATE TABLE [slaveDevice] ([id] SMALLINT IDENTITY(1,1) PRIMARY KEY, [macId] NVARCHAR(20), [name] NVARCHAR(100),
     [type] TINYINT DEFAULT 0, [masterId] INT DEFAULT 0, [fwrevision] INT DEFAULT 0,
     [productiveOffState] INT DEFAULT 2, [productiveErrorState] INT DEFAULT 2);
 

@@ -107,7 +107,7 @@ Namespace Data
 
         Public Function FillDataTable(da As DbDataAdapter, dt As DataTable) As Integer
             Dim count As Integer = Run(Function() da.Fill(dt))
-            SqlServer.Server.UseInt32(dt)
+            SqlServer.Server.UseDeclaredTypes(da, dt)
             Return count
         End Function
 

@@ -64,16 +64,34 @@ Public NotInheritable Class Server
         Return da
     End Function
 
-    ''' <summary>SQL Server reads INT columns as Int32; SQLite reads its integers (the keys too) as Int64.</summary>
-    Public Shared Sub UseInt32(dt As DataTable)
+    ''' <summary>
+    ''' Each column as SQL Server reads it for its declared type. SQLite reads its identity keys (INTEGER PRIMARY KEY,
+    ''' the declared type kept in a comment by Rewrite) and integer expressions as Int64; expressions become Int32.
+    ''' </summary>
+    Public Shared Sub UseDeclaredTypes(da As DbDataAdapter, dt As DataTable)
+        Dim schema As DataTable
+        Using reader As DbDataReader = da.SelectCommand.ExecuteReader(CommandBehavior.SchemaOnly)
+            schema = reader.GetSchemaTable()
+        End Using
         For Each c As DataColumn In dt.Columns.Cast(Of DataColumn).Where(Function(col) col.DataType Is GetType(Long)).ToList()
-            Dim int32 As DataColumn = dt.Columns.Add(c.ColumnName & "#", GetType(Integer))
+            Dim info As DataRow = schema.Rows.Cast(Of DataRow).FirstOrDefault(Function(r) CStr(r("ColumnName")) = c.ColumnName)
+            Dim table As String = If(info Is Nothing, "", TryCast(info("BaseTableName"), String))
+            Dim declared As String = "INT"
+            If table <> "" Then
+                Dim ddl As DbCommand = CreateCommand(da.SelectCommand.Connection, "SELECT [sql] FROM [sqlite_master] WHERE [type]='table' AND [name]=?")
+                ddl.Parameters.Add(CreateParameter(table))
+                Dim key As Match = Regex.Match(CStr(ddl.ExecuteScalar()), "\[" & Regex.Escape(CStr(info("BaseColumnName"))) & "\]\s+INTEGER PRIMARY KEY AUTOINCREMENT(?: /\*(\w+)\*/)?", RegexOptions.IgnoreCase)
+                If Not key.Success Then Continue For
+                If key.Groups(1).Success Then declared = key.Groups(1).Value
+            End If
+            Dim type As Type = {GetType(Byte), GetType(Short), GetType(Integer), GetType(Long)}(Array.IndexOf({"TINYINT", "SMALLINT", "INT", "BIGINT"}, declared.ToUpperInvariant()))
+            Dim typed As DataColumn = dt.Columns.Add(c.ColumnName & "#", type)
             For Each r As DataRow In dt.Rows
-                r(int32) = If(IsDBNull(r(c)), DBNull.Value, CObj(CInt(r(c))))
+                r(typed) = If(IsDBNull(r(c)), DBNull.Value, Convert.ChangeType(r(c), type))
             Next
-            int32.SetOrdinal(c.Ordinal)
+            typed.SetOrdinal(c.Ordinal)
             dt.Columns.Remove(c)
-            int32.ColumnName = c.ColumnName
+            typed.ColumnName = c.ColumnName
             dt.AcceptChanges()
         Next
     End Sub
@@ -87,7 +105,7 @@ Public NotInheritable Class Server
         sql = Regex.Replace(sql, "\bISNULL\s*\(", "IFNULL(", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "@@IDENTITY|\bSCOPE_IDENTITY\s*\(\s*\)", "last_insert_rowid()", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "\bNEWID\s*\(\s*\)", "lower(hex(randomblob(16)))", RegexOptions.IgnoreCase)
-        sql = Regex.Replace(sql, "\bINT\s+IDENTITY\s*(\(\s*1\s*,\s*1\s*\))?\s+PRIMARY\s+KEY", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase)
+        sql = Regex.Replace(sql, "\b((?:TINY|SMALL|BIG)?INT)\s+IDENTITY\s*(\(\s*1\s*,\s*1\s*\))?\s+PRIMARY\s+KEY", "INTEGER PRIMARY KEY AUTOINCREMENT /*$1*/", RegexOptions.IgnoreCase)
         ' SQL Server compares and sorts text without regard to case.
         Return Regex.Replace(sql, "(?<=\]\s+)(N?VARCHAR\s*\(\s*\d+\s*\)|N?TEXT)(?=[\s,)])", "$1 COLLATE NOCASE", RegexOptions.IgnoreCase)
     End Function

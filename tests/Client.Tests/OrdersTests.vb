@@ -229,14 +229,16 @@ Public Class OrdersTests
                             Return ex
                         End Try
                     End Function
-        Dim rows = DirectCast(check("jobnumber|Quantity|Machine" & vbLf & "X-1|5|" & vbLf & "x-1|6|"), List(Of CSVOrderImportInfo))
+        Dim rows = DirectCast(check("jobnumber|Quantity|Machine" & vbLf & "X-1|5|Counter4" & vbLf & "x-1|6|"), List(Of CSVOrderImportInfo))
         Assert.Equal({False, True}, rows.Select(Function(r) r.Duplicate))
         Assert.Equal(5D, rows(0).Order.TargetAmount)
+        Assert.Equal(MainModule.gApp.BO.SlaveDevice.GetSlaveDeviceFromName("Counter4").Id, rows(0).Order.SlaveId)
         Assert.IsType(Of InvalidSeperatorException)(check("JobNumber;Quantity,Machine"))
         Assert.IsType(Of NoValidHeaderException)(check("JobNumber;Menge"))
         Assert.IsType(Of DuplicateHeaderFieldException)(check("JobNumber;JobNumber"))
         Assert.IsType(Of FieldCountException)(check("JobNumber;Quantity" & vbLf & "X-1"))
         Assert.IsType(Of UnknownSlaveException)(check("JobNumber;Machine" & vbLf & "X-1;Mill9"))
+        Assert.IsType(Of NoCounterSlaveException)(check("JobNumber;Machine" & vbLf & "X-1;Saw2"))
     End Sub
 
 End Class

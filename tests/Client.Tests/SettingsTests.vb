@@ -155,11 +155,7 @@ Public Class SettingsTests
     Public Sub DevicesAreExportedDeletedAndImportedAgain()
         Dim file = Path.Combine(DataDir, "devices.xml")
         frmSettings.ExportDevices(file)
-        ' The slaves stay in the database, and reading an existing slave (SlaveDevice's Short id) fails on the stand-in's Int32 ids.
-        Dim xml = XDocument.Load(file)
-        Assert.Equal(MainModule.gDB.GetSqlResult("SELECT COUNT(*) FROM [slaveDevice]", 0), xml.Root.Elements("slave").Count())
-        xml.Root.Elements("slave").Remove()
-        xml.Save(file)
+        Assert.Equal(MainModule.gDB.GetSqlResult("SELECT COUNT(*) FROM [slaveDevice]", 0), XDocument.Load(file).Root.Elements("slave").Count())
         Dim master = MainModule.gService.GetAllMasterDevices().Single()
         Using f = OpenSettings(Function(s) s.tabSlaves)
             Assert.Equal(master.Name, DirectCast(f.grdDevices.DataSource, IList)(0).DeviceName)
@@ -172,7 +168,8 @@ Public Class SettingsTests
         Dim imported = MainModule.gService.GetAllMasterDevices().Single()
         Assert.Equal(master.MacId, imported.MacId)
         Assert.Equal(master.Name, imported.Name)
-        MainModule.gDB.Execute("UPDATE [slaveDevice] SET [masterId]=? WHERE [masterId]=0", imported.Id)
+        ' The existing slaves keep their names and belong to the imported master.
+        Assert.Equal(0, MainModule.gDB.GetSqlResult("SELECT COUNT(*) FROM [slaveDevice] WHERE [masterId]<>? OR [name] NOT IN ('Press1', 'Saw2', 'Lathe3', 'Counter4')", -1, imported.Id))
     End Sub
 
     <Fact>
