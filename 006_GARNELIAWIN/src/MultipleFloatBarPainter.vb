@@ -5,7 +5,7 @@
 Public Class MultipleFloatBarPainter
 
     Private Const NAME_WIDTH As Integer = 150
-    Private Const ROW_HEIGHT As Integer = 24
+    Private Const ROW_HEIGHT As Integer = 32
 
     Private mShowStatusAction As Action(Of Modules.SlaveRuntime.SlaveRuntimeDisplayStatusOptions)
     Private mVScrollPosition As Integer
@@ -56,13 +56,19 @@ Public Class MultipleFloatBarPainter
             Dim slave = DataSource.Slaves(i)
             Dim y = top + (i - mVScrollPosition) * ROW_HEIGHT
             TextRenderer.DrawText(g, slave.SlaveName, Font, New Rectangle(2, y, NAME_WIDTH - 4, ROW_HEIGHT), Color.Black, TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis)
-            For Each item In GetStates(slave)
-                Dim x1 = GetX(item.StateStartDate, w)
-                Dim x2 = GetX(If(item.StateEndDate > FutureLimit, FutureLimit, item.StateEndDate), w)
-                If x2 <= x1 Then Continue For
-                Using br As New SolidBrush(item.DrawInfo.Color)
-                    g.FillRectangle(br, x1, y + 3, x2 - x1, ROW_HEIGHT - 6)
-                End Using
+            For Each runtimeData In slave.SlaveRuntimeDataSource
+                If runtimeData.StateInfo Is Nothing Then Continue For
+                Dim x1 = GetX(runtimeData.StartTime, w)
+                Dim x2 = Math.Max(x1 + 1, GetX(If(runtimeData.EndTime > FutureLimit, FutureLimit, runtimeData.EndTime), w))
+                ' One lane per tier; off and error fill the row.
+                Dim n = runtimeData.StateInfo.Length
+                For lane = 0 To n - 1
+                    Dim info = runtimeData.StateInfo(lane).DrawInfo
+                    If info Is Nothing Then Continue For
+                    Using br As Brush = If(info.Hatched, New Drawing2D.HatchBrush(UtilOld.GetHatchStyleFromColor(info.Color), info.Color, Color.White), New SolidBrush(info.Color))
+                        g.FillRectangle(br, x1, y + 3 + (ROW_HEIGHT - 6) * lane \ n, x2 - x1, (ROW_HEIGHT - 6) * (lane + 1) \ n - (ROW_HEIGHT - 6) * lane \ n)
+                    End Using
+                Next
             Next
             g.DrawRectangle(Pens.LightGray, NAME_WIDTH, y + 3, w - NAME_WIDTH - 10, ROW_HEIGHT - 6)
         Next
@@ -73,13 +79,8 @@ Public Class MultipleFloatBarPainter
         NeedRecalcFlag = False
     End Sub
 
-    Private Iterator Function GetStates(slave As DB.DTO.SlaveRuntimeInfo) As IEnumerable(Of DB.DTO.SlaveRuntimeStateItem)
-        For Each runtimeData In slave.SlaveRuntimeDataSource
-            If runtimeData.StateInfo Is Nothing Then Continue For
-            For Each item In runtimeData.StateInfo
-                Yield item
-            Next
-        Next
+    Private Shared Function GetToolTipText(item As DB.DTO.SlaveRuntimeStateItem) As String
+        Return item.DrawInfo.Name & vbCrLf & item.StartTooltip.ToString("g") & " - " & item.EndTooltip.ToString("g")
     End Function
 
     Public Function HitTest(x As Integer, y As Integer) As MultipleFloatBarHitTestResult
@@ -88,18 +89,23 @@ Public Class MultipleFloatBarPainter
         Dim i = mVScrollPosition + (y - GetTop(True)) \ ROW_HEIGHT
         If y < GetTop(True) OrElse i >= DataSource.Slaves.Count Then Return result
         Dim slave = DataSource.Slaves(i)
-        For Each item In GetStates(slave)
-            If GetX(item.StateStartDate, mLastSize.Width) <= x AndAlso x < GetX(item.StateEndDate, mLastSize.Width) Then
-                If result.HitArea = MultipleFloatBarHitTestAreaEnum.SlaveState Then
-                    result.MultipleHits = True
-                    Exit For
-                End If
-                result.HitArea = MultipleFloatBarHitTestAreaEnum.SlaveState
-                result.SlaveId = slave.SlaveId
-                result.HitTime = item.StateStartDate
-                result.ToolTipTitle = slave.SlaveName
-                result.ToolTipText = item.DrawInfo.Name & vbCrLf & item.StateStartDate.ToString("g") & " - " & item.StateEndDate.ToString("g")
+        For Each runtimeData In slave.SlaveRuntimeDataSource
+            If runtimeData.StateInfo Is Nothing Then Continue For
+            Dim x1 = GetX(runtimeData.StartTime, mLastSize.Width)
+            If x < x1 OrElse x >= Math.Max(x1 + 1, GetX(runtimeData.EndTime, mLastSize.Width)) Then Continue For
+            Dim lane = Math.Max(0, Math.Min(runtimeData.StateInfo.Length - 1, (y - GetTop(True) - (i - mVScrollPosition) * ROW_HEIGHT - 3) * runtimeData.StateInfo.Length \ (ROW_HEIGHT - 6)))
+            Dim item = runtimeData.StateInfo(lane)
+            If item.DrawInfo Is Nothing Then Continue For
+            ' Spans narrower than a pixel share it: the user has to zoom in to pick one.
+            If result.HitArea = MultipleFloatBarHitTestAreaEnum.SlaveState AndAlso result.ToolTipText <> GetToolTipText(item) Then
+                result.MultipleHits = True
+                Exit For
             End If
+            result.HitArea = MultipleFloatBarHitTestAreaEnum.SlaveState
+            result.SlaveId = slave.SlaveId
+            result.HitTime = item.StateStartDate
+            result.ToolTipTitle = slave.SlaveName
+            result.ToolTipText = GetToolTipText(item)
         Next
         Return result
     End Function

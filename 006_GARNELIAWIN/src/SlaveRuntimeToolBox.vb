@@ -27,8 +27,6 @@ Public NotInheritable Class SlaveRuntimeToolBox
 		result.Title = options.Title
 
 		colVisibleStates = GetStateDrawInfoList(db)
-		infOff = CreateOffStateDrawInfo(0, db)
-		infError = CreateErrorStateDrawInfo(0, db)
 
 		For Each sel In options.SelectedSlaves
 			Dim info As GARNELIA.WIN.DB.DTO.SlaveRuntimeInfo
@@ -57,9 +55,9 @@ Public NotInheritable Class SlaveRuntimeToolBox
 			' Single throws if the same SlaveId is selected twice.
 			info = result.Slaves.Where(Function(qItem) qItem.SlaveId = nSlaveId).Single()
 
-			'Assign slaveId to colored DrawInfo objects for backend calculations
-			infOff.SlaveId = nSlaveId
-			infError.SlaveId = nSlaveId
+			'Colored DrawInfo objects of this slave for backend calculations
+			infOff = CreateOffStateDrawInfo(nSlaveId, db)
+			infError = CreateErrorStateDrawInfo(nSlaveId, db)
 
 			isFirstRecord = True
 			isCanceled = False

@@ -275,6 +275,19 @@ Partial Public Class frmSlaveRuntime
         ' Übersetzungen einbinden
         TranslateControls()
 
+        mNoDataText = Translate._T("Keine Daten vorhanden.")
+        mLoadDataText = Translate._T("Die Daten werden geladen ...")
+        mProgressText = Translate._T("Lade %slave% - Daten...")
+        mDataNeedUpdateText = Translate._T("Bitte klicken Sie auf Aktualisieren.")
+        mSelectionEmptyText = Translate._T("Bitte wählen Sie einen %slave% aus.")
+        mExceptionText = Translate._T("Bei der Berechnung ist ein Fehler aufgetreten.")
+        mDisplayStatusTypeToTextMapping = New Dictionary(Of SlaveRuntimeDisplayStatusType, String) From {
+            {SlaveRuntimeDisplayStatusType.LoadingVisibleSlaves, mLoadDataText},
+            {SlaveRuntimeDisplayStatusType.PleaseSelectSlaveToDisplay, mSelectionEmptyText},
+            {SlaveRuntimeDisplayStatusType.PleaseClickRefreshButton, mDataNeedUpdateText},
+            {SlaveRuntimeDisplayStatusType.Cancelled, Translate._T("Die Berechnung wurde abgebrochen.")},
+            {SlaveRuntimeDisplayStatusType.CalculationError, mExceptionText}}
+
         MultipleFloatBarControl.SetDataSource(Nothing, Nothing)
         MultipleFloatBarControl.SetShowStatusAction(AddressOf ShowStatusPanel)
         SingleFloatBarControl1.ShowStatusHandler = AddressOf ShowStatusPanel

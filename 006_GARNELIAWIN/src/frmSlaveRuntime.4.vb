@@ -487,6 +487,7 @@ Partial Public Class frmSlaveRuntime
 
     Private Sub frmSlaveRuntime_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            IsLoading = True
             Configuration.LoadWindowPos(Me)
 
             If Me.RefreshUserControl.AutoRefreshEnabled <> Configuration.SlaveRuntime.AutoRefreshEnabled Then

@@ -102,12 +102,7 @@ Partial Public Class frmSlaveRuntime
     ReadOnly mDataNeedUpdateText As String
     ReadOnly mSelectionEmptyText As String
     ReadOnly mExceptionText As String
-    ReadOnly mDisplayStatusTypeToTextMapping As New Dictionary(Of Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType, String) From {
-        {Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType.LoadingVisibleSlaves, Translate._T("Die Daten werden geladen ...")},
-        {Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType.PleaseSelectSlaveToDisplay, Translate._T("Bitte wählen Sie einen %slave% aus.")},
-        {Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType.PleaseClickRefreshButton, Translate._T("Bitte klicken Sie auf Aktualisieren.")},
-        {Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType.Cancelled, Translate._T("Die Berechnung wurde abgebrochen.")},
-        {Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType.CalculationError, Translate._T("Bei der Berechnung ist ein Fehler aufgetreten.")}}
+    ReadOnly mDisplayStatusTypeToTextMapping As Dictionary(Of Modules.SlaveRuntime.SlaveRuntimeDisplayStatusType, String)
     Private SoftExceptionTypes As IEnumerable(Of Type) = {GetType(UserMessageException)}
     Private IsSelectAllSlavesCheckBoxClicked As Boolean
     Private IsSelectAllSlavesCheckBoxKeyPress As Boolean
