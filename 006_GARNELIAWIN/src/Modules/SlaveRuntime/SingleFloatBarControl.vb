@@ -43,6 +43,8 @@ Namespace Modules.SlaveRuntime.SingleFloatBar
 
         Public Sub SetViewInfo(info As ISingleFloatBarViewInfo, cancel As CancellationToken)
             mViewInfo = info
+            mToolTipText = Nothing
+            mToolTip.Hide(Me)
             Invalidate()
         End Sub
 
