@@ -102,6 +102,8 @@ Partial Public Class frmSlaveRuntime
         Else
             ' Passes a cancel request back to the caller through the ByRef argument.
             cancel = mbIsThreadCancelled
+            ' A message posted late must not cover the chart of a calculation that has ended.
+            If mCancelTokenSource Is Nothing Then Return
 
             Me.ShowStatusPanel(SlaveRuntimeDisplayStatusOptions.CreateNew(SlaveRuntimeDisplayStatusType.LoadingVisibleSlaves, info, pos))
         End If

@@ -28,6 +28,8 @@ Partial Class frmSlaveRuntime
             Exit Sub
         End If
 
+        ' The progress of the calculation comes back through the window's handle.
+        If Not IsHandleCreated Then CreateHandle()
         SyncLock mStartRefreshLock
             If Interlocked.Increment(mRefreshRequests) > 1 Then
                 mCancelTokenSource?.Cancel()

@@ -12,8 +12,14 @@ Public Class RuntimeTests
         StopClient()
     End Sub
 
+    ''' <summary>The client's start on a thread with the Windows Forms synchronization context, as the program's UI thread has it.</summary>
+    Private Shared Function StartUI() As MainForm
+        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        Return StartClient()
+    End Function
+
     Private Shared Function SlaveId(name As String) As Integer
-        If MainModule.gDB Is Nothing Then StartClient()
+        If MainModule.gDB Is Nothing Then StartUI()
         Return MainModule.gDB.GetSqlResult("SELECT [id] FROM [slaveDevice] WHERE [name]=?", 0, name)
     End Function
 
@@ -26,24 +32,24 @@ Public Class RuntimeTests
         Return state
     End Function
 
-    Private Shared Sub WaitFor(condition As Func(Of Boolean))
+    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional status As Label = Nothing)
         Dim until = Date.Now.AddSeconds(20)
         Do Until condition() OrElse Date.Now > until
             Application.DoEvents()
             Thread.Sleep(20)
         Loop
-        Assert.True(condition())
+        Assert.True(condition(), status?.Text)
     End Sub
 
     ''' <summary>The main window with a runtime window opened from the ribbon, showing the slaves over the range.</summary>
     Private Shared Function OpenRuntime(ByRef main As MainForm, slaves As String, start As Date, [end] As Date) As frmSlaveRuntime
-        main = StartClient()
+        main = StartUI()
         main.Show()
         main.SlaveRuntimeMainViewMenuItem.PerformClick()
         Dim form = Assert.IsType(Of frmSlaveRuntime)(main.ActiveMdiChild)
         form.WindowState = FormWindowState.Maximized
         form.SetCustomTimeRange(String.Join(";", slaves.Split(";"c).Select(Function(n) SlaveId(n))), start, [end])
-        WaitFor(Function() form.SingleFloatBarControl1.Visible OrElse form.MultipleFloatBarControl.Visible)
+        WaitFor(Function() form.SingleFloatBarControl1.Visible OrElse form.MultipleFloatBarControl.Visible, form.lblStatus)
         Return form
     End Function
 
@@ -63,7 +69,7 @@ Public Class RuntimeTests
 
     <Fact>
     Public Sub OpensWithTheSlavesAndIntervalPresets()
-        Using main As MainForm = StartClient()
+        Using main As MainForm = StartUI()
             main.Show()
             main.SlaveRuntimeMainViewMenuItem.PerformClick()
             Dim form = Assert.IsType(Of frmSlaveRuntime)(main.ActiveMdiChild)
@@ -161,7 +167,7 @@ Public Class RuntimeTests
     <Fact>
     Public Sub SpansOfTwoSlavesKeepTheirOwnSlave()
         Dim start = Date.Today.AddDays(-6).AddHours(8)
-        StartClient()
+        StartUI()
         AddSpans("Press1", start.AddMinutes(10), 20)
         AddSpans("Saw2", start.AddMinutes(10), 20)
         Dim options As New CalculationsOptions With {.StartDate = start, .EndDate = start.AddHours(2)}
@@ -230,7 +236,7 @@ Public Class RuntimeTests
     <Fact>
     Public Sub RibbonDisplayOptionsChangeTheBar()
         Dim start = Date.Today.AddDays(-9).AddHours(6)
-        StartClient()
+        StartUI()
         Dim id = SlaveId("Lathe3")
         If MainModule.gDB.GetSqlResult("SELECT COUNT(*) FROM [slaveShift] WHERE [slaveId]=?", 0, id) = 0 Then
             MainModule.gDB.Execute("INSERT INTO [shift] ([name], [displayOrder]) VALUES ('Frühschicht', 1)")
@@ -259,7 +265,7 @@ Public Class RuntimeTests
 
     <Fact>
     Public Sub CtrlF12CyclesThroughTheSlaves()
-        Using main As MainForm = StartClient()
+        Using main As MainForm = StartUI()
             main.Show()
             Dim names = MainModule.gDB.GetDataTable("SELECT [name] FROM [slaveDevice] ORDER BY [name]").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToList()
             Dim press = Sub() GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, {New KeyEventArgs(Keys.Control Or Keys.F12)})
