@@ -143,6 +143,28 @@ Public Class RuntimeTests
     End Sub
 
     <Fact>
+    Public Sub OrderRowOfAPerformanceSlaveJumpsToTheOrder()
+        Dim start = Date.Today.AddDays(-10).AddHours(8)
+        Dim main As MainForm = Nothing
+        AddSpans("Counter4", start, 60)
+        MainModule.gDB.Execute("INSERT INTO [order] ([number], [slaveId], [orderState], [realBeginTime], [realEndTime], [targetAmount]) VALUES ('R-1', ?, 3, ?, ?, 10)", SlaveId("Counter4"), start, start.AddHours(1))
+        Dim form = OpenRuntime(main, "Counter4", start, start.AddHours(2))
+        Using main
+            Dim bar = form.SingleFloatBarControl1
+            Dim row = bar.GetLayout(bar.ClientRectangle).OrderRow
+            Assert.Equal("R-1", bar.GetOrderAt(New Point(row.Left + 5, row.Top + 5)).Text)
+            ' The counter view: the orders take the place of the states.
+            main.SlaveRuntimeViewRuntimeCounterMenuItem.PerformClick()
+            Assert.True(bar.GetLayout(bar.ClientRectangle).States.IsEmpty)
+            ' The order module answers the jump (frmSlaveRuntime passes it to MainForm.ShowOrder).
+            Dim shown As Integer
+            bar.ShowOrderHandler = Sub(o) shown = o.OrderId
+            Mouse(bar, "OnMouseUp", MouseButtons.Left, New Point(row.Left + 5, row.Top + 5))
+            Assert.Equal(MainModule.gDB.GetSqlResult("SELECT [id] FROM [order] WHERE [number]='R-1'", 0), shown)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SeveralSlavesShowOneBarEachAndOpenAloneOnDoubleClick()
         Dim start = Date.Today.AddDays(-5).AddHours(8)
         Dim main As MainForm = Nothing
