@@ -32,6 +32,18 @@ Public Class RuntimeTests
         Return state
     End Function
 
+    ''' <summary>A shift of 06:00 to 14:00 every day, assigned to the slave since a year ago.</summary>
+    Private Shared Function AddShift(name As String) As Integer
+        Dim id = SlaveId(name)
+        MainModule.gDB.Execute("INSERT INTO [shift] ([name], [displayOrder]) VALUES ('Frühschicht', 1)")
+        Dim shiftId = MainModule.gDB.GetLastInsertId()
+        For day = 1 To 7
+            MainModule.gDB.Execute("INSERT INTO [shiftTime] ([shiftId], [startDayOfWeek], [endDayOfWeek], [startTime], [endTime]) VALUES (?, ?, ?, '06:00:00', '14:00:00')", shiftId, day, day)
+        Next
+        MainModule.gDB.Execute("INSERT INTO [slaveShift] ([slaveId], [shiftId], [validFrom]) VALUES (?, ?, ?)", id, shiftId, Date.Today.AddYears(-1))
+        Return shiftId
+    End Function
+
     Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional status As Label = Nothing)
         Dim until = Date.Now.AddSeconds(20)
         Do Until condition() OrElse Date.Now > until
@@ -63,6 +75,10 @@ Public Class RuntimeTests
         Return DirectCast(GetType(MultipleFloatBar).GetProperty("Painter", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(multi), MultipleFloatBarPainter)
     End Function
 
+    Private Shared Function Interval(form As frmSlaveRuntime) As Tuple(Of Date, Date)
+        Return Tuple.Create(form.IntervalStartDateEdit.DateTime.Date + form.IntervalStartTimeEdit.Time.TimeOfDay, form.IntervalEndDateEdit.DateTime.Date + form.IntervalEndTimeEdit.Time.TimeOfDay)
+    End Function
+
     Private Shared Sub Mouse(control As Control, method As String, button As MouseButtons, p As Point)
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {New MouseEventArgs(button, 1, p.X, p.Y, 0)})
     End Sub
@@ -78,7 +94,7 @@ Public Class RuntimeTests
             Assert.Equal(9, form.IntervalSelectionComboBox.Properties.Items.Count)
             Assert.True(form.panSlavesStatus.Visible)
             form.SelectTimeInterval(CStr(SlaveId("Saw2")), "0", True, False)
-            Assert.Equal(TimeSpan.FromMinutes(62), form.IntervalEndDateEdit.DateTime.Date + form.IntervalEndTimeEdit.Time.TimeOfDay - (form.IntervalStartDateEdit.DateTime.Date + form.IntervalStartTimeEdit.Time.TimeOfDay))
+            Assert.Equal(TimeSpan.FromMinutes(62), Interval(form).Item2 - Interval(form).Item1)
             WaitFor(Function() form.SingleFloatBarControl1.IsDataSet)
             Assert.Equal(Translate._T("Laufzeit - %1", "Saw2"), form.Text)
         End Using
@@ -101,8 +117,8 @@ Public Class RuntimeTests
             ' A range dragged over the bar becomes the new interval.
             Mouse(bar, "OnMouseDown", MouseButtons.Left, New Point(r.Left + r.Width \ 4, r.Top + 5))
             Mouse(bar, "OnMouseUp", MouseButtons.Left, New Point(r.Left + r.Width \ 2, r.Top + 5))
-            Assert.Equal(start.AddMinutes(30), form.IntervalStartDateEdit.DateTime.Date + form.IntervalStartTimeEdit.Time.TimeOfDay, TimeSpan.FromMinutes(2))
-            Assert.Equal(start.AddMinutes(60), form.IntervalEndDateEdit.DateTime.Date + form.IntervalEndTimeEdit.Time.TimeOfDay, TimeSpan.FromMinutes(2))
+            Assert.Equal(start.AddMinutes(30), Interval(form).Item1, TimeSpan.FromMinutes(2))
+            Assert.Equal(start.AddMinutes(60), Interval(form).Item2, TimeSpan.FromMinutes(2))
         End Using
     End Sub
 
@@ -238,7 +254,7 @@ Public Class RuntimeTests
         AddSpans("Saw2", start, 60)
         Dim form = OpenRuntime(main, "Saw2", start, start.AddHours(10))
         Using main
-            Dim range = Function() Tuple.Create(form.IntervalStartDateEdit.DateTime.Date + form.IntervalStartTimeEdit.Time.TimeOfDay, form.IntervalEndDateEdit.DateTime.Date + form.IntervalEndTimeEdit.Time.TimeOfDay)
+            Dim range = Function() Interval(form)
             Dim first = range()
             Click(form.grpNext)
             Assert.Equal(first.Item1.AddHours(2), range().Item1, TimeSpan.FromSeconds(2))
@@ -259,15 +275,7 @@ Public Class RuntimeTests
     Public Sub RibbonDisplayOptionsChangeTheBar()
         Dim start = Date.Today.AddDays(-9).AddHours(6)
         StartUI()
-        Dim id = SlaveId("Lathe3")
-        If MainModule.gDB.GetSqlResult("SELECT COUNT(*) FROM [slaveShift] WHERE [slaveId]=?", 0, id) = 0 Then
-            MainModule.gDB.Execute("INSERT INTO [shift] ([name], [displayOrder]) VALUES ('Frühschicht', 1)")
-            Dim shiftId = MainModule.gDB.GetLastInsertId()
-            For day = 1 To 7
-                MainModule.gDB.Execute("INSERT INTO [shiftTime] ([shiftId], [startDayOfWeek], [endDayOfWeek], [startTime], [endTime]) VALUES (?, ?, ?, '06:00:00', '14:00:00')", shiftId, day, day)
-            Next
-            MainModule.gDB.Execute("INSERT INTO [slaveShift] ([slaveId], [shiftId], [validFrom]) VALUES (?, ?, ?)", id, shiftId, Date.Today.AddYears(-1))
-        End If
+        If MainModule.gDB.GetSqlResult("SELECT COUNT(*) FROM [slaveShift] WHERE [slaveId]=?", 0, SlaveId("Lathe3")) = 0 Then AddShift("Lathe3")
         Dim main As MainForm = Nothing
         AddSpans("Lathe3", start, 60)
         Dim form = OpenRuntime(main, "Lathe3", start, start.AddHours(12))
@@ -282,6 +290,22 @@ Public Class RuntimeTests
             main.SlaveRuntimeShowHideOptionsMenuItem.PerformClick()
             Assert.False(form.FilterAreaVisible)
             Assert.True(form.SplitContainer1.Panel1Collapsed)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AShiftNoLongerAssignedIsToldAndTheChoiceReset()
+        Dim start = Date.Today.AddDays(-11).AddHours(6)
+        Dim main As MainForm = Nothing
+        Dim shiftId = AddShift("Press1")
+        AddSpans("Press1", start, 60)
+        Dim form = OpenRuntime(main, "Press1", start, start.AddHours(12))
+        Using main
+            Dim combo = form.ShiftSelectionComboBox
+            combo.SelectedItem = combo.Properties.Items.Cast(Of ShiftSelectionComboBoxEntry).Single(Function(e) e.ShiftInfo IsNot Nothing AndAlso e.ShiftInfo.ShiftId = shiftId)
+            MainModule.gDB.Execute("UPDATE [slaveShift] SET [validTo]=? WHERE [shiftId]=?", Date.Now, shiftId)
+            Assert.Contains("nicht mehr zur Verfügung", Answer(AddressOf form.RefreshUserControl.AutoRefreshHandler.ForceRefresh, "OK"))
+            Assert.Same(ShiftSelectionComboBoxEntry.NoneExistingEntry, combo.SelectedItem)
         End Using
     End Sub
 
