@@ -13,9 +13,9 @@ Public Class RuntimeTests
     End Sub
 
     ''' <summary>The client's start on a thread with the Windows Forms synchronization context, as the program's UI thread has it.</summary>
-    Private Shared Function StartUI() As MainForm
+    Private Shared Function StartUI(ParamArray args() As String) As MainForm
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-        Return StartClient()
+        Return StartClient(args)
     End Function
 
     Private Shared Function SlaveId(name As String) As Integer
@@ -97,6 +97,24 @@ Public Class RuntimeTests
             Assert.Equal(TimeSpan.FromMinutes(62), Interval(form).Item2 - Interval(form).Item1)
             WaitFor(Function() form.SingleFloatBarControl1.IsDataSet)
             Assert.Equal(Translate._T("Laufzeit - %1", "Saw2"), form.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AutostartAndViewButtonsOpenTheSlavesOfAView()
+        StartUI()
+        Dim view = MainModule.gDB.GetSqlResult("SELECT [id] FROM [view] WHERE [name]='Halle &1'", 0)
+        Using main As MainForm = StartUI("--module", "3", "--view", CStr(view), "--time", "1")
+            main.Show()
+            main.SplashClosed()
+            WaitFor(Function() TypeOf main.ActiveMdiChild Is frmSlaveRuntime AndAlso DirectCast(main.ActiveMdiChild, frmSlaveRuntime).MultipleFloatBarControl.IsDataSet)
+            Dim form = DirectCast(main.ActiveMdiChild, frmSlaveRuntime)
+            Assert.Equal({"Press1", "Saw2"}, form.GetSelectedSlaves().Select(Function(s) s.SlaveName))
+            Assert.Equal(1, form.IntervalSelectionComboBox.SelectedIndex)
+            Assert.Equal(Translate._T("Laufzeit - %1", "Halle 1"), form.Text)
+            main.SlaveRuntimeViewsRibbonGroup.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).First(Function(i) i.Caption.Replace("&", "") = "Halle 2").PerformClick()
+            WaitFor(Function() form.SingleFloatBarControl1.IsDataSet)
+            Assert.Equal("Lathe3", Assert.Single(form.GetSelectedSlaves()).SlaveName)
         End Using
     End Sub
 
