@@ -8,7 +8,15 @@ Imports Xunit
 Public Class RuntimeTests
     Implements IDisposable
 
+    Private ReadOnly mShifts As New List(Of Integer)
+
+    ''' <summary>The shifts of a test go with it, for the other tests of the same database.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each id In mShifts
+            For Each table In {"[shift] WHERE [id]", "[shiftTime] WHERE [shiftId]", "[slaveShift] WHERE [shiftId]"}
+                MainModule.gDB.Execute("DELETE FROM " & table & "=?", id)
+            Next
+        Next
         StopClient()
     End Sub
 
@@ -33,7 +41,7 @@ Public Class RuntimeTests
     End Function
 
     ''' <summary>A shift of 06:00 to 14:00 every day, assigned to the slave since a year ago.</summary>
-    Private Shared Function AddShift(name As String) As Integer
+    Private Function AddShift(name As String) As Integer
         Dim id = SlaveId(name)
         MainModule.gDB.Execute("INSERT INTO [shift] ([name], [displayOrder]) VALUES ('Frühschicht', 1)")
         Dim shiftId = MainModule.gDB.GetLastInsertId()
@@ -41,6 +49,7 @@ Public Class RuntimeTests
             MainModule.gDB.Execute("INSERT INTO [shiftTime] ([shiftId], [startDayOfWeek], [endDayOfWeek], [startTime], [endTime]) VALUES (?, ?, ?, '06:00:00', '14:00:00')", shiftId, day, day)
         Next
         MainModule.gDB.Execute("INSERT INTO [slaveShift] ([slaveId], [shiftId], [validFrom]) VALUES (?, ?, ?)", id, shiftId, Date.Today.AddYears(-1))
+        mShifts.Add(shiftId)
         Return shiftId
     End Function
 
@@ -293,7 +302,7 @@ Public Class RuntimeTests
     Public Sub RibbonDisplayOptionsChangeTheBar()
         Dim start = Date.Today.AddDays(-9).AddHours(6)
         StartUI()
-        If MainModule.gDB.GetSqlResult("SELECT COUNT(*) FROM [slaveShift] WHERE [slaveId]=?", 0, SlaveId("Lathe3")) = 0 Then AddShift("Lathe3")
+        AddShift("Lathe3")
         Dim main As MainForm = Nothing
         AddSpans("Lathe3", start, 60)
         Dim form = OpenRuntime(main, "Lathe3", start, start.AddHours(12))
