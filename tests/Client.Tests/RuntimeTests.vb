@@ -204,6 +204,7 @@ Public Class RuntimeTests
             bar.ShowOrderHandler = Sub(o) shown = o.OrderId
             Mouse(bar, "OnMouseUp", MouseButtons.Left, New Point(row.Left + 5, row.Top + 5))
             Assert.Equal(MainModule.gDB.GetSqlResult("SELECT [id] FROM [order] WHERE [number]='R-1'", 0), shown)
+            MainModule.gDB.Execute("DELETE FROM [order] WHERE [number]='R-1'")
         End Using
     End Sub
 
