@@ -106,6 +106,9 @@ Public Class RuntimeTests
             Assert.Equal(TimeSpan.FromMinutes(62), Interval(form).Item2 - Interval(form).Item1)
             WaitFor(Function() form.SingleFloatBarControl1.IsDataSet)
             Assert.Equal(Translate._T("Laufzeit - %1", "Saw2"), form.Text)
+            main.SlaveRuntimeOpenNewWindowsMenuItem.PerformClick()
+            Assert.Equal(2, main.SlaveRuntimeWindowCount)
+            Assert.NotSame(form, main.ActiveMdiChild)
         End Using
     End Sub
 
