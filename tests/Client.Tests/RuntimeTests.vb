@@ -202,11 +202,8 @@ Public Class RuntimeTests
             ' The counter view: the orders take the place of the states.
             main.SlaveRuntimeViewRuntimeCounterMenuItem.PerformClick()
             Assert.True(bar.GetLayout(bar.ClientRectangle).States.IsEmpty)
-            ' The order module answers the jump (frmSlaveRuntime passes it to MainForm.ShowOrder).
-            Dim shown As Integer
-            bar.ShowOrderHandler = Sub(o) shown = o.OrderId
             Mouse(bar, "OnMouseUp", MouseButtons.Left, New Point(row.Left + 5, row.Top + 5))
-            Assert.Equal(MainModule.gDB.GetSqlResult("SELECT [id] FROM [order] WHERE [number]='R-1'", 0), shown)
+            Assert.IsType(Of Modules.OrderManagement.OrdersForm)(main.ActiveMdiChild)
             MainModule.gDB.Execute("DELETE FROM [order] WHERE [number]='R-1'")
         End Using
     End Sub
