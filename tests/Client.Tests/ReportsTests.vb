@@ -145,4 +145,29 @@ Public Class ReportsTests
         provider.ResetReport()
     End Sub
 
+    <Fact>
+    Public Sub OrderReportListsTheFilteredOrders()
+        MainModule.gDB.Execute("INSERT INTO [order] ([number], [reference], [description], [slaveId], [targetAmount], [autoStopTime]) VALUES (?, ?, ?, ?, ?, ?)", "4712", "Welle 14", "Wellen", 4, 60, Today)
+        Dim texts = ShowReport(GetType(IOrderReport), New OrderDataSourceArgument With {.Filter = New DB.DTO.OrderFilter With {.OrderReferenceMask = "Welle*"}}, "OrderJobDefaultReport")
+        Assert.Contains("|Aufträge - Standard|", texts)
+        Assert.Contains("|Welle 14|Wellen|", texts)
+    End Sub
+
+    <Fact>
+    Public Sub CustomOrderReportPrintsTheChosenFieldsWithTheirUnits()
+        MainModule.gDB.Execute("INSERT INTO [order] ([number], [reference], [description], [slaveId], [targetAmount], [piecesPerSignal], [autoStopTime]) VALUES (?, ?, ?, ?, ?, ?, ?)", "4713", "Welle 15", "", 4, 60, 0.5, Today)
+        INI.SetValue(Configuration.UserConfigPath, "DefaultReportFields", "OrderJobCustomReport", "Reference,TargetTotalAmount")
+        Dim texts = ShowReport(GetType(IOrderReport), New OrderDataSourceArgument With {.Filter = New DB.DTO.OrderFilter With {.OrderReferenceMask = "Welle 15"}}, "OrderJobCustomReport")
+        Assert.Contains("|(Stk.)|", texts)
+        Assert.Contains("|Welle 15|60,0|", texts)
+    End Sub
+
+    <Fact>
+    Public Sub ControlCenterOrderReportShowsTheRunningOrders()
+        MainModule.gDB.Execute("INSERT INTO [order] ([number], [reference], [description], [slaveId], [targetAmount], [autoStopTime]) VALUES (?, ?, ?, ?, ?, ?)", "4714", "Welle 16", "Wellen", 4, 60, Today)
+        MainModule.gService.StartOrder(MainModule.gDB.GetSqlResult("SELECT MAX([id]) FROM [order]", 0))
+        Dim texts = ShowReport(GetType(IControlCenterReport), New ControlCenterDataSourceArgument(0), "ControlCenterOrderReport")
+        Assert.Contains("|4714|Wellen|Welle 16|" & MainModule.gService.GetSlaveConfigById(4).Name & "|", texts)
+    End Sub
+
 End Class
