@@ -79,7 +79,7 @@ Public Class ReportsTests
         MainModule.gDB.Execute("INSERT INTO [markerTemplate] ([name]) VALUES (?)", "Materialmangel")
         Dim id = MainModule.gDB.GetSqlResult("SELECT MAX([id]) FROM [markerTemplate]", 0)
         For Each hours In {2, 1}
-            MainModule.gDB.Execute("INSERT INTO [slaveStateMarker] ([slaveId], [datStart], [datEnd], [markerTemplateId]) VALUES (?, ?, ?, ?)", 1, Now.AddHours(-hours), Now.AddHours(-hours).AddMinutes(30), id)
+            MainModule.gDB.Execute("INSERT INTO [slaveStateMarker] ([slaveId], [datStart], [datEnd], [markerTemplateId], [text], [color]) VALUES (?, ?, ?, ?, ?, ?)", 1, Now.AddHours(-hours), Now.AddHours(-hours).AddMinutes(30), id, "", "FF0000")
         Next
         Dim texts = ShowReport(GetType(ISlaveRuntimeReport), Runtime(), "SlaveRuntimeFaultConditionReport")
         Assert.Contains("|2|Materialmangel|1:00:00|" & MainModule.gService.GetSlaveConfigById(1).Name & "|", texts)
