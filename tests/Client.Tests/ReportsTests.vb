@@ -76,7 +76,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub FaultConditionReportSumsTheMarkersPerFault()
-        MainModule.gDB.Execute("INSERT INTO [markerTemplate] ([name]) VALUES (?)", "Materialmangel")
+        MainModule.gDB.Execute("INSERT INTO [markerTemplate] ([name], [text], [color]) VALUES (?, ?, ?)", "Materialmangel", "", "FFA500")
         Dim id = MainModule.gDB.GetSqlResult("SELECT MAX([id]) FROM [markerTemplate]", 0)
         For Each hours In {2, 1}
             MainModule.gDB.Execute("INSERT INTO [slaveStateMarker] ([slaveId], [datStart], [datEnd], [markerTemplateId], [text], [color]) VALUES (?, ?, ?, ?, ?, ?)", 1, Now.AddHours(-hours), Now.AddHours(-hours).AddMinutes(30), id, "", "FF0000")
@@ -87,6 +87,8 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub JobsReportShowsTheOrdersRunInThePeriodAndExportsThemAsXlsx()
+        ' The slave's only order in the period (the seed's order numbers are no numbers).
+        MainModule.gDB.Execute("UPDATE [order] SET [realBeginTime]=NULL, [orderState]=0 WHERE [slaveId] IN (1, 2)")
         MainModule.gDB.Execute("INSERT INTO [order] ([number], [reference], [slaveId], [targetAmount]) VALUES (?, ?, ?, ?)", "4711", "Welle 12", 1, 80)
         MainModule.gService.StartOrder(MainModule.gDB.GetSqlResult("SELECT MAX([id]) FROM [order]", 0))
         Dim texts = ShowReport(GetType(ISlaveRuntimeReport), Runtime(), "SlaveRuntimeJobsReport", PrintingSystemCommand.ExportXlsx)
