@@ -231,7 +231,7 @@ Public Class ChartLegend
         e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
 
         ' All three painters read mDrawInfo, so the layout must be current before drawing.
-        If mbNeedRecalc Then PaintRecalc(e.Graphics)
+        If mbNeedRecalc OrElse NeedRecalc Then PaintRecalc(e.Graphics)
         mbNeedRecalc = False
 
         PaintBorder(e.Graphics)

@@ -3,7 +3,8 @@ Imports GARNELIA.WIN.DB.DTO
 
 ''' <summary>
 ''' The productivity of one slave in the productivity view: a caption bar (drag gripper, zoom and edit
-''' buttons) above one bar per lamp state with its share of the time. Zoomed it is 430x250, else 269x125.
+''' buttons) above its chart (the states' or the productivity ratings' shares, as bars or pie) with a
+''' legend. Zoomed it is 430x250, else 269x125.
 ''' </summary>
 Public Class ProductivePanel
     Inherits UserControl
@@ -11,10 +12,13 @@ Public Class ProductivePanel
     Private Const CAPTION_HEIGHT As Integer = 20
 
     Private mInfo As ProductivityPanelInfo
-    Private mMask As StateDisplayMask
     Private mZoomed As Boolean
     Private mDisplayStyle As ProductiveDisplayStyle
     Private ReadOnly lblNoData As New Label With {.Text = Translate._T("Keine Daten"), .TextAlign = ContentAlignment.MiddleCenter, .Dock = DockStyle.Fill}
+    Private ReadOnly crtChart As New DevExpress.XtraCharts.ChartControl
+    Private ReadOnly lgdStates As New ChartLegend With {.LegendTitleVisible = False}
+    Private ReadOnly mDataService As IProductivenessChartDataService = New ProductivenessChartDataService
+    Private ReadOnly mConfigurationService As New ProductivenessChartConfigurationService
 
     Public Event GripperMouseDown(sender As Object, e As MouseEventArgs)
     Public Event GripperMouseMove(sender As Object, e As MouseEventArgs)
@@ -41,8 +45,11 @@ Public Class ProductivePanel
         BackColor = Color.White
         BorderStyle = BorderStyle.FixedSingle
         Padding = New Padding(0, CAPTION_HEIGHT, 0, 0)
-        Controls.Add(lblNoData)
-        AddHandler lblNoData.DoubleClick, Sub() OnDoubleClick(EventArgs.Empty)
+        Controls.AddRange({lblNoData, crtChart, lgdStates})
+        For Each c As Control In Controls
+            AddHandler c.DoubleClick, Sub() OnDoubleClick(EventArgs.Empty)
+            AddHandler c.MouseUp, Sub(sender, e) If e.Button = MouseButtons.Right Then RaiseEvent ShowContextMenu(Me, EventArgs.Empty)
+        Next
         Size = New Size(269, 125)
     End Sub
 
@@ -54,6 +61,7 @@ Public Class ProductivePanel
             If mZoomed = value Then Return
             mZoomed = value
             Size = If(value, New Size(430, 250), New Size(269, 125))
+            LayoutChart()
             RaiseEvent ZoomChanged(Me, EventArgs.Empty)
         End Set
     End Property
@@ -73,43 +81,58 @@ Public Class ProductivePanel
         mInfo = Nothing
         lblNoData.Text = If(forRefresh, Translate._T("Bitte aktualisieren"), Translate._T("Keine Daten"))
         lblNoData.Visible = True
-        Invalidate()
+        crtChart.DataSource = Nothing
+        lgdStates.ClearLegendItems()
     End Sub
 
+    ''' <summary>The chart of the ratings' or (in the mask) the states' shares, and a legend row per bar or slice.</summary>
     Public Sub AssignInfo(info As ProductivityPanelInfo, mask As StateDisplayMask)
         mInfo = info
-        mMask = mask
+        lgdStates.ClearLegendItems()
+        If ShowProductivity Then
+            AddLegendItem(info.ProductiveName, info.TotalProductiveTime, info.TotalProductivePercentage, info.ColorProductive, False)
+            AddLegendItem(info.UnproductiveName, info.TotalUnproductiveTime, info.TotalUnproductivePercentage, info.ColorUnproductive, False)
+            AddLegendItem(info.UndefinedName, info.TotalUndefinedTime, info.TotalUndefinedPercentage, info.ColorUndefined, False)
+        Else
+            For Each tier In GetTiers(mask).Where(Function(t) Not (IgnoreNotEvaluated AndAlso t.StateProductive = ProductiveState.NotToEvaluate))
+                AddLegendItem(tier.Name, tier.ActiveTime, tier.ActiveTimePercentage, tier.Color, tier.Blink)
+            Next
+            If mask.HasFlag(StateDisplayMask.Off) AndAlso Not (IgnoreNotEvaluated AndAlso info.ProductiveOffState = ProductiveState.NotToEvaluate) Then
+                AddLegendItem(info.StateOffName, info.OffTime, info.OffPercentage, info.ColorOff, False)
+            End If
+            If mask.HasFlag(StateDisplayMask.Error) AndAlso Not (IgnoreNotEvaluated AndAlso info.ProductiveErrorState = ProductiveState.NotToEvaluate) Then
+                AddLegendItem(info.StateErrorName, info.TotalTime - info.TotalConnectedTime, info.TotalConnectionErrorPercentage, info.ColorError, False)
+            End If
+        End If
+        mConfigurationService.Configure(crtChart, mDataService.GetSeries(info, New ChartDataServiceOptions(ShowProductivity, IgnoreNotEvaluated), mask), If(ChartType = ProductivenessFormChartType.None, ProductivenessFormChartType.Bar, ChartType), Nothing)
         lblNoData.Visible = False
-        Invalidate()
+        LayoutChart()
     End Sub
 
-    ''' <summary>The states to show, as the mask allows: each tier solid and blinking, then off and error.</summary>
-    Private Iterator Function GetRows() As IEnumerable(Of Tuple(Of String, Color, Double, Double))
-        Dim tiers = {mInfo.State1Solid, mInfo.State2Solid, mInfo.State3Solid, mInfo.State4Solid, mInfo.State1Blink, mInfo.State2Blink, mInfo.State3Blink, mInfo.State4Blink}
-        For i = 0 To 7
-            If tiers(i) IsNot Nothing AndAlso (mMask And CType(4 << i, StateDisplayMask)) <> 0 Then
-                Yield Tuple.Create(tiers(i).Name, tiers(i).Color, tiers(i).ActiveTime, tiers(i).ActiveTimePercentage)
-            End If
-        Next
-        If (mMask And StateDisplayMask.Off) <> 0 Then Yield Tuple.Create(mInfo.StateOffName, mInfo.ColorOff, mInfo.OffTime, mInfo.OffPercentage)
+    ''' <summary>The tiers in the mask, in the chart's order (each tier solid, then blinking).</summary>
+    Private Function GetTiers(mask As StateDisplayMask) As IEnumerable(Of ProductivityPanelTierInfo)
+        Dim tiers = {mInfo.State1Solid, mInfo.State1Blink, mInfo.State2Solid, mInfo.State2Blink, mInfo.State3Solid, mInfo.State3Blink, mInfo.State4Solid, mInfo.State4Blink}
+        Return Enumerable.Range(0, 8).Where(Function(i) tiers(i) IsNot Nothing AndAlso mask.HasFlag(CType(4 << (i \ 2 + 4 * (i Mod 2)), StateDisplayMask))).Select(Function(i) tiers(i))
     End Function
+
+    ''' <summary>Zoomed the legend gives name and value, else only the value.</summary>
+    Private Sub AddLegendItem(name As String, seconds As Double, percentage As Double, color As Color, blink As Boolean)
+        Dim value = If(ShowPercentage, percentage.ToString("0.0") & " %", TimeSpan.FromSeconds(seconds).ToString("hh\:mm\:ss"))
+        lgdStates.AddLegendItem(Translate._T("%1 (%2)", name, value), value, color, blink, ShowProductivity)
+    End Sub
+
+    Private Sub LayoutChart()
+        lgdStates.ShowFullLegendText = mZoomed
+        Dim legendWidth = Math.Min(lgdStates.GetOptimumSize().Width, Width \ 2)
+        crtChart.Bounds = New Rectangle(1, CAPTION_HEIGHT + 1, Width - legendWidth - 4, Height - CAPTION_HEIGHT - 4)
+        lgdStates.Bounds = New Rectangle(crtChart.Right + 1, CAPTION_HEIGHT + 1, legendWidth, Height - CAPTION_HEIGHT - 4)
+    End Sub
 
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         MyBase.OnPaint(e)
         e.Graphics.FillRectangle(SystemBrushes.ActiveCaption, 0, 0, Width, CAPTION_HEIGHT)
         TextRenderer.DrawText(e.Graphics, SlaveName, Font, New Rectangle(4, 0, Width - 50, CAPTION_HEIGHT), SystemColors.ActiveCaptionText, TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis)
         TextRenderer.DrawText(e.Graphics, If(mZoomed, "–", "+") & "  …", Font, New Rectangle(Width - 44, 0, 40, CAPTION_HEIGHT), SystemColors.ActiveCaptionText, TextFormatFlags.VerticalCenter)
-        If mInfo Is Nothing Then Return
-        Dim y = CAPTION_HEIGHT + 4
-        Dim barWidth = Width - 150
-        For Each row In GetRows()
-            Using br As New SolidBrush(row.Item2)
-                e.Graphics.FillRectangle(br, 4, y, CInt(barWidth * Math.Min(1, row.Item4 / 100)), 12)
-            End Using
-            Dim value = If(ShowPercentage, row.Item4.ToString("0.0") & " %", TimeSpan.FromSeconds(row.Item3).ToString("hh\:mm\:ss"))
-            TextRenderer.DrawText(e.Graphics, row.Item1 & " " & value, Font, New Point(barWidth + 8, y - 1), ForeColor)
-            y += 16
-        Next
     End Sub
 
     Protected Overrides Sub OnMouseDown(e As MouseEventArgs)

@@ -136,14 +136,14 @@ Partial Public Class ProductivenessChartConfigurationService
 
     Private Sub ConfigureChartType(seriesBase As DevExpress.XtraCharts.SeriesBase, chartType As ProductivenessFormChartType)
         Select Case chartType
-            Case ProductivenessFormChartType.Donut
+            Case ProductivenessFormChartType.Donut, ProductivenessFormChartType.Pie
                 seriesBase.ChangeView(ViewType.Pie)
 
             Case ProductivenessFormChartType.Bar
                 seriesBase.ChangeView(ViewType.Bar)
 
             Case Else
-                ' Every value other than Donut and Bar throws.
+                ' Every value other than Donut, Pie and Bar throws.
                 Throw New NotSupportedException(Translate._C("This ChartType is not supported! (%1)", "chartType"))
 
         End Select
