@@ -39,10 +39,13 @@ Partial Public Class WinService
         result.ProductiveStateTotalPercentage = Share(result.ProductiveStateTotalTime, base)
         result.UnproductiveStateTotalPercentage = Share(result.UnproductiveStateTotalTime, base)
         result.UndefinedStateTotalPercentage = Share(result.UndefinedStateTotalTime, base)
-        For Each group In slaves.SelectMany(Function(s) s.SlaveStates).Where(Function(s) s.StateTotalTime > TimeSpan.Zero AndAlso Not (options.IgnoreDoNotEvaluateStates AndAlso s.ProductiveState = ProductiveState.NotToEvaluate)).
-                GroupBy(Function(s) Tuple.Create(s.StateId, s.IsBlink, s.StateColor))
+        Dim states = slaves.SelectMany(Function(s) s.SlaveStates.Concat({
+            New SlaveStateProductivity With {.StateName = s.OffStateName, .StateColor = s.OffStateColor, .ProductiveState = s.OffStateProductive, .StateTotalTime = s.OffStateTotalTime},
+            New SlaveStateProductivity With {.StateName = s.ConnectionErrorStateName, .StateColor = s.ConnectionErrorStateColor, .ProductiveState = s.ConnectionErrorStateProductive, .StateTotalTime = s.ConnectionErrorStateTotalTime}}))
+        For Each group In states.Where(Function(s) s.StateTotalTime > TimeSpan.Zero AndAlso Not (options.IgnoreDoNotEvaluateStates AndAlso s.ProductiveState = ProductiveState.NotToEvaluate)).
+                GroupBy(Function(s) Tuple.Create(s.StateName, s.IsBlink, s.StateColor))
             Dim time As TimeSpan = TimeSpan.FromSeconds(group.Sum(Function(s) s.StateTotalTime.TotalSeconds))
-            result.StateProductivityList.Add(New SlaveStateProductivity With {.StateId = group.Key.Item1, .IsBlink = group.Key.Item2, .StateColor = group.Key.Item3, .StateName = group.First().StateName,
+            result.StateProductivityList.Add(New SlaveStateProductivity With {.StateName = group.Key.Item1, .IsBlink = group.Key.Item2, .StateColor = group.Key.Item3, .StateId = group.First().StateId,
                                              .ProductiveState = group.First().ProductiveState, .StateTotalTime = time, .StateTotalPercentage = Share(time, base)})
         Next
         Return result
@@ -68,11 +71,14 @@ Partial Public Class WinService
             .TotalTime = TimeSpan.FromSeconds(windows.Sum(Function(w) (w.Item2 - w.Item1).TotalSeconds)),
             .ShiftFilterSupported = mHost.DB.GetSqlResult("SELECT COUNT(*) FROM [slaveShift] WHERE [slaveId]=?", 0, slaveId) > 0}
         slave.IsCounter = slave.DeviceType = DeviceTypeEnum.PerformanceSlave
+        ' The database keeps no signal times, so the counter productivity (per signal) is 0.
+        slave.OrderProductivityPercentage = 0 : slave.OrderRealTimePerSignal = 0 : slave.OrderTargetTimePerSignal = 0
+        slave.TotalProductivityPercentage = 0 : slave.TotalRealTimePerSignal = 0 : slave.TotalTargetTimePerSignal = 0
         For Each row As DataRow In mHost.DB.GetDataTable("SELECT r.[pos], r.[blink], r.[stateId], r.[color], r.[productive], s.[name] FROM [slaveStateRef] r INNER JOIN [slaveState] s ON s.[id]=r.[stateId] WHERE r.[slaveId]=? ORDER BY r.[pos], r.[blink]", slaveId).Rows
             slave.SlaveStates.Add(New SlaveStateProductivity With {.SlaveId = slaveId, .Pos = CInt(row("pos")), .IsBlink = CBool(row("blink")), .StateId = CInt(row("stateId")),
                 .StateName = row("name").ToString(), .StateColor = ColorTranslator.FromHtml("#" & row("color").ToString()), .ProductiveState = CType(CInt(row("productive")), ProductiveState)})
         Next
-        Dim tiers As List(Of SlaveStateProductivity) = slave.SlaveStates.ToList()
+        Dim tiers As List(Of SlaveStateProductivity) = slave.SlaveStates
         slave.NoProductivityStatesConfigured = tiers.All(Function(s) s.ProductiveState = ProductiveState.Undefined)
         slave.OnlyProductivityStateDoNotEvaluateConfigured = tiers.All(Function(s) s.ProductiveState = ProductiveState.NotToEvaluate)
         Dim off As SlaveStateProductivity = GetInternalState(slave, SlaveStateInternalState.Off, CType(CInt(device("productiveOffState")), ProductiveState))
@@ -113,7 +119,7 @@ Partial Public Class WinService
         For Each p In slave.ProductiveStates
             p.ProductiveStateTotalPercentage = Share(p.ProductiveStateTotalTime, base)
         Next
-        For Each s In slave.SlaveStates
+        For Each s In tiers.Concat({off, [error]})
             s.StateTotalTime = TimeSpan.FromSeconds(If(times.ContainsKey(s), times(s), 0))
             s.StateTotalPercentage = Share(s.StateTotalTime, base)
         Next
@@ -125,13 +131,11 @@ Partial Public Class WinService
         Return slave
     End Function
 
-    ''' <summary>The off or connection error state ([slaveState].internalState), rated as the slave says; added to the slave's states without a position.</summary>
+    ''' <summary>The off or connection error state ([slaveState].internalState), rated as the slave says.</summary>
     Private Function GetInternalState(slave As SlaveProductivity, internalState As SlaveStateInternalState, rating As ProductiveState) As SlaveStateProductivity
         Dim row As DataRow = mHost.DB.GetDataRow("SELECT [id], [name], [defColor] FROM [slaveState] WHERE [internalState]=?", CInt(internalState))
-        Dim state As New SlaveStateProductivity With {.SlaveId = slave.SlaveId, .StateId = CInt(row("id")), .StateName = row("name").ToString(),
+        Return New SlaveStateProductivity With {.SlaveId = slave.SlaveId, .StateId = CInt(row("id")), .StateName = row("name").ToString(),
             .StateColor = ColorTranslator.FromHtml("#" & row("defColor").ToString()), .ProductiveState = rating}
-        slave.SlaveStates.Add(state)
-        Return state
     End Function
 
     ''' <summary>

@@ -96,7 +96,7 @@ Public Class ProductivityTests
                                         .SlaveIds = {1}.ToList(), .SlaveShiftResolveMode = ShiftResolveMode.DoeNotResolve, .IgnoreDoNotEvaluateStates = True})
         Dim press = result.SlaveProductivityList.Single()
         Assert.Equal(TimeSpan.FromHours(4), press.TotalTime)
-        Assert.Equal(TimeSpan.FromHours(1), press.SlaveStates.Single(Function(s) s.Pos.GetValueOrDefault() = 1 AndAlso Not s.IsBlink).StateTotalTime)
+        Assert.Equal(TimeSpan.FromHours(1), press.SlaveStates.Single(Function(s) s.Pos = 1 AndAlso Not s.IsBlink).StateTotalTime)
         Assert.Equal(TimeSpan.FromHours(0.5), press.SlaveStates.Single(Function(s) s.IsBlink).StateTotalTime)
         Assert.Equal(TimeSpan.FromHours(1), press.OffStateTotalTime)
         Assert.Equal(TimeSpan.FromHours(0.5), press.ConnectionErrorStateTotalTime)
