@@ -586,6 +586,8 @@ Namespace DevExpress.XtraCharts
             End If
             Dim total As Double = points.Sum(Function(p) Math.Abs(p.Value.Values.FirstOrDefault()))
             Dim max As Double = Math.Max(points.Max(Function(p) p.Value.Values.FirstOrDefault()), 1)
+            Dim range As WholeRange = TryCast(mDiagram, XYDiagram)?.AxisY.WholeRange
+            If range IsNot Nothing AndAlso Not range.Auto Then max = Convert.ToDouble(range.MaxValue)
             Dim pie As Boolean = TypeOf points(0).Key.View Is PieSeriesView
             Dim angle As Single = If(pie, CType(points(0).Key.View, PieSeriesView).Rotation, 0)
             Dim width As Single = bounds.Width / CSng(points.Count)
