@@ -74,6 +74,99 @@ Public Class ProductivityTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RangePresetsOptionsAndPieChart()
+        Using main As MainForm = StartClient()
+            Dim day = Monday.AddDays(14)
+            MakeSpans(day)
+            Dim form = OpenView(main, day)
+            form.IntervalSelectionComboBox.SelectedIndex = 3
+            Assert.Equal(TimeSpan.FromDays(1), form.IntervalEndDateEdit.DateTime.Date + form.IntervalEndTimeEdit.Time.TimeOfDay - form.IntervalStartDateEdit.DateTime.Date - form.IntervalStartTimeEdit.Time.TimeOfDay)
+            Assert.False(form.ChartTypePieRadioButton.Enabled)
+            form.SetCustomTimeRange(day.AddHours(8), day.AddHours(12))
+            form.CalculateProductiveStatesCheckBox.Checked = True
+            form.ChartTypePieRadioButton.Checked = True
+            Assert.Equal({25, 75, 0, 0}, Calculate(form)("Press1"))
+            Assert.IsType(Of PieSeriesView)(Charts(form)("Press1").Series(0).View)
+            form.CalculateProductiveStatesCheckBox.Checked = False
+            Assert.True(form.ChartTypeBarRadioButton.Checked)
+        End Using
+    End Sub
+
+    Private Shared Sub Mouse(target As Control, name As String, button As MouseButtons, x As Integer, y As Integer)
+        GetType(Control).GetMethod(name, System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(target, {New MouseEventArgs(button, 1, x, y, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub PanelsAreArrangedSavedResetRemovedAndShownFullScreen()
+        Using main As MainForm = StartClient()
+            main.Show()
+            main.ProductivenessViewsRibbonGroup.ItemLinks.Cast(Of BarItemLink).ElementAt(1).Item.PerformClick()
+            Dim form = Assert.IsType(Of frmProductiveness)(main.ActiveMdiChild)
+            Dim lathe = form.panContentTop.Controls.OfType(Of ProductivePanel).Single()
+            Dim start = lathe.Location
+            Mouse(lathe, "OnMouseDown", MouseButtons.Left, 10, 5)
+            Mouse(lathe, "OnMouseMove", MouseButtons.Left, 40, 25)
+            Mouse(lathe, "OnMouseUp", MouseButtons.Left, 10, 5)
+            Mouse(lathe, "OnMouseUp", MouseButtons.Left, lathe.Width - 40, 5)
+            Dim saved = MainModule.gService.GetViewById(2).ViewSlaves.Single()
+            Assert.Equal({start.X + 30, start.Y + 20}, {saved.X, saved.Y})
+            Assert.Equal(ProductivePanelSize.ZoomedSize, saved.ProductiveSize)
+
+            form.mnuContextReset.PerformClick()
+            Assert.Equal(ProductivePanelSize.NormalSize, MainModule.gService.GetViewById(2).ViewSlaves.Single().ProductiveSize)
+            Assert.False(lathe.Zoomed)
+
+            Mouse(lathe, "OnMouseUp", MouseButtons.Right, 50, 50)
+            form.mnuContext.Close()
+            Try
+                Answer(AddressOf form.mnuContextRemove.PerformClick, "Yes")
+                Assert.Empty(form.panContentTop.Controls.OfType(Of ProductivePanel))
+            Finally
+                MainModule.gDB.Execute("DELETE FROM [viewSlaves] WHERE [viewId]=2")
+                MainModule.gDB.Execute("INSERT INTO [viewSlaves] ([viewId], [slaveId]) VALUES (2, 3)")
+            End Try
+
+            main.ProductivenessFullscreenMenuItem.PerformClick()
+            Assert.True(form.picClose.Visible)
+            GetType(Control).GetMethod("OnKeyUp", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(form, {New KeyEventArgs(Keys.Escape)})
+            Assert.False(form.picClose.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LegendIsLaidOutAgainWhenItsRowCountChanges()
+        Using legend As New ChartLegend With {.Size = New Size(300, 100), .LegendTitleVisible = False}
+            For i = 1 To 6
+                legend.AddLegendItem("Zustand " & i, "1:00", Color.Red, False, False)
+            Next
+            Dim look = Function()
+                           Using b As New Bitmap(300, 100), stream As New IO.MemoryStream
+                               legend.DrawToBitmap(b, New Rectangle(0, 0, 300, 100))
+                               b.Save(stream, Imaging.ImageFormat.Png)
+                               Return Convert.ToBase64String(stream.ToArray())
+                           End Using
+                       End Function
+            Dim oneColumn = look()
+            legend.MaxRowCount = 4
+            Assert.NotEqual(oneColumn, look())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TotalSeriesKeepTheLongestStatesAndARest()
+        Dim result As New SlaveProductivityCalculationResult
+        For Each share In {50, 30, 15, 5}
+            result.StateProductivityList.Add(New SlaveStateProductivity With {.StateName = "Zustand " & share, .StateColor = Color.Red, .IsBlink = share = 30,
+                                             .StateTotalTime = TimeSpan.FromMinutes(share), .StateTotalPercentage = share})
+        Next
+        Dim series = New ProductivenessChartDataService().GetTotalSeries(ProductivenessToolbox.GetTotalPanelInfoFromCalculationResult(result), New ChartDataServiceOptions(False, False, 3)).ToList()
+        Assert.Equal({50.0, 30, 20}, series.Select(Function(p) p.Value))
+        Assert.Equal({1, 2, 3}, series.Select(Function(p) p.Argument))
+        Assert.Equal({False, True, False}, series.Select(Function(p) p.IsHatched))
+        Assert.Equal(Color.White, series.Last().Color)
+    End Sub
+
     Private Shared Function CalculateInService(options As SlaveProductivityCalculationOptions) As SlaveProductivityCalculationResult
         Dim task As TaskInfo = MainModule.gService.CalculateSlaveProductivityBegin(options)
         Do Until MainModule.gService.GetTaskInfo(task.Id).State = TaskStateEnum.Finished
@@ -103,6 +196,18 @@ Public Class ProductivityTests
         ' Rated: 1 h productive, 2.5 h unproductive (setup, off, no span), the blinking half hour left out.
         Assert.Equal({28.57D, 71.43D}, {ProductiveState.Productive, ProductiveState.Unproductive}.Select(Function(r) Math.Round(press.ProductiveStates.Single(Function(p) p.ProductiveState = r).ProductiveStateTotalPercentage, 2)))
         Assert.Equal(28.57D, Math.Round(result.ProductiveStateTotalPercentage, 2))
+
+        ' Lathe3's shift, Mondays 08:00-09:00 since the day: of its spans only that hour counts.
+        MainModule.gDB.Execute("INSERT INTO [shift] ([name]) VALUES ('Früh')")
+        Dim shift = MainModule.gDB.GetLastInsertId()
+        MainModule.gDB.Execute("INSERT INTO [shiftTime] ([shiftId], [startDayOfWeek], [endDayOfWeek], [startTime], [endTime]) VALUES (?, 1, 1, '08:00:00', '09:00:00')", shift)
+        MainModule.gDB.Execute("INSERT INTO [slaveShift] ([slaveId], [shiftId], [validFrom]) VALUES (3, ?, ?)", shift, day)
+        Span(3, day.AddHours(7), day.AddHours(8.5), 1, 0, 0, 0)
+        Span(3, day.AddHours(8.5), day.AddHours(12), 0, 2, 0, 0)
+        Dim lathe = CalculateInService(New SlaveProductivityCalculationOptions With {.CalculationStartTimestamp = day, .CalculationEndTimestamp = day.AddDays(7),
+                                       .SlaveIds = {3}.ToList(), .SlaveShiftResolveMode = ShiftResolveMode.ResolveSingle, .ShiftId = shift}).SlaveProductivityList.Single()
+        Assert.Equal(TimeSpan.FromHours(1), lathe.TotalTime)
+        Assert.Equal(50D, lathe.ProductiveStates.Single(Function(p) p.ProductiveState = ProductiveState.Productive).ProductiveStateTotalPercentage)
     End Sub
 
 End Class
