@@ -34,6 +34,7 @@ Public Class ProductivityTests
         main.Show()
         main.ProductivenessViewsRibbonGroup.ItemLinks.Cast(Of BarItemLink).First().Item.PerformClick()
         Dim form = Assert.IsType(Of frmProductiveness)(main.ActiveMdiChild)
+        WaitUntil(Function() form.RefreshUserControl.Enabled)
         form.SetCustomTimeRange(day.AddHours(8), day.AddHours(12))
         Return form
     End Function
@@ -42,16 +43,21 @@ Public Class ProductivityTests
         Return form.panContentTop.Controls.OfType(Of ProductivePanel).ToDictionary(Function(p) p.SlaveName, Function(p) p.Controls.OfType(Of ChartControl).Single())
     End Function
 
-    ''' <summary>Refreshes and waits until every panel and the total show data; the chart values.</summary>
-    Private Shared Function Calculate(form As frmProductiveness) As Dictionary(Of String, Double())
-        form.AutoRefreshHandler.ForceRefresh()
-        Dim all = Charts(form)
-        all("Total") = form.panTotalProductivtiy.ChartControl
+    Private Shared Sub WaitUntil(condition As Func(Of Boolean))
         Dim until = Date.Now.AddSeconds(20)
-        Do Until all.Values.All(Function(c) c.DataSource IsNot Nothing) AndAlso form.RefreshUserControl.Enabled OrElse Date.Now > until
+        Do Until condition() OrElse Date.Now > until
             Application.DoEvents()
             Thread.Sleep(50)
         Loop
+    End Sub
+
+    ''' <summary>Refreshes (after a running refresh) and waits until every panel and the total show data; the chart values.</summary>
+    Private Shared Function Calculate(form As frmProductiveness) As Dictionary(Of String, Double())
+        WaitUntil(Function() form.RefreshUserControl.Enabled)
+        form.AutoRefreshHandler.ForceRefresh()
+        Dim all = Charts(form)
+        all("Total") = form.panTotalProductivtiy.ChartControl
+        WaitUntil(Function() all.Values.All(Function(c) c.DataSource IsNot Nothing) AndAlso form.RefreshUserControl.Enabled)
         Return all.ToDictionary(Function(c) c.Key, Function(c) DirectCast(c.Value.DataSource, IEnumerable(Of ProductivenessSeries)).Select(Function(s) s.Value).ToArray())
     End Function
 
