@@ -210,8 +210,19 @@ Public Class ProductivityTests
         MainModule.gDB.Execute("INSERT INTO [slaveShift] ([slaveId], [shiftId], [validFrom]) VALUES (3, ?, ?)", shift, day)
         Span(3, day.AddHours(7), day.AddHours(8.5), 1, 0, 0, 0)
         Span(3, day.AddHours(8.5), day.AddHours(12), 0, 2, 0, 0)
-        Dim lathe = CalculateInService(New SlaveProductivityCalculationOptions With {.CalculationStartTimestamp = day, .CalculationEndTimestamp = day.AddDays(7),
+        Dim lathe As SlaveProductivity
+        Try
+            lathe = CalculateInService(New SlaveProductivityCalculationOptions With {.CalculationStartTimestamp = day, .CalculationEndTimestamp = day.AddDays(7),
                                        .SlaveIds = {3}.ToList(), .SlaveShiftResolveMode = ShiftResolveMode.ResolveSingle, .ShiftId = shift}).SlaveProductivityList.Single()
+        Finally
+            ' Other tests find the shifts and states as the seed has them.
+            For Each table In {"shiftTime", "slaveShift"}
+                MainModule.gDB.Execute("DELETE FROM [" & table & "] WHERE [shiftId]=?", shift)
+            Next
+            MainModule.gDB.Execute("DELETE FROM [shift] WHERE [id]=?", shift)
+            MainModule.gDB.Execute("UPDATE [slaveStateRef] SET [stateId]=1, [productive]=1 WHERE [slaveId]=1 AND [pos]=1 AND [blink]=1")
+            MainModule.gDB.Execute("DELETE FROM [slaveState] WHERE [id]=?", blink)
+        End Try
         Assert.Equal(TimeSpan.FromHours(1), lathe.TotalTime)
         Assert.Equal(50D, lathe.ProductiveStates.Single(Function(p) p.ProductiveState = ProductiveState.Productive).ProductiveStateTotalPercentage)
     End Sub
