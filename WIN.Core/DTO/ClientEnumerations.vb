@@ -62,8 +62,8 @@ Namespace DTO
     ''' <summary>[slaveState].[internalState].</summary>
     Public Enum SlaveStateInternalState
         Normal = 0
-        ConnectionError = 1
-        Off = 2
+        Off = 1
+        ConnectionError = 2
         Counter = 3
     End Enum
 

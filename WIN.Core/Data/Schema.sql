@@ -1,6 +1,6 @@
 -- GARNELIA-WIN database: every table and view, and the rows the programs expect.
 -- SqlDatabase.CreateDatabase runs it on a new database.
--- [slaveState].[internalState]: 0 normal, 1 connection error, 2 off, 3 counter.
+-- [slaveState].[internalState]: 0 normal, 1 off, 2 connection error, 3 counter.
 -- [productiveState]: 1 productive, 2 unproductive, 3 not rated, 4 not defined.
 
 CREATE TABLE [setting] ([Id] INT IDENTITY(1,1) PRIMARY KEY, [databaseId] NVARCHAR(50), [appRevision] NVARCHAR(50),
@@ -104,8 +104,8 @@ INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [i
 INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [internalState]) VALUES ('Rüsten', 'FFFF00', 2, 2, 0);
 INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [internalState]) VALUES ('Störung', 'FF0000', 2, 3, 0);
 INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [internalState]) VALUES ('Material', '2868FE', 2, 4, 0);
-INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [internalState]) VALUES ('Verbindungsfehler', 'FFFFFF', 2, 0, 1);
-INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [internalState]) VALUES ('Aus', 'FFFFFF', 2, 0, 2);
+INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [internalState]) VALUES ('Verbindungsfehler', 'FFFFFF', 2, 0, 2);
+INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [internalState]) VALUES ('Aus', 'FFFFFF', 2, 0, 1);
 INSERT INTO [slaveState] ([name], [defColor], [defProductive], [defSlavePos], [internalState]) VALUES ('Zähler', '808080', 3, 0, 3);
 
 -- Orders (006): the schedule and figures of a series order (columns named like OrderTemplateProperties).

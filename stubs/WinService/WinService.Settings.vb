@@ -8,8 +8,8 @@ Partial Public Class WinService
 
 #Region "Client settings"
     Public Sub SaveClientSetting(setting As ClientSetting)
-        mHost.DB.Execute("UPDATE [slaveState] SET [name]=?, [defColor]=? WHERE [internalState]=2", setting.SlaveStateOffText, Util.ColorToString(setting.SlaveStateOffColor))
-        mHost.DB.Execute("UPDATE [slaveState] SET [name]=?, [defColor]=? WHERE [internalState]=1", setting.SlaveStateConnectionErrorText, Util.ColorToString(setting.SlaveStateConnectionErrorColor))
+        mHost.DB.Execute("UPDATE [slaveState] SET [name]=?, [defColor]=? WHERE [internalState]=1", setting.SlaveStateOffText, Util.ColorToString(setting.SlaveStateOffColor))
+        mHost.DB.Execute("UPDATE [slaveState] SET [name]=?, [defColor]=? WHERE [internalState]=2", setting.SlaveStateConnectionErrorText, Util.ColorToString(setting.SlaveStateConnectionErrorColor))
     End Sub
 
     ''' <summary>The states a tier of such a device can show; a performance slave's counter state too.</summary>
