@@ -10,8 +10,13 @@ Public Class ReportsTests
 
     Private ReadOnly mMain As MainForm = StartClient()
     Private ReadOnly mFile As String = Path.Combine(DataDir, "export")
+    Private ReadOnly mLastMarker As Integer = MainModule.gDB.GetSqlResult("SELECT ISNULL(MAX([id]), 0) FROM [slaveStateMarker]", 0)
+    Private ReadOnly mLastTemplate As Integer = MainModule.gDB.GetSqlResult("SELECT ISNULL(MAX([id]), 0) FROM [markerTemplate]", 0)
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The markers of a test stay out of the other tests.
+        MainModule.gDB.Execute("DELETE FROM [slaveStateMarker] WHERE [id]>?", mLastMarker)
+        MainModule.gDB.Execute("DELETE FROM [markerTemplate] WHERE [id]>?", mLastTemplate)
         For Each exported In Directory.GetFiles(DataDir, "export.*")
             File.Delete(exported)
         Next
