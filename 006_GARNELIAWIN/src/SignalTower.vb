@@ -1,6 +1,6 @@
 Namespace Controls
     ''' <summary>
-    ''' A signal tower of up to four lamps (tier 1 at the top). A lamp shows its colour while its state is on;
+    ''' A signal tower of up to four lamps (tier 1 at the bottom, beside the panel's last text line). A lamp shows its colour while its state is on;
     ''' a blinking lamp is dimmed while BlinkHidden is set. ErrorState shows the tower grey.
     ''' </summary>
     Public Class SignalTower
@@ -20,7 +20,19 @@ Namespace Controls
             DoubleBuffered = True
         End Sub
 
+        Private mDisplayMode As SlaveDisplayMode
+
+        ''' <summary>The lamps are as high as the panel's text lines of this mode.</summary>
         Public Property DisplayMode As SlaveDisplayMode
+            Get
+                Return mDisplayMode
+            End Get
+            Set(value As SlaveDisplayMode)
+                mDisplayMode = value
+                Dim line As Integer = Math.Max(21, ViewHandler.GetLineHeight(value))
+                Size = New Size(line * 3 \ 2, 4 * line + 2)
+            End Set
+        End Property
         Public Property EnableHotState As Boolean
         Public Property LastChangedState As Integer
 
@@ -218,7 +230,7 @@ Namespace Controls
             MyBase.OnPaint(e)
             Dim h = Math.Max(1, (ClientSize.Height - 4) \ 4)
             For n = 1 To 4
-                Dim rc As New Rectangle(2, 2 + (n - 1) * h, ClientSize.Width - 5, h - 2)
+                Dim rc As New Rectangle(2, 2 + (4 - n) * h, ClientSize.Width - 5, h - 2)
                 Dim c = Color.FromArgb(&HFF000000 Or mColor(n))
                 If mErrorState Then
                     c = Color.Gray

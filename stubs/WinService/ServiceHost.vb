@@ -20,6 +20,8 @@ Public Class SimulatedDevice
     Public Counter As Decimal
     ''' <summary>Signals counted since the last FlushCounter.</summary>
     Public Pending As Integer
+    ''' <summary>The states queued for the tiers of a WIN slave control, Unknown where none is.</summary>
+    Public Targets As SlaveControlTierState() = {SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown}
 End Class
 
 ''' <summary>

@@ -117,15 +117,6 @@ Partial Public Class WinService
         Return New ControlCenterViewInfo With {.ViewInfo = GetViewById(viewId), .SlaveStates = slaves.Select(AddressOf GetState).ToList()}
     End Function
 
-    ''' <summary>The device takes the tier states at once.</summary>
-    Public Sub Control_QueueSlaveState(slaveId As Short, tierStates As ControlTierState())
-        Dim states As SlaveTierState() = GetDevice(slaveId).Tiers.ToArray()
-        For Each tier As ControlTierState In tierStates
-            states(tier.Pos - 1) = CType(tier.State, SlaveTierState)
-        Next
-        SetTierStates(slaveId, states)
-    End Sub
-
     Public Sub FireSlaveStateChangedEvent(slaveId As Short)
         GetDevice(slaveId)
         mHost.QueueEvent(GetType(SlaveStateChangedEvent), GetSlaveState(slaveId))
@@ -146,6 +137,7 @@ Partial Public Class WinService
         Dim result As New List(Of SlaveInfo)
         For Each row As DataRow In mHost.DB.GetDataTable("SELECT [id], [macId], [name], [type] FROM [slaveDevice] " & where & " ORDER BY [id]", values).Rows
             Dim slave As New SlaveInfo With {.Id = CShort(row("id")), .MacId = CStr(row("macId")), .Name = CStr(row("name")), .DeviceType = CType(CInt(row("type")), DeviceTypeEnum)}
+            slave.NotifyMailConfig = ReadNotifyMailConfig(slave.Id)
             For Each ref As DataRow In refs.Select("slaveId=" & slave.Id)
                 GetType(SlaveInfo).GetProperty("Tier" & CInt(ref("pos")) & If(CBool(ref("blink")), "Blink", "Solid")).
                     SetValue(slave, New SlaveStateRef With {.Name = ref("name").ToString(), .Color = ColorTranslator.FromHtml("#" & ref("color").ToString())})
@@ -168,7 +160,8 @@ Partial Public Class WinService
         If slave.DeviceType = DeviceTypeEnum.SlaveWinControl Then
             Dim ruled As List(Of Integer) = mHost.DB.GetDataTable("SELECT t.[pos] FROM [controlRuleSwitchTier] t INNER JOIN [controlRule] r ON r.[id]=t.[ruleId] WHERE t.[slaveId]=? AND r.[enabled]=1", slave.Id).
                 Rows.Cast(Of DataRow).Select(Function(r) CInt(r("pos"))).ToList()
-            state.ControlTargetState = New ControlTargetState With {.Tier1RuleSwitched = ruled.Contains(1), .Tier2RuleSwitched = ruled.Contains(2), .Tier3RuleSwitched = ruled.Contains(3), .Tier4RuleSwitched = ruled.Contains(4)}
+            state.ControlTargetState = New ControlTargetState With {.Tier1RuleSwitched = ruled.Contains(1), .Tier2RuleSwitched = ruled.Contains(2), .Tier3RuleSwitched = ruled.Contains(3), .Tier4RuleSwitched = ruled.Contains(4),
+                .Tier1State = device.Targets(0), .Tier2State = device.Targets(1), .Tier3State = device.Targets(2), .Tier4State = device.Targets(3)}
         End If
         Return state
     End Function
@@ -236,7 +229,7 @@ Partial Public Class WinService
                 mHost.DB.Execute("INSERT INTO [view] ([name], [number]) VALUES (?, ?)", fields(1), mHost.DB.GetSqlResult("SELECT COUNT(*) FROM [view]", 0) + 1)
                 Dim viewId As Integer = mHost.DB.GetLastInsertId()
                 For Each slaveName As String In fields.Skip(2)
-                    mHost.DB.Execute("INSERT INTO [viewSlaves] ([viewId], [slaveId]) VALUES (?, ?)", viewId, GetSlaveId(slaveName))
+                    PlaceInView(viewId, GetSlaveId(slaveName))
                 Next
             Case Else
                 Throw New ArgumentException("Unbekannter Befehl. " & ServiceHost.COMMANDS)
@@ -255,6 +248,7 @@ Partial Public Class WinService
             Next
         Next
         mHost.Devices(id) = New SimulatedDevice
+        PlaceInView(0, id)
         mHost.QueueEvent(GetType(NewSlaveEvent), id, "", mHost.Devices.Count)
     End Sub
 
