@@ -40,6 +40,8 @@ Public Class ServiceHost
     Private ReadOnly mEventQueues As New List(Of BlockingCollection(Of String))
     Friend ReadOnly SyncRoot As New Object
     Friend ReadOnly Devices As New Dictionary(Of Short, SimulatedDevice)
+    ''' <summary>The shift active on each slave at the last look.</summary>
+    Friend ReadOnly ActiveShifts As New Dictionary(Of Short, Integer?)
     Friend DB As SqlDatabase
     ''' <summary>Keeps the slaves' current state spans ending at the present moment.</summary>
     Private mSpanTimer As Timer
@@ -79,6 +81,7 @@ Public Class ServiceHost
         mSpanTimer = New Timer(Sub()
                                    SyncLock SyncRoot
                                        DB.Execute("UPDATE [slaveData] SET [datEnd]=? WHERE [id] IN (SELECT [slaveDataId] FROM [currentSlaveState])", DateTime.Now)
+                                       Call New WinService(Me).QueueShiftChanges()
                                    End SyncLock
                                End Sub, Nothing, 0, 10000)
     End Sub

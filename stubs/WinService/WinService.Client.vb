@@ -16,7 +16,7 @@ Partial Public Class WinService
 
     ''' <summary>View 0 is the main view: all slaves, placed where [viewSlaves] of view 0 says.</summary>
     Public Function GetViewById(viewId As Integer) As ViewInfo
-        If viewId = 0 Then Return New ViewInfo With {.Id = 0, .Name = "Alle", .ViewSlaves = ReadViewSlaves(0)}
+        If viewId = 0 Then Return ReadMainViewBackground(New ViewInfo With {.Id = 0, .Name = "Alle", .ViewSlaves = ReadViewSlaves(0)})
         Dim row As DataRow = mHost.DB.GetDataRow("SELECT [id], [name], [number], [backgroundImage], [backgroundImageScale] FROM [view] WHERE [id]=?", viewId)
         Return If(row Is Nothing, Nothing, ReadView(row))
     End Function
@@ -29,12 +29,15 @@ Partial Public Class WinService
             view.Id = mHost.DB.GetLastInsertId()
         ElseIf view.Id <> 0 Then
             mHost.DB.Execute("UPDATE [view] SET [name]=?, [backgroundImage]=?, [backgroundImageScale]=? WHERE [id]=?", view.Name, view.BackgroundImage, view.BackgroundImageScale, view.Id)
+        Else
+            SaveMainViewBackground(view)
         End If
         mHost.DB.Execute("DELETE FROM [viewSlaves] WHERE [viewId]=?", view.Id)
         For Each s As ViewSlaveInfo In view.ViewSlaves
             mHost.DB.Execute("INSERT INTO [viewSlaves] ([viewId], [slaveId], [x], [y], [displayMode], [productiveStyle], [productiveSize]) VALUES (?, ?, ?, ?, ?, ?, ?)",
                              view.Id, s.SlaveId, s.X, s.Y, CInt(s.DisplayMode), If(s.ProductiveStyle.HasValue, CInt(s.ProductiveStyle.Value), CObj(DBNull.Value)), CInt(s.ProductiveSize))
         Next
+        FireViewChangedEvent(view.Id, True)
         Return GetViewById(view.Id)
     End Function
 

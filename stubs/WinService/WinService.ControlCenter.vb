@@ -16,6 +16,19 @@ Partial Public Class WinService
                          CInt(If(counter, SlaveDisplayMode.CounterSmallSize, SlaveDisplayMode.StandardSmallSizeTwoLevels)), CInt(If(counter, ProductiveDisplayStyle.Range, ProductiveDisplayStyle.Piece)))
     End Sub
 
+    ''' <summary>The main view (0) has no row in [view]; its background picture is kept in [config].</summary>
+    Private Function ReadMainViewBackground(view As ViewInfo) As ViewInfo
+        view.BackgroundImage = mHost.DB.GetSqlResult("SELECT [value] FROM [config] WHERE [name]=?", "", "MainViewBackgroundImage")
+        view.BackgroundImageScale = CInt(mHost.DB.GetSqlResult("SELECT [value] FROM [config] WHERE [name]=?", "100", "MainViewBackgroundImageScale"))
+        Return view
+    End Function
+
+    Private Sub SaveMainViewBackground(view As ViewInfo)
+        mHost.DB.Execute("DELETE FROM [config] WHERE [name] IN (?, ?)", "MainViewBackgroundImage", "MainViewBackgroundImageScale")
+        mHost.DB.Execute("INSERT INTO [config] ([name], [value]) VALUES (?, ?)", "MainViewBackgroundImage", If(view.BackgroundImage, ""))
+        mHost.DB.Execute("INSERT INTO [config] ([name], [value]) VALUES (?, ?)", "MainViewBackgroundImageScale", CStr(view.BackgroundImageScale))
+    End Sub
+
     ''' <summary>The tiers' targets are reported at once; the device takes them a second later.</summary>
     Public Sub Control_QueueSlaveState(slaveId As Short, tierStates As ControlTierState())
         Dim device As SimulatedDevice = GetDevice(slaveId)
@@ -37,6 +50,19 @@ Partial Public Class WinService
                           End Sub, Nothing, 1000, Timeout.Infinite)
     End Sub
 
+    ''' <summary>Each slave whose active shift changed since the last look (every 10 s) is reported.</summary>
+    Friend Sub QueueShiftChanges()
+        For Each info As ControlCenterSlaveShiftInfo In GetControlCenterSlaveShiftInfo(0)
+            Dim known As Integer? = Nothing
+            Dim seen As Boolean = mHost.ActiveShifts.TryGetValue(info.SlaveId, known)
+            mHost.ActiveShifts(info.SlaveId) = info.ActiveShiftId
+            If seen AndAlso Not Nullable.Equals(known, info.ActiveShiftId) Then
+                mHost.QueueEvent(GetType(Client.Events.CurrentSlaveShiftChangedEvent), New ActiveSlaveShift With {.SlaveId = info.SlaveId, .HasShifts = info.HasShifts,
+                    .ActiveShift = If(info.ActiveShiftId.HasValue, New Shift With {.Id = info.ActiveShiftId, .Name = info.ActiveShiftName}, Nothing)})
+            End If
+        Next
+    End Sub
+
     ''' <summary>The rest of the target amount at the order's pace so far (its time per signal if set); the stand-in knows no breaks, so gross equals net.</summary>
     Public Function GetRemainingOrderRuntimes(order As OrderProperties, counter As CounterInfo, timestamp As DateTime) As RemainingOrderRuntime
         Dim row As DataRow = mHost.DB.GetDataRow("SELECT [realBeginTime], [timePerSignal], [piecesPerSignal] FROM [order] WHERE [id]=?", order.Id)
@@ -54,6 +80,10 @@ Partial Public Class WinService
     Public Function IsNotifyMailEnabled() As Boolean
         Return mHost.DB.GetSqlResult("SELECT [value] FROM [config] WHERE [name]=?", "", "MailServer") <> ""
     End Function
+
+    ''' <summary>The stand-in reads the slaves' configuration at each call and keeps none to reload.</summary>
+    Public Sub CacheReloadSlaveConfig(slaveId As Short)
+    End Sub
 
     Private Function ReadNotifyMailConfig(slaveId As Short) As SlaveNotifyMailConfig
         Dim row As DataRow = mHost.DB.GetDataRow("SELECT * FROM [configNotifySlaveState] WHERE [slaveId]=? AND [notifyMail]=1", slaveId)

@@ -46,7 +46,7 @@ Public Class SlaveDevice
         If drSlave Is Nothing Then Return Nothing
 
         Dim SlaveDTO As SlaveDeviceProperties = New SlaveDeviceProperties
-        SlaveDTO.Id = drSlave(Translate._C("id"))
+        SlaveDTO.Id = CShort(drSlave(Translate._C("id")))
         SlaveDTO.MacId = drSlave(Translate._C("macId"))
         SlaveDTO.Name = drSlave(Translate._C("name"))
         SlaveDTO.Type = drSlave(Translate._C("type"))
