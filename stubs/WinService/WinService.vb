@@ -122,7 +122,9 @@ Partial Public Class WinService
         mHost.QueueEvent(GetType(SlaveStateChangedEvent), GetSlaveState(slaveId))
     End Sub
 
+    ''' <summary>The slave's state holds its order, so its state changes too.</summary>
     Public Sub FireOrderChangedEvent(slaveState As SlaveStateInfo)
+        mHost.QueueEvent(GetType(SlaveStateChangedEvent), slaveState)
         mHost.QueueEvent(GetType(OrderChangedEvent), slaveState)
     End Sub
 

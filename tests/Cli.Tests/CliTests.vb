@@ -89,10 +89,10 @@ Public Class CliTests
         events.Subscribe(New SlaveStateChangedEvent(AddressOf states.Add))
         RunCli("/switchcontrol", "name:Press1", "1", "2", "/switchcontrol", "id:1", "2", "1")
         Dim received As SlaveStateInfo = Nothing
-        Assert.True(states.TryTake(received, 5000))
-        Assert.Equal(SlaveTierState.Blink, received.SignalState.Tier1State)
-        Assert.True(states.TryTake(received, 5000))
-        Assert.Equal(SlaveTierState.On, received.SignalState.Tier2State)
+        ' The targets are reported first; the device follows.
+        Do
+            Assert.True(states.TryTake(received, 5000))
+        Loop Until received.SignalState.Tier1State = SlaveTierState.Blink AndAlso received.SignalState.Tier2State = SlaveTierState.On
         events.Close()
     End Sub
 
