@@ -244,6 +244,35 @@ Public Class ControlCenterTests
     End Sub
 
     <Fact>
+    Public Sub SwitchesShowOnlyOnTheFittedTiersOfAControlSlaveWithoutError()
+        StartService()
+        Using form As New Form, panel As New ControlPanel
+            form.Controls.Add(panel)
+            form.Show()
+            panel.SetSlaveStateProps(1, "Produktion", "", Color.Lime.ToArgb())
+            panel.DeviceType = DeviceTypeEnum.SlaveWinControl
+            panel.SlaveStateErr = False
+            Assert.True(panel.picSwitch1.Visible)
+            Assert.False(panel.picSwitch2.Visible)
+            panel.SlaveStateErr = True
+            Assert.False(panel.picSwitch1.Visible)
+            panel.SlaveStateErr = False
+            panel.DeviceType = DeviceTypeEnum.Slave
+            Assert.False(panel.picSwitch1.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CounterProgressGrowsPastHundredPercent()
+        StartService()
+        Using counter As New CounterInfoPanel
+            counter.SetPerformanceInfo(New CounterInfo With {.SlaveId = 4, .RawCounterValue = 250}, New OrderProperties With {.Number = "A-1", .TargetAmount = 200})
+            Assert.Equal(125, counter.prgState.Position)
+            Assert.Equal(125, counter.prgState.Properties.Maximum)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FullscreenIsEnteredFromTheRibbonAndLeftWithEscape()
         Using main As MainForm = StartClient()
             Dim cc = OpenControlCenter(main)
