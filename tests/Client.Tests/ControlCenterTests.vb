@@ -137,6 +137,19 @@ Public Class ControlCenterTests
         End Using
     End Sub
 
+    <Fact(Skip:="SlaveConfig.LoadConfig needs the stand-in's GetSlaveStateDefinitionsByDeviceType ([H7])")>
+    Public Sub EditIconOpensTheSlavesConfiguration()
+        Using main As MainForm = StartClient()
+            Dim cc = OpenControlCenter(main)
+            Dim opened As Boolean
+            WithDialog(Of frmConfigSlave)(Sub() Raise(Panel(cc, "Saw2").picEdit, "OnClick", EventArgs.Empty), Sub(d)
+                                                                                                                opened = True
+                                                                                                                d.Close()
+                                                                                                            End Sub)
+            Assert.True(opened)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub BackgroundIsChosenWithItsZoomAndDeleted()
         Dim file = IO.Path.Combine(DataDir, "Halle.png")
