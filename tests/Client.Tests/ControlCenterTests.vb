@@ -286,16 +286,23 @@ Public Class ControlCenterTests
     End Sub
 
     <Fact>
-    Public Sub FullscreenIsEnteredFromTheRibbonAndLeftWithEscape()
-        Using main As MainForm = StartClient()
-            Dim cc = OpenControlCenter(main)
+    Public Sub FullscreenIsEnteredByAutostartOrRibbonAndLeftWithEscCtrlF4OrClose()
+        Using main As MainForm = StartClient("--module", "1", "", "1")
+            main.Show()
+            main.SplashClosed()
+            Assert.True(WaitFor(Function() TypeOf main.ActiveMdiChild Is frmControlCenter))
+            Dim cc = DirectCast(main.ActiveMdiChild, frmControlCenter)
+            Assert.True(WaitFor(Function() cc.picClose.Visible AndAlso Not main.Ribbon.Visible))
+            Raise(cc, "OnKeyUp", New KeyEventArgs(Keys.Escape))
+            Assert.False(cc.picClose.Visible)
             main.ControlCenterFullscreenMenuItem.PerformClick()
             Assert.True(cc.picClose.Visible)
-            Raise(cc, "OnKeyUp", New KeyEventArgs(Keys.Escape))
+            GetType(frmControlCenter).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cc, {New Message(), Keys.Control Or Keys.F4})
             Assert.False(cc.picClose.Visible)
             cc.EnterFullscreenMode()
             Raise(cc.picClose, "OnClick", EventArgs.Empty)
             Assert.False(cc.picClose.Visible)
+            Assert.True(main.Ribbon.Visible)
         End Using
     End Sub
 
