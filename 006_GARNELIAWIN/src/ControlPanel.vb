@@ -1410,10 +1410,10 @@ Public Class ControlPanel
 
         ' Unlike SetSlaveStateProps, which stores nColor as given, this builds a hex literal
         ' string from the value and parses it with Val.
-        Tower.StateColor1 = CInt(Val(Translate._C("&HFF" & nStateColor1.ToString(Translate._C("X2")))))
-        Tower.StateColor2 = CInt(Val(Translate._C("&HFF" & nStateColor2.ToString(Translate._C("X2")))))
-        Tower.StateColor3 = CInt(Val(Translate._C("&HFF" & nStateColor3.ToString(Translate._C("X2")))))
-        Tower.StateColor4 = CInt(Val(Translate._C("&HFF" & nStateColor4.ToString(Translate._C("X2")))))
+        Tower.StateColor1 = CInt(Val(Translate._C("&HFF" & nStateColor1.ToString(Translate._C("X6")))))
+        Tower.StateColor2 = CInt(Val(Translate._C("&HFF" & nStateColor2.ToString(Translate._C("X6")))))
+        Tower.StateColor3 = CInt(Val(Translate._C("&HFF" & nStateColor3.ToString(Translate._C("X6")))))
+        Tower.StateColor4 = CInt(Val(Translate._C("&HFF" & nStateColor4.ToString(Translate._C("X6")))))
 
 
         Me.Invalidate()

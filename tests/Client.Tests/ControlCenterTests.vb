@@ -257,6 +257,27 @@ Public Class ControlCenterTests
     End Sub
 
     <Fact>
+    Public Sub WatchedStateShowsTheNotifyPopupInTheSlavesColours()
+        Using main As MainForm = StartClient()
+            Dim config As New DB.DTO.SlaveNotifyConfig(2)
+            config.NotifyStateTier1.NotifyValue = NotifySlaveState.On
+            NotifyPopupHandler.SetSlaveNotifyConfig(config)
+            ServiceCommand("state 2 0 1 0 0")
+            NotifyPopupFormHandler.StartThread()
+            Try
+                ServiceCommand("state 2 1 0 0 0")
+                Assert.True(WaitFor(Function() Application.OpenForms.OfType(Of NotifyPopupForm).Any()))
+                Dim popup = Application.OpenForms.OfType(Of NotifyPopupForm).Single()
+                Dim tower = popup.Invoke(Function() popup.Controls.Find("Tower", True).OfType(Of Controls.SignalTower).Single())
+                Assert.Equal(MainModule.gService.GetSlaveConfigById(2).Tier1Solid.Color.ToArgb(), tower.StateColor1)
+                popup.Invoke(Sub() popup.Close())
+            Finally
+                NotifyPopupFormHandler.StopThread()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SwitchesShowOnlyOnTheFittedTiersOfAControlSlaveWithoutError()
         StartService()
         Using form As New Form, panel As New ControlPanel
