@@ -37,14 +37,20 @@ Public Class ControlCenterTests
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {e})
     End Sub
 
-    ''' <summary>At idle time the first new window of type T is handed to the action.</summary>
+    ''' <summary>At idle time the first new window of type T is handed to the answer; a failed answer closes it.</summary>
     Private Sub WithDialog(Of T As Form)(action As Action, answer As Action(Of T))
+        Dim failure As Exception = Nothing
         Dim handler As EventHandler = Nothing
         handler = Sub()
                       Dim dialog = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
                       If dialog Is Nothing Then Return
                       RemoveHandler Application.Idle, handler
-                      answer(dialog)
+                      Try
+                          answer(dialog)
+                      Catch ex As Exception
+                          failure = ex
+                          dialog.Close()
+                      End Try
                   End Sub
         AddHandler Application.Idle, handler
         Try
@@ -52,6 +58,7 @@ Public Class ControlCenterTests
         Finally
             RemoveHandler Application.Idle, handler
         End Try
+        If failure IsNot Nothing Then Throw failure
     End Sub
 
     <Fact>
@@ -96,6 +103,21 @@ Public Class ControlCenterTests
             Finally
                 MainModule.gDB.Execute("DELETE FROM [slaveShift] WHERE [shiftId]=?", shiftId)
             End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReconnectOfTheEventsReloadsTheView()
+        Using main As MainForm = StartClient()
+            Dim cc = OpenControlCenter(main)
+            Dim saw = Panel(cc, "Saw2")
+            MainModule.gDB.Execute("UPDATE [viewSlaves] SET [x]=? WHERE [viewId]=0 AND [slaveId]=2", saw.Left + 30)
+            Dim tcp = DirectCast(GetType(Client.ServiceClientBase).GetField("mTcp", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(MainModule.gEventService), Net.Sockets.TcpClient)
+            tcp.Client.Shutdown(Net.Sockets.SocketShutdown.Receive)
+            Assert.True(WaitFor(Function() Application.OpenForms.OfType(Of ServiceExceptionForm).Any()))
+            Dim dialog = Application.OpenForms.OfType(Of ServiceExceptionForm).Single()
+            dialog.Invoke(Sub() dialog.cmdOK.PerformClick())
+            Assert.True(WaitFor(Function() saw.Left = CInt(MainModule.gDB.GetSqlResult("SELECT [x] FROM [viewSlaves] WHERE [viewId]=0 AND [slaveId]=2", 0))))
         End Using
     End Sub
 
@@ -262,9 +284,11 @@ Public Class ControlCenterTests
             Dim config As New DB.DTO.SlaveNotifyConfig(2)
             config.NotifyStateTier1.NotifyValue = NotifySlaveState.On
             NotifyPopupHandler.SetSlaveNotifyConfig(config)
-            ServiceCommand("state 2 0 1 0 0")
+            NotifyPopupFormHandler.Clear()
             NotifyPopupFormHandler.StartThread()
             Try
+                ServiceCommand("state 2 0 1 0 0")
+                Thread.Sleep(1000)
                 ServiceCommand("state 2 1 0 0 0")
                 Assert.True(WaitFor(Function() Application.OpenForms.OfType(Of NotifyPopupForm).Any()))
                 Dim popup = Application.OpenForms.OfType(Of NotifyPopupForm).Single()
@@ -311,7 +335,7 @@ Public Class ControlCenterTests
         Using main As MainForm = StartClient("--module", "1", "", "1")
             main.Show()
             main.SplashClosed()
-            Assert.True(WaitFor(Function() TypeOf main.ActiveMdiChild Is frmControlCenter))
+            Assert.True(WaitFor(Function() TypeOf main.ActiveMdiChild Is frmControlCenter, 15))
             Dim cc = DirectCast(main.ActiveMdiChild, frmControlCenter)
             Assert.True(WaitFor(Function() cc.picClose.Visible AndAlso Not main.Ribbon.Visible))
             Raise(cc, "OnKeyUp", New KeyEventArgs(Keys.Escape))
