@@ -1,6 +1,6 @@
 ' Stand-in for the WIN service's calls of the client's control center: the places of slaves on a
 ' view, the manual switching of a WIN slave control, the runtime left of an order and the e-mail
-' notification of a slave.
+' notification settings of a slave.
 Imports System.Threading
 Imports GARNELIA.WIN
 Imports GARNELIA.WIN.DTO
@@ -75,15 +75,6 @@ Partial Public Class WinService
         End If
         Return New RemainingOrderRuntime With {.RemainingNetOrderRuntime = TimeSpan.FromSeconds(seconds), .RemainingGrossOrderRuntime = TimeSpan.FromSeconds(seconds)}
     End Function
-
-    ''' <summary>Mails can be sent once [config] names a mail server ("MailServer").</summary>
-    Public Function IsNotifyMailEnabled() As Boolean
-        Return mHost.DB.GetSqlResult("SELECT [value] FROM [config] WHERE [name]=?", "", "MailServer") <> ""
-    End Function
-
-    ''' <summary>The stand-in reads the slaves' configuration at each call and keeps none to reload.</summary>
-    Public Sub CacheReloadSlaveConfig(slaveId As Short)
-    End Sub
 
     Private Function ReadNotifyMailConfig(slaveId As Short) As SlaveNotifyMailConfig
         Dim row As DataRow = mHost.DB.GetDataRow("SELECT * FROM [configNotifySlaveState] WHERE [slaveId]=? AND [notifyMail]=1", slaveId)

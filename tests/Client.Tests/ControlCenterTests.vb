@@ -159,7 +159,7 @@ Public Class ControlCenterTests
         End Using
     End Sub
 
-    <Fact(Skip:="SlaveConfig.LoadConfig needs the stand-in's GetSlaveStateDefinitionsByDeviceType ([H7])")>
+    <Fact>
     Public Sub EditIconOpensTheSlavesConfiguration()
         Using main As MainForm = StartClient()
             Dim cc = OpenControlCenter(main)
@@ -264,7 +264,7 @@ Public Class ControlCenterTests
             Assert.True(saw.NotifyChange)
             NotifyPopupHandler.LoadConfig()
             Assert.True(DTOToolBox.SlaveNotifyConfig.IsAnySet(NotifyPopupHandler.GetSlaveNotifyConfig(2, False).NotifyStateTier1))
-            MainModule.gDB.Execute("INSERT INTO [config] ([name], [value]) VALUES (?, ?)", "MailServer", "mail.example")
+            MainModule.gService.SaveNotifyMailSetting(New NotifyMailSetting With {.Enabled = True, .SmtpServer = "mail.example"})
             Try
                 WithDialog(Of frmNotifySlaveMailSettings)(Sub() Raise(saw.picNotifyMail, "OnClick", EventArgs.Empty),
                                                           Sub(d)
@@ -273,7 +273,7 @@ Public Class ControlCenterTests
                                                           End Sub)
                 Assert.True(WaitFor(Function() saw.NotifyMail))
             Finally
-                MainModule.gDB.Execute("DELETE FROM [config] WHERE [name]=?", "MailServer")
+                MainModule.gService.SaveNotifyMailSetting(New NotifyMailSetting)
             End Try
         End Using
     End Sub
