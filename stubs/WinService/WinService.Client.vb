@@ -23,6 +23,7 @@ Partial Public Class WinService
 
     ''' <summary>Adds (mode Add) or updates the view and keeps its slaves as given; of view 0 only the slaves' places.</summary>
     Public Function SaveView(view As ViewInfo, mode As SaveDTOMode, reloadCache As Boolean) As ViewInfo
+        Dim before As ViewInfo = If(mode = SaveDTOMode.Add, Nothing, GetViewById(view.Id))
         If mode = SaveDTOMode.Add Then
             mHost.DB.Execute("INSERT INTO [view] ([name], [number], [backgroundImage], [backgroundImageScale]) VALUES (?, ?, ?, ?)",
                              view.Name, mHost.DB.GetSqlResult("SELECT MAX([number]) FROM [view]", 0) + 1, view.BackgroundImage, view.BackgroundImageScale)
@@ -37,7 +38,8 @@ Partial Public Class WinService
             mHost.DB.Execute("INSERT INTO [viewSlaves] ([viewId], [slaveId], [x], [y], [displayMode], [productiveStyle], [productiveSize]) VALUES (?, ?, ?, ?, ?, ?, ?)",
                              view.Id, s.SlaveId, s.X, s.Y, CInt(s.DisplayMode), If(s.ProductiveStyle.HasValue, CInt(s.ProductiveStyle.Value), CObj(DBNull.Value)), CInt(s.ProductiveSize))
         Next
-        FireViewChangedEvent(view.Id, True)
+        ' A view that shows another background picture is reported (its dialog notifies no one).
+        If before IsNot Nothing AndAlso (before.BackgroundImage <> view.BackgroundImage OrElse before.BackgroundImageScale <> view.BackgroundImageScale) Then FireViewChangedEvent(view.Id, True)
         Return GetViewById(view.Id)
     End Function
 

@@ -50,13 +50,13 @@ Partial Public Class WinService
                           End Sub, Nothing, 1000, Timeout.Infinite)
     End Sub
 
-    ''' <summary>Each slave whose active shift changed since the last look (every 10 s) is reported.</summary>
+    ''' <summary>Each slave whose active shift changed since the last look (every 10 s; at first none is known) is reported.</summary>
     Friend Sub QueueShiftChanges()
         For Each info As ControlCenterSlaveShiftInfo In GetControlCenterSlaveShiftInfo(0)
             Dim known As Integer? = Nothing
-            Dim seen As Boolean = mHost.ActiveShifts.TryGetValue(info.SlaveId, known)
+            mHost.ActiveShifts.TryGetValue(info.SlaveId, known)
             mHost.ActiveShifts(info.SlaveId) = info.ActiveShiftId
-            If seen AndAlso Not Nullable.Equals(known, info.ActiveShiftId) Then
+            If Not Nullable.Equals(known, info.ActiveShiftId) Then
                 mHost.QueueEvent(GetType(Client.Events.CurrentSlaveShiftChangedEvent), New ActiveSlaveShift With {.SlaveId = info.SlaveId, .HasShifts = info.HasShifts,
                     .ActiveShift = If(info.ActiveShiftId.HasValue, New Shift With {.Id = info.ActiveShiftId, .Name = info.ActiveShiftName}, Nothing)})
             End If

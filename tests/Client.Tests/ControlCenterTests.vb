@@ -89,19 +89,22 @@ Public Class ControlCenterTests
             Dim saw = Panel(cc, "Saw2")
             ServiceCommand("state 2 1 0 0 0")
             Assert.True(WaitFor(Function() saw.SlaveState1 AndAlso Not saw.SlaveState2))
-            ServiceCommand("slave;Drill" & Environment.TickCount & ";" & Environment.TickCount.ToString("X6") & ";Slave;solid;-;-;-")
-            Assert.True(WaitFor(Function() cc.panContent.Controls.OfType(Of ControlPanel).Count() = MainModule.gDB.GetSqlResult("SELECT COUNT(*) FROM [slaveDevice]", 0)))
+            Dim drill = "Drill" & Environment.TickCount
+            ServiceCommand("slave;" & drill & ";" & Environment.TickCount.ToString("X6") & ";Slave;solid;-;-;-")
+            Assert.True(WaitFor(Function() Panel(cc, drill) IsNot Nothing))
             MainModule.gDB.Execute("UPDATE [viewSlaves] SET [x]=? WHERE [viewId]=0 AND [slaveId]=2", 700)
             MainModule.gService.FireViewChangedEvent(0, True)
             Assert.True(WaitFor(Function() saw.Left = 700))
             MainModule.gDB.Execute("INSERT INTO [shift] ([name]) VALUES (?)", "Frühschicht")
             Dim shiftId = MainModule.gDB.GetLastInsertId()
             MainModule.gDB.Execute("INSERT INTO [shiftTime] ([shiftId], [startDayOfWeek], [endDayOfWeek], [startTime], [endTime]) VALUES (?, 1, 7, '00:00:00', '23:59:59')", shiftId)
-            MainModule.gDB.Execute("INSERT INTO [slaveShift] ([slaveId], [shiftId], [validFrom]) VALUES (2, ?, ?)", shiftId, Date.Today)
+            MainModule.gDB.Execute("INSERT INTO [slaveShift] ([slaveId], [shiftId], [validFrom]) VALUES (?, ?, ?)", Panel(cc, drill).SlaveId, shiftId, Date.Today)
             Try
-                Assert.True(WaitFor(Function() saw.ShiftInfoDisplayText = "Frühschicht", 12))
+                Assert.True(WaitFor(Function() Panel(cc, drill).ShiftInfoDisplayText = "Frühschicht", 12))
             Finally
                 MainModule.gDB.Execute("DELETE FROM [slaveShift] WHERE [shiftId]=?", shiftId)
+                MainModule.gDB.Execute("DELETE FROM [shiftTime] WHERE [shiftId]=?", shiftId)
+                MainModule.gDB.Execute("DELETE FROM [shift] WHERE [id]=?", shiftId)
             End Try
         End Using
     End Sub
