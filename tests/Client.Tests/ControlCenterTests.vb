@@ -239,17 +239,20 @@ Public Class ControlCenterTests
         End Using
     End Sub
 
-    <Fact(Skip:="EditOrderForm saves the new order at once: needs the stand-in's SaveOrder ([H4])")>
+    <Fact>
     Public Sub CounterPanelCreatesAnOrderForItsSlave()
         Using main As MainForm = StartClient()
+            Dim running = MainModule.gDB.GetSqlResult("SELECT [id] FROM [order] WHERE [slaveId]=4 AND [orderState]=?", 0, CInt(OrderState.Working))
+            If running <> 0 Then MainModule.gService.StopOrder(running)
             Dim cc = OpenControlCenter(main)
             Dim counter = Panel(cc, "Counter4").Controls.OfType(Of CounterInfoPanel).Single()
-            Dim opened As Form = Nothing
-            WithDialog(Of Modules.OrderManagement.EditOrderForm)(Sub() Raise(counter.picOrder, "OnClick", EventArgs.Empty), Sub(d)
-                                                                                                                                 opened = d
-                                                                                                                                 d.Close()
-                                                                                                                             End Sub)
-            Assert.NotNull(opened)
+            Dim slaveText As String = Nothing
+            WithDialog(Of Modules.OrderManagement.EditOrderForm)(Sub() Raise(counter.picOrder, "OnClick", EventArgs.Empty),
+                                                                 Sub(d)
+                                                                     slaveText = d.cboSlave.Text
+                                                                     d.Close()
+                                                                 End Sub)
+            Assert.Contains("Counter4", slaveText)
         End Using
     End Sub
 
