@@ -98,13 +98,18 @@ Public Class ControlCenterTests
             MainModule.gDB.Execute("INSERT INTO [shift] ([name]) VALUES (?)", "Frühschicht")
             Dim shiftId = MainModule.gDB.GetLastInsertId()
             MainModule.gDB.Execute("INSERT INTO [shiftTime] ([shiftId], [startDayOfWeek], [endDayOfWeek], [startTime], [endTime]) VALUES (?, 1, 7, '00:00:00', '23:59:59')", shiftId)
-            MainModule.gDB.Execute("INSERT INTO [slaveShift] ([slaveId], [shiftId], [validFrom]) VALUES (?, ?, ?)", Panel(cc, drill).SlaveId, shiftId, Date.Today)
+            Dim drillId = Panel(cc, drill).SlaveId
+            MainModule.gDB.Execute("INSERT INTO [slaveShift] ([slaveId], [shiftId], [validFrom]) VALUES (?, ?, ?)", drillId, shiftId, Date.Today)
             Try
                 Assert.True(WaitFor(Function() Panel(cc, drill).ShiftInfoDisplayText = "Frühschicht", 12))
             Finally
+                ' The other tests find the seed's slaves and shifts.
                 MainModule.gDB.Execute("DELETE FROM [slaveShift] WHERE [shiftId]=?", shiftId)
                 MainModule.gDB.Execute("DELETE FROM [shiftTime] WHERE [shiftId]=?", shiftId)
                 MainModule.gDB.Execute("DELETE FROM [shift] WHERE [id]=?", shiftId)
+                MainModule.gDB.Execute("DELETE FROM [viewSlaves] WHERE [slaveId]=?", drillId)
+                MainModule.gDB.Execute("DELETE FROM [slaveStateRef] WHERE [slaveId]=?", drillId)
+                MainModule.gDB.Execute("DELETE FROM [slaveDevice] WHERE [id]=?", drillId)
             End Try
         End Using
     End Sub
