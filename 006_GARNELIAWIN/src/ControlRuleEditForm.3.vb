@@ -30,9 +30,9 @@ Partial Public Class ControlRuleEditForm
                     ' Returns to whichever input page the operator chose. If no operator row is
                     ' focused, the result is Nothing, which falls to Case Else and throws.
                     Select Case GetSelectedOperator
-                        Case RuleOperatorTypeEnum.[And], RuleOperatorTypeEnum.[Or], RuleOperatorTypeEnum.[Xor]
+                        Case RuleOperatorTypeEnum.[And], RuleOperatorTypeEnum.[Or], RuleOperatorTypeEnum.Nor
                             LoadPage(PageEnum.Page3Input)
-                        Case RuleOperatorTypeEnum.Eval
+                        Case RuleOperatorTypeEnum.Code
                             LoadPage(PageEnum.Page4RuleCode)
                         Case Else
                             Throw New ArgumentException
@@ -62,9 +62,9 @@ Partial Public Class ControlRuleEditForm
                 ' on the same page.
                 If Not SavePage2Operator() Then Exit Sub
                 Select Case GetSelectedOperator
-                    Case RuleOperatorTypeEnum.[And], RuleOperatorTypeEnum.[Or], RuleOperatorTypeEnum.[Xor]
+                    Case RuleOperatorTypeEnum.[And], RuleOperatorTypeEnum.[Or], RuleOperatorTypeEnum.Nor
                         LoadPage(PageEnum.Page3Input)
-                    Case RuleOperatorTypeEnum.Eval
+                    Case RuleOperatorTypeEnum.Code
                         LoadPage(PageEnum.Page4RuleCode)
                     Case Else
                         Throw New ArgumentException
@@ -161,7 +161,7 @@ Partial Public Class ControlRuleEditForm
             Return False
         End If
 
-        P2CurrentExpression.OperatorType = RuleOperatorTypeEnum.Eval
+        P2CurrentExpression.OperatorType = RuleOperatorTypeEnum.Code
         P2CurrentExpression.Code = p4TxtRule.Text
         ' Hand-written rule code carries no minimum state duration. Any delay left over from the
         ' input page is reset.
@@ -364,6 +364,7 @@ Partial Public Class ControlRuleEditForm
                 SetSaveButton()
             Case PageEnum.Page7Result
                 panelToBeLoaded = page7Result
+                p7TxtNameValue.Text = RuleDefinition.Name
                 SetBackButton()
                 SetSaveButton()
             Case Else

@@ -106,6 +106,7 @@ Namespace DTO
     Public Enum SlaveControlRuleCompileState
         Success
         DisabledRule
+        CompileError
     End Enum
 
     ''' <summary>The states of a tier that notify ([configNotifySlaveState].[notifyStatesTierN]).</summary>

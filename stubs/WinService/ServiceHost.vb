@@ -39,6 +39,8 @@ Public Class ServiceHost
     Friend ReadOnly SyncRoot As New Object
     Friend ReadOnly Devices As New Dictionary(Of Short, SimulatedDevice)
     Friend DB As SqlDatabase
+    ''' <summary>The control rules' last results (rule id).</summary>
+    Friend ReadOnly RuleResults As New Dictionary(Of Integer, SlaveTierState)
     ''' <summary>Keeps the slaves' current state spans ending at the present moment.</summary>
     Private mSpanTimer As Timer
 

@@ -150,6 +150,9 @@ Partial Public Class WinService
                 GetType(SlaveInfo).GetProperty("Tier" & CInt(ref("pos")) & If(CBool(ref("blink")), "Blink", "Solid")).
                     SetValue(slave, New SlaveStateRef With {.Name = ref("name").ToString(), .Color = ColorTranslator.FromHtml("#" & ref("color").ToString())})
             Next
+            For Each tier As DataRow In mHost.DB.GetDataTable("SELECT [pos] FROM [slaveDeviceTier] WHERE [slaveId]=? AND [isControl]=1", slave.Id).Rows
+                GetType(SlaveInfo).GetProperty("Tier" & CInt(tier("pos"))).SetValue(slave, New SlaveTierInfo With {.IsControl = True})
+            Next
             result.Add(slave)
         Next
         Return result
@@ -184,6 +187,7 @@ Partial Public Class WinService
         RecordStates(slaveId, states)
         If signal Then StartWaitingOrder(slaveId, OrderWaitForStartMode.OrderSignal)
         FireSlaveStateChangedEvent(slaveId)
+        ApplyRules()
     End Sub
 
     ''' <summary>The state history: the slave's current span of [slaveData] ends now and a new one begins (channel n: the state of tier n, 0 off).</summary>
@@ -249,6 +253,7 @@ Partial Public Class WinService
         Dim id As Short = CShort(mHost.DB.GetLastInsertId())
         For pos As Integer = 1 To 4
             If tiers(pos - 1) = "-" Then Continue For
+            If type = DeviceTypeEnum.SlaveWinControl Then mHost.DB.Execute("INSERT INTO [slaveDeviceTier] ([slaveId], [pos], [isControl]) VALUES (?, ?, 1)", id, pos)
             For Each blink As Boolean In If(tiers(pos - 1) = "blink", {False, True}, {False})
                 mHost.DB.Execute("INSERT INTO [slaveStateRef] ([slaveId], [pos], [blink], [stateId], [color], [productive]) SELECT ?, ?, ?, [id], ISNULL(?, [defColor]), [defProductive] FROM [slaveState] WHERE [defSlavePos]=?",
                                  id, pos, blink, If(tiers(pos - 1) = "signal", ORDER_SIGNAL_COLOR, Nothing), pos)
