@@ -43,9 +43,11 @@ Public Class ControlRulesTests
         Dim queue As New Queue(Of [Step])(steps)
         Dim failure As Exception = Nothing
         Dim known = Application.OpenForms.Cast(Of Form).ToList()
+        Dim deadline As DateTime = DateTime.Now.AddSeconds(30)
         Dim handler As EventHandler = Sub()
                                           ' The edit form comes last in OpenForms after a page change (its handle is made anew), yet is the lowest dialog.
                                           Dim top As Form = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Modal AndAlso Not known.Contains(f)).OrderBy(Function(f) Not TypeOf f Is ControlRuleEditForm).LastOrDefault()
+                                          If failure Is Nothing AndAlso DateTime.Now > deadline Then failure = New TimeoutException("Schritt " & (steps.Length - queue.Count + 1) & " kam nicht an die Reihe.")
                                           If failure IsNot Nothing AndAlso top IsNot Nothing Then top.Close()
                                           If failure IsNot Nothing OrElse queue.Count = 0 OrElse top Is Nothing OrElse Not queue.Peek().Match(top) Then Return
                                           Try
