@@ -43,18 +43,24 @@ Public Class ControlRulesTests
         Dim queue As New Queue(Of [Step])(steps)
         Dim failure As Exception = Nothing
         Dim known = Application.OpenForms.Cast(Of Form).ToList()
-        Dim deadline As DateTime = DateTime.Now.AddSeconds(30)
+        Dim deadline As DateTime = DateTime.Now.AddSeconds(30), pause As DateTime
         Dim handler As EventHandler = Sub()
                                           ' The edit form comes last in OpenForms after a page change (its handle is made anew), yet is the lowest dialog.
                                           Dim top As Form = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Modal AndAlso Not known.Contains(f)).OrderBy(Function(f) Not TypeOf f Is ControlRuleEditForm).LastOrDefault()
                                           If failure Is Nothing AndAlso DateTime.Now > deadline Then failure = New TimeoutException("Schritt " & (steps.Length - queue.Count + 1) & " kam nicht an die Reihe.")
                                           If failure IsNot Nothing AndAlso top IsNot Nothing Then top.Close()
-                                          If failure IsNot Nothing OrElse queue.Count = 0 OrElse top Is Nothing OrElse Not queue.Peek().Match(top) Then Return
-                                          Try
-                                              queue.Dequeue().Run(top)
-                                          Catch ex As Exception
-                                              failure = ex
-                                          End Try
+                                          ' A pause between steps lets a closed dialog's loop end first (its last idle would give the next step to its owner too early).
+                                          If failure IsNot Nothing OrElse DateTime.Now < pause OrElse queue.Count = 0 OrElse top Is Nothing OrElse Not queue.Peek().Match(top) Then Return
+                                          ' Posted, so that it runs inside the dialog's own message loop.
+                                          Dim [step] As [Step] = queue.Dequeue()
+                                          pause = DateTime.Now.AddMilliseconds(300)
+                                          top.BeginInvoke(New Action(Sub()
+                                                                         Try
+                                                                             [step].Run(top)
+                                                                         Catch ex As Exception
+                                                                             failure = ex
+                                                                         End Try
+                                                                     End Sub))
                                       End Sub
         AddHandler Application.Idle, handler
         Try
