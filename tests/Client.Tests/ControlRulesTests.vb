@@ -168,6 +168,94 @@ Public Class ControlRulesTests
     End Sub
 
     <Fact>
+    Public Sub ExpertModeChecksTheCodeAndSavesIt()
+        OpenRules()
+        Dim warnings As Object = Nothing
+        Drive(AddressOf MainModule.gfMain.RulesAddRuleExportMenuItem.PerformClick,
+              Edit(Sub(f) f.p6BtnSolidRuleEdit.PerformClick()),
+              Edit(Sub(f)
+                       Focus(f.p2ViewRuleType, Function(r) r.OperatorType = RuleOperatorTypeEnum.Code)
+                       f.grpNext.PerformClick()
+                   End Sub),
+              Edit(Sub(f)
+                       f.p4TxtRule.Text = "Slave(""0483A1"").Tier1.IsOn Or"
+                       f.p4CheckCode.PerformClick()
+                   End Sub),
+              [On](Of ControlRuleCodeWarningForm)(Sub(f)
+                                                      warnings = f.grdWarnings.DataSource
+                                                      f.Close()
+                                                  End Sub),
+              Edit(Sub(f)
+                       f.p4TxtRule.Text = "Not Slave(""0483A1"").Tier1.IsOn"
+                       f.grpNext.PerformClick()
+                   End Sub),
+              Edit(Sub(f) f.p6BtnSlaveControlEdit.PerformClick()),
+              Edit(Sub(f) f.p5BtnAddSlave.PerformClick()), Pick("Press1", 2),
+              Edit(Sub(f) f.grpNext.PerformClick()),
+              Edit(Sub(f) f.grpNext.PerformClick()))
+        Assert.Single(DirectCast(warnings, IList))
+        Dim state = MainModule.gService.Control_GetAllRuleStates().Single(Function(r) r.Definition.SolidExpression IsNot Nothing AndAlso r.Definition.SolidExpression.OperatorType = RuleOperatorTypeEnum.Code)
+        Assert.Equal(SlaveControlRuleCompileState.Success, state.CompileState)
+        Assert.Equal(SlaveTierState.On, state.Result)
+    End Sub
+
+    <Fact>
+    Public Sub NorInputsRefuseADuplicateState()
+        OpenRules()
+        Dim messages As New List(Of String)
+        Drive(AddressOf MainModule.gfMain.RulesAddRuleWizardMenuItem.PerformClick,
+              Edit(Sub(f) f.grpNext.PerformClick()),
+              Edit(Sub(f)
+                       Focus(f.p2ViewRuleType, Function(r) r.OperatorType = RuleOperatorTypeEnum.Nor)
+                       f.grpNext.PerformClick()
+                   End Sub),
+              Edit(Sub(f)
+                       Assert.Equal(RuleOperatorTypeEnum.Nor, f.p3RuleSimulator.SimulatedOperator)
+                       Assert.Contains("NOR", f.p3Title.Text)
+                       f.p3BtnAddSlave.PerformClick()
+                   End Sub), Pick("Saw2", 3),
+              Edit(Sub(f) f.p3BtnAddSlave.PerformClick()), Pick("Saw2", 3), Press("OK", messages),
+              [On](Of ControlRuleTierSelectForm)(Sub(f) f.btnCancel.PerformClick()),
+              Edit(Sub(f)
+                       Assert.Single(DirectCast(f.p3GrdInputSignals.DataSource, IList))
+                       f.grpClose.PerformClick()
+                       f.grpClose.PerformClick()
+                       f.grpClose.PerformClick()
+                   End Sub))
+        Assert.Equal({"Dieser Zustand ist bereits als Eingangssignal ausgewählt."}, messages)
+    End Sub
+
+    <Fact>
+    Public Sub CommandsDisableEnableEditDuplicateAndDelete()
+        Dim rules As ControlRulesForm = OpenRules()
+        Dim rule = NewRule("Befehle", RuleOperatorTypeEnum.And, {New ControlRuleEvalState With {.SlaveId = SlaveId("Lathe3"), .Pos = 4, .State = SlaveTierState.On}}, "Press1", 2)
+        WaitFor(Function() Rows(rules).Any(Function(r) r.Id = rule.Id))
+        Focus(rules.viewRules, Function(r) r.Id = rule.Id)
+        WaitFor(AddressOf rules.CanItemDisable)
+        Drive(AddressOf MainModule.gfMain.RulesDeactivateRulesMenuItem.PerformClick, Press("Yes"))
+        Assert.False(MainModule.gService.Control_GetRule(rule.Id).Enabled)
+        WaitFor(AddressOf rules.CanItemEnable)
+        Drive(AddressOf MainModule.gfMain.RulesActivateRuleMenuItem.PerformClick, Press("Yes"))
+        Assert.True(MainModule.gService.Control_GetRule(rule.Id).Enabled)
+        WaitFor(AddressOf rules.CanItemDisable)
+        Drive(AddressOf MainModule.gfMain.RulesEditRuleMenuItem.PerformClick, Edit(Sub(f)
+                                                                                       f.p6TxtName.Text = "Befehle 2"
+                                                                                       f.grpNext.PerformClick()
+                                                                                   End Sub))
+        Assert.Equal("Befehle 2", MainModule.gService.Control_GetRule(rule.Id).Name)
+        Dim messages As New List(Of String)
+        Drive(AddressOf MainModule.gfMain.RulesCopyRuleMenuItem.PerformClick, Press("Yes"), Edit(Sub(f) f.grpNext.PerformClick()), Press("Yes", messages))
+        Assert.Contains("bereits durch eine andere aktivierte Regel gesteuert", messages.Single())
+        Dim copy = MainModule.gService.Control_GetAllRules().Single(Function(r) r.Id <> rule.Id AndAlso r.SolidExpression IsNot Nothing AndAlso r.SolidExpression.OperatorType = RuleOperatorTypeEnum.And AndAlso r.SwitchTiers.Any(Function(t) t.Pos = 2))
+        Assert.False(copy.Enabled)
+        WaitFor(Function() Rows(rules).Any(Function(r) r.Id = rule.Id AndAlso r.Name = "Befehle 2"))
+        Focus(rules.viewRules, Function(r) r.Id = rule.Id)
+        Drive(AddressOf MainModule.gfMain.RulesDeleteRuleMenuItem.PerformClick, Press("Yes"))
+        Assert.DoesNotContain(MainModule.gService.Control_GetAllRules(), Function(r) r.Id = rule.Id)
+        rules.Close()
+    End Sub
+
+    <Fact>
     Public Sub ProvidersBuildTheirExpressionCode()
         Dim states As New List(Of ControlRuleEvalState) From {New ControlRuleEvalState With {.SlaveMacId = "A1", .Pos = 1, .State = SlaveTierState.On},
                                                               New ControlRuleEvalState With {.SlaveMacId = "B2", .Pos = 3, .State = SlaveTierState.Blink}}
