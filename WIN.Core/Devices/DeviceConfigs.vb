@@ -49,7 +49,7 @@ Namespace USB
     Public NotInheritable Class USBToolBox
         Public Shared Function DeviceInfoToMasterConfig(info As DeviceInfo) As MasterConfig
             Return New MasterConfig With {.DeviceType = info.DeviceType, .MacId = info.MacId, .SerialNo = info.SerialNo,
-                                          .FirmwareRevision = info.FirmwareRevision, .Country = info.Country}
+                                          .FirmwareRevision = info.FirmwareRevision, .Country = info.Country, .ChannelNo = info.ChannelNo}
         End Function
     End Class
 

@@ -9,6 +9,8 @@ Namespace USB
         Public Property SerialNo As String
         Public Property FirmwareRevision As Integer
         Public Property Country As DeviceCountry
+        ''' <summary>A V2 master's radio channel (103, 105, 107 or 109).</summary>
+        Public Property ChannelNo As Byte
         Public Property RadioConfigV3 As New RadioConfigV3
         Public Property EthernetConfig As New EthernetConfig
         Public Property SlaveTiersConfig As New SlaveTiersConfig

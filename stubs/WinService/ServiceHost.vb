@@ -28,7 +28,7 @@ End Class
 ''' </summary>
 Public Class ServiceHost
 
-    Public Const COMMANDS As String = "Befehle: state <slaveId> <t1> <t2> <t3> <t4> (0 aus, 1 an, 2 blinkt) | count <slaveId> [<n>] | slave;... rule;... order;... wie in der Seed-Datei | quit"
+    Public Const COMMANDS As String = "Befehle: state <slaveId> <t1> <t2> <t3> <t4> (0 aus, 1 an, 2 blinkt) | count <slaveId> [<n>] | slave;... rule;... order;... wie in der Seed-Datei | connect master|slave <macid> <typ> [<fw>] | disconnect <macid> | quit"
 
     Private ReadOnly mDatabase As String
     Private ReadOnly mSeedFile As String
@@ -38,6 +38,8 @@ Public Class ServiceHost
     Private ReadOnly mEventQueues As New List(Of BlockingCollection(Of String))
     Friend ReadOnly SyncRoot As New Object
     Friend ReadOnly Devices As New Dictionary(Of Short, SimulatedDevice)
+    ''' <summary>The slaves plugged in by USB (the connector's GetConnectedSlaves).</summary>
+    Friend ReadOnly ConnectedSlaves As New List(Of GARNELIA.WIN.USB.SlaveConfig)
     Friend DB As SqlDatabase
     ''' <summary>Keeps the slaves' current state spans ending at the present moment.</summary>
     Private mSpanTimer As Timer

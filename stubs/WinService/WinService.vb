@@ -144,8 +144,9 @@ Partial Public Class WinService
     Private Function ReadSlaves(where As String, ParamArray values() As Object) As List(Of SlaveInfo)
         Dim refs As DataTable = mHost.DB.GetDataTable("SELECT r.[slaveId], r.[pos], r.[blink], r.[color], s.[name] FROM [slaveStateRef] r LEFT JOIN [slaveState] s ON s.[id]=r.[stateId]")
         Dim result As New List(Of SlaveInfo)
-        For Each row As DataRow In mHost.DB.GetDataTable("SELECT [id], [macId], [name], [type] FROM [slaveDevice] " & where & " ORDER BY [id]", values).Rows
-            Dim slave As New SlaveInfo With {.Id = CShort(row("id")), .MacId = CStr(row("macId")), .Name = CStr(row("name")), .DeviceType = CType(CInt(row("type")), DeviceTypeEnum)}
+        For Each row As DataRow In mHost.DB.GetDataTable("SELECT [id], [macId], [name], [type], [masterId], [fwrevision], (SELECT m.[macId] FROM [masterDevice] m WHERE m.[id]=[slaveDevice].[masterId]) AS [masterMacId] FROM [slaveDevice] " & where & " ORDER BY [id]", values).Rows
+            Dim slave As New SlaveInfo With {.Id = CShort(row("id")), .MacId = CStr(row("macId")), .Name = CStr(row("name")), .DeviceType = CType(CInt(row("type")), DeviceTypeEnum),
+                .MasterId = CInt(row("masterId")), .MasterMacId = row("masterMacId").ToString(), .FWRevision = CUShort(row("fwrevision"))}
             For Each ref As DataRow In refs.Select("slaveId=" & slave.Id)
                 GetType(SlaveInfo).GetProperty("Tier" & CInt(ref("pos")) & If(CBool(ref("blink")), "Blink", "Solid")).
                     SetValue(slave, New SlaveStateRef With {.Name = ref("name").ToString(), .Color = ColorTranslator.FromHtml("#" & ref("color").ToString())})
@@ -232,6 +233,8 @@ Partial Public Class WinService
                 mHost.DB.Execute("INSERT INTO [order] ([number], [slaveId], [targetAmount]) VALUES (?, ?, ?)", fields(1), GetSlaveId(fields(2)), Decimal.Parse(fields(3), CultureInfo.InvariantCulture))
             Case "master"
                 mHost.DB.Execute("INSERT INTO [masterDevice] ([name], [macId], [type], [fwrevision]) VALUES (?, ?, ?, ?)", fields(1), fields(2), CInt([Enum].Parse(GetType(DeviceTypeEnum), fields(3))), CInt(fields(4)))
+            Case "connect", "disconnect"
+                DeviceCommand(words)
             Case "view"
                 mHost.DB.Execute("INSERT INTO [view] ([name], [number]) VALUES (?, ?)", fields(1), mHost.DB.GetSqlResult("SELECT COUNT(*) FROM [view]", 0) + 1)
                 Dim viewId As Integer = mHost.DB.GetLastInsertId()
