@@ -81,7 +81,7 @@ Partial Public Class WinService
     Public Function GetSlaveStateDefinitionsByDeviceType(deviceType As DeviceTypeEnum) As List(Of SlaveStateDefinition)
         Return mHost.DB.GetDataTable("SELECT * FROM [slaveState] ORDER BY [id]").Rows.Cast(Of DataRow).Select(Function(r) New SlaveStateDefinition With {
             .Id = CInt(r("id")), .Name = r("name").ToString(), .DefaultColor = Util.ColorFromString(r("defColor").ToString()), .Productive = CType(CInt(r("defProductive")), ProductiveState),
-            .InternalState = CType(CInt(r("internalState")), SlaveStateInternalState), .DefaultSlavePos = CInt(r("defSlavePos"))}).ToList()
+            .InternalState = CType(CInt(r("internalState")), SlaveStateInternalState), .DefaultSlavePos = If(IsDBNull(r("defSlavePos")), 0, CInt(r("defSlavePos")))}).ToList()
     End Function
 #End Region
 

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports GARNELIA.WIN.DTO
 Imports Xunit
 
@@ -22,39 +23,47 @@ Public Class DevicesTests
         File.Delete(mDevices)
     End Sub
 
-    ''' <summary>Runs start, which shows the wizard; at each idle time the next step acts on it, and after the last one it closes.</summary>
-    Private Shared Function RunWizard(start As Action(Of frmSetupAssistent), ParamArray steps() As Action(Of frmSetupAssistent)) As frmSetupAssistent
-        Dim wizard As New frmSetupAssistent
-        Dim queue As New Queue(Of Action(Of frmSetupAssistent))(steps)
+    ''' <summary>Runs start, which shows a dialog T; at each idle time the next step acts on it, and after the last one it closes.</summary>
+    Private Shared Sub RunDialog(Of T As Form)(start As Action, ParamArray steps() As Action(Of T))
+        Dim queue As New Queue(Of Action(Of T))(steps)
         Dim busy As Boolean = False
         Dim failure As Exception = Nothing
+        Dim watch As New Stopwatch
         Dim handler As EventHandler = Sub()
-                                          If busy OrElse Not wizard.Visible Then Return
+                                          If busy AndAlso watch.Elapsed.TotalSeconds > 20 Then
+                                              ' A window that no step answers: it fails the test instead of hanging it.
+                                              Dim top = Application.OpenForms.Cast(Of Form).Last()
+                                              failure = If(failure, New TimeoutException(CStr(If(top.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(top), top.Text))))
+                                              watch.Restart()
+                                              top.Close()
+                                          End If
+                                          Dim dialog = Application.OpenForms.OfType(Of T).LastOrDefault()
+                                          If busy OrElse dialog Is Nothing OrElse Not dialog.Visible Then Return
                                           busy = True
+                                          watch.Restart()
                                           Try
-                                              If queue.Count = 0 Then wizard.Close() Else queue.Dequeue()(wizard)
+                                              If queue.Count = 0 Then dialog.Close() Else queue.Dequeue()(dialog)
                                           Catch ex As Exception
                                               failure = ex
-                                              wizard.Close()
+                                              dialog.Close()
                                           Finally
                                               busy = False
                                           End Try
                                       End Sub
         AddHandler Application.Idle, handler
         Try
-            start(wizard)
+            start()
         Finally
             RemoveHandler Application.Idle, handler
         End Try
         If failure IsNot Nothing Then Throw New Exception(failure.ToString())
-        Return wizard
-    End Function
+    End Sub
 
     <Fact>
     Public Sub DeviceSetupConfiguresANewMasterAndSlave()
         ServiceCommand("connect master 0B0001 CENTRAL 30")
         Dim main As MainForm = StartClient()
-        RunWizard(Sub(w) w.StartInitialConfig(main),
+        RunDialog(Of frmSetupAssistent)(Sub() Call New frmSetupAssistent().StartInitialConfig(main),
                   Sub(w) w.btn8ConfigMaster.PerformClick(),
                   Sub(w) w.btnSearchMaster.PerformClick(),
                   Sub(w)
@@ -83,6 +92,31 @@ Public Class DevicesTests
         Dim slave = MainModule.gService.GetSlaveConfigByMacId("0C0001")
         Assert.Equal(master.Id, slave.MasterId)
         Assert.Equal("0B0001", New Connector.ClientBase("de").GetConnectedSlaves().Single().Radio.MasterMacId)
+    End Sub
+
+    <Fact>
+    Public Sub SlaveConfigurationIsSavedFromTheControlCenter()
+        ServiceCommand("slave;Mill9;0483B9;Slave;solid;solid;solid;solid")
+        ServiceCommand("view;Halle Test;Mill9")
+        Dim main As MainForm = StartClient()
+        Dim slaveId = MainModule.gDB.GetSqlResult("SELECT [id] FROM [slaveDevice] WHERE [name]=?", 0, "Mill9")
+        Dim viewId = MainModule.gDB.GetSqlResult("SELECT [viewId] FROM [viewSlaves] WHERE [slaveId]=?", 0, slaveId)
+        RunDialog(Of frmConfigSlave)(Sub() ViewHandler.ShowSlaveConfig(slaveId, viewId, main),
+                  Sub(f)
+                      Assert.True(f.SlaveConfig.ShowDesignTab)
+                      f.SlaveConfig.txtSlaveName.Text = "Fräse 9"
+                      f.SlaveConfig.cboSlaveState2.SelectedIndex = -1
+                      f.SlaveConfig.cboSlaveState2.Text = "Pause"
+                      f.SlaveConfig.chkChannelBlink1.Checked = True
+                      f.SlaveConfig.cboSlaveBlink1.SelectedIndex = -1
+                      f.SlaveConfig.cboSlaveBlink1.Text = "Warten"
+                      f.SlaveConfig.optDesignSingleLamp.Checked = True
+                      f.grpOk.PerformClick()
+                  End Sub)
+        Assert.Equal("0483B9", MainModule.gDB.GetSqlResult("SELECT [macId] FROM [slaveDevice] WHERE [name]=?", "", "Fräse 9"))
+        Dim states = MainModule.gDB.GetDataTable("SELECT r.[pos], r.[blink], s.[name] FROM [slaveStateRef] r INNER JOIN [slaveState] s ON s.[id]=r.[stateId] WHERE r.[slaveId]=? ORDER BY r.[blink], r.[pos]", slaveId).Rows.Cast(Of DataRow).Select(Function(r) r("pos").ToString() & CBool(r("blink")) & r("name").ToString()).ToList()
+        Assert.Equal({"1FalseProduktion", "2FalsePause", "3FalseStörung", "4FalseMaterial", "1TrueWarten"}, states)
+        Assert.Equal(CInt(SlaveDisplayMode.StandardSmallSizeSingleLamp), MainModule.gDB.GetSqlResult("SELECT [displayMode] FROM [viewSlaves] WHERE [slaveId]=?", 0, slaveId))
     End Sub
 
 End Class
