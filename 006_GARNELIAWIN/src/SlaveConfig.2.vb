@@ -43,8 +43,8 @@ Partial Public Class SlaveConfig
     Private ReadOnly Property SlaveId As Integer
         Get
             If Not Me.mSlaveId.HasValue Then
-                ' The id is read from the database on first access and kept in mSlaveId, so later
-                ' reads never query again, even if mMacId changes afterwards.
+                ' The id is read from the database on first access and kept in mSlaveId until
+                ' LoadConfig loads another device.
                 Me.mSlaveId = gDB.GetSqlResult(Translate._C("SELECT [id] FROM [slaveDevice] WHERE [macid]=?"), 0, mMacId)
             End If
             Return Me.mSlaveId.Value

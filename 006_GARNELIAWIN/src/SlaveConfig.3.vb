@@ -10,6 +10,7 @@ Partial Public Class SlaveConfig
     Public Sub LoadConfig(ByVal sMacId As String, ByVal nDeviceType As DeviceTypeEnum, ByVal nViewId As Integer, ByVal nDefaultCounterTier As Integer?, ByVal bProductivenessMod As Boolean, ByVal firmwareRevision As UShort)
         mFirmwareRevision = firmwareRevision
         mMacId = sMacId
+        mSlaveId = Nothing
         mViewId = nViewId
         ' Only performance slaves are counter slaves. This decides whether the counter design
         ' option is visible and whether a new device starts on the counter design.

@@ -16,6 +16,11 @@ Public Class DevicesTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         StopClient()
+        Using connector As New Connector.ClientBase("de")
+            For Each slave In connector.GetConnectedSlaves()
+                ServiceCommand("disconnect " & slave.MacId)
+            Next
+        End Using
         For Each mac In Devices.DeviceSet.Load().Devices.Select(Function(d) d.Info.MacId).ToList()
             ServiceCommand("disconnect " & mac)
         Next
@@ -91,7 +96,9 @@ Public Class DevicesTests
         Assert.Equal("0B0001", master.MacId)
         Dim slave = MainModule.gService.GetSlaveConfigByMacId("0C0001")
         Assert.Equal(master.Id, slave.MasterId)
-        Assert.Equal("0B0001", New Connector.ClientBase("de").GetConnectedSlaves().Single().Radio.MasterMacId)
+        Using connector As New Connector.ClientBase("de")
+            Assert.Equal("0B0001", connector.GetConnectedSlaves().Single().Radio.MasterMacId)
+        End Using
     End Sub
 
     <Fact>
@@ -117,6 +124,30 @@ Public Class DevicesTests
         Dim states = MainModule.gDB.GetDataTable("SELECT r.[pos], r.[blink], s.[name] FROM [slaveStateRef] r INNER JOIN [slaveState] s ON s.[id]=r.[stateId] WHERE r.[slaveId]=? ORDER BY r.[blink], r.[pos]", slaveId).Rows.Cast(Of DataRow).Select(Function(r) r("pos").ToString() & CBool(r("blink")) & r("name").ToString()).ToList()
         Assert.Equal({"1FalseProduktion", "2FalsePause", "3FalseStörung", "4FalseMaterial", "1TrueWarten"}, states)
         Assert.Equal(CInt(SlaveDisplayMode.StandardSmallSizeSingleLamp), MainModule.gDB.GetSqlResult("SELECT [displayMode] FROM [viewSlaves] WHERE [slaveId]=?", 0, slaveId))
+    End Sub
+
+
+    <Fact>
+    Public Sub NextSlaveInTheWizardLoadsItsOwnConfiguration()
+        ServiceCommand("slave;Drill8;0483B8;Slave;solid;solid;solid;solid")
+        ServiceCommand("connect slave 0483B8 Slave")
+        Dim main As MainForm = StartClient()
+        RunDialog(Of frmSetupAssistent)(Sub() Call New frmSetupAssistent().StartSlaveConfig(main),
+                  Sub(w) w.grpNext.PerformClick(),
+                  Sub(w) w.grpNext.PerformClick(),
+                  Sub(w)
+                      ServiceCommand("disconnect 0483B8")
+                      ServiceCommand("connect slave 0483A2 Slave")
+                      w.optSlaveConfig.Checked = True
+                      w.grpNext.PerformClick()
+                  End Sub,
+                  Sub(w) w.btnSearchSlave.PerformClick(),
+                  Sub(w) w.grpNext.PerformClick(),
+                  Sub(w)
+                      Dim config = w.panConfig5ConfigSlave.Controls.OfType(Of SlaveConfig).Single()
+                      Assert.Equal("Lathe3", config.txtSlaveName.Text)
+                      Assert.True(config.chkChannelBlink2.Checked)
+                  End Sub)
     End Sub
 
 End Class
