@@ -150,4 +150,24 @@ Public Class DevicesTests
                   End Sub)
     End Sub
 
+
+    <Fact>
+    Public Sub RoutingShowsTheMastersWithTheirSlavesAndTheConnectionState()
+        ServiceCommand("slave;Lost7;0483B7;Slave;solid;-;-;-")
+        ServiceCommand("connect master 0A12F0 CENTRAL 30")
+        Dim main As MainForm = StartClient()
+        MainModule.gDB.Execute("UPDATE [slaveDevice] SET [masterId]=0 WHERE [name]=?", "Lost7")
+        main.RoutingMainViewMenuItem.PerformClick()
+        Dim routing = main.MdiChildren.OfType(Of frmRouting).Single()
+        Dim info = DirectCast(GetType(RoutingTree).GetField("mRoutingInfo", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(routing.RoutingTree), RoutingInfo)
+        Assert.Equal("Master 1", info.RoutingTree.Single(Function(e) e.DeviceName = "Press1").ParentNode.DeviceName)
+        Assert.Equal("Lost7", info.GetNotConnectedEntry(info.NotConnectedSlavesCount - 1).DeviceName)
+        Assert.False(routing.SplitContainer1.Panel2Collapsed)
+        RunDialog(Of MasterConnectionForm)(AddressOf main.RoutingShowConnectionStateMenuItem.PerformClick,
+                  Sub(f)
+                      Dim row = f.lvMasters.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Master 1")
+                      Assert.Equal("Ja", row.SubItems(2).Text)
+                  End Sub)
+    End Sub
+
 End Class
