@@ -170,4 +170,31 @@ Public Class DevicesTests
                   End Sub)
     End Sub
 
+
+    <Fact>
+    Public Sub NewlyConnectedMasterGetsTheFirmwareItsSlavesNeed()
+        ServiceCommand("master;Alt 5;0D0005;CENTRAL;1")
+        ServiceCommand("slave;Count5;0483B5;PerformanceSlave;solid;solid;solid;-")
+        ServiceCommand("connect master 0D0005 CENTRAL 1")
+        Dim main As MainForm = StartClient()
+        Assert.Contains("Alt 5", MainModule.gService.GetFWUpdateRequiredMasters().Select(Function(m) m.Name))
+        RunDialog(Of frmSetupAssistent)(Sub() Call New frmSetupAssistent().StartMasterConfig(main),
+                  Sub(w)
+                      Assert.True(w.panConfig2ScanMaster.Visible)
+                      Assert.Contains("Das Firmwareupdate wurde erfolgreich", Answer(Sub() Answer(AddressOf w.grpNext.PerformClick, "Yes"), "OK"))
+                  End Sub)
+        Assert.Equal(30, MainModule.gService.GetMasterInfoByName("Alt 5").FWRevision)
+        Assert.DoesNotContain("Alt 5", MainModule.gService.GetFWUpdateRequiredMasters().Select(Function(m) m.Name))
+    End Sub
+
+    <Fact>
+    Public Sub ReplacementRequestTellsHowToGetANewMaster()
+        StartClient()
+        RunDialog(Of frmFWUpdateRequestReplacement)(Sub() Call New frmFWUpdateRequestReplacement().ShowDialog("0A12F0", False, Nothing),
+                  Sub(f)
+                      Assert.Contains("0A-12-F0", f.lblDescription.Text)
+                      Assert.False(f.lnkWebsite.Visible)
+                  End Sub)
+    End Sub
+
 End Class
