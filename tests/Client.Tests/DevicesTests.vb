@@ -28,7 +28,7 @@ Public Class DevicesTests
         File.Delete(mDevices)
     End Sub
 
-    ''' <summary>Runs start, which shows a dialog T; at each idle time the next step acts on it, and after the last one it closes.</summary>
+    ''' <summary>Runs start, which shows a dialog T; every 50 ms the next step acts on it, and after the last one it closes.</summary>
     Private Shared Sub RunDialog(Of T As Form)(start As Action, ParamArray steps() As Action(Of T))
         Dim queue As New Queue(Of Action(Of T))(steps)
         Dim busy As Boolean = False
@@ -55,13 +55,30 @@ Public Class DevicesTests
                                               busy = False
                                           End Try
                                       End Sub
-        AddHandler Application.Idle, handler
+        ' A timer, not Application.Idle: it also ticks in a dialog that the main window opens from an event.
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, handler
+        timer.Start()
         Try
             start()
         Finally
-            RemoveHandler Application.Idle, handler
+            timer.Dispose()
         End Try
         If failure IsNot Nothing Then Throw New Exception(failure.ToString())
+    End Sub
+
+    ''' <summary>Runs trigger, then lets the main window work until the dialog T that it opens has run its steps and closed (at most 20 s).</summary>
+    Private Shared Sub RunEventDialog(Of T As Form)(trigger As Action, ParamArray steps() As Action(Of T))
+        Dim seen As Boolean = False
+        RunDialog(Of T)(Sub()
+                            trigger()
+                            Dim watch = Stopwatch.StartNew()
+                            Do Until seen OrElse watch.Elapsed.TotalSeconds > 20
+                                Application.DoEvents()
+                                Threading.Thread.Sleep(10)
+                            Loop
+                        End Sub, New Action(Of T)() {Sub(d) seen = True}.Concat(steps).ToArray())
+        Assert.True(seen)
     End Sub
 
     <Fact>
@@ -195,6 +212,31 @@ Public Class DevicesTests
                       Assert.Contains("0A-12-F0", f.lblDescription.Text)
                       Assert.False(f.lnkWebsite.Visible)
                   End Sub)
+    End Sub
+
+
+    <Fact>
+    Public Sub ConnectedSlaveStartsTheSlaveConfiguration()
+        Dim main As MainForm = StartClient()
+        main.Show()
+        RunEventDialog(Of frmSetupAssistent)(Sub() ServiceCommand("connect slave 0E0001 Slave"),
+                  Sub(w)
+                      Assert.True(w.panConfig4ScanSlave.Visible)
+                      Assert.Contains("0E-00-01 (neu)", w.txtSlaveScanStatus.Text)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReplacementMasterTakesTheOldMastersConfiguration()
+        ServiceCommand("connect master FFFFFF CENTRAL 30")
+        Dim main As MainForm = StartClient()
+        RunDialog(Of frmSetupAssistent)(Sub() Call New frmSetupAssistent().StartMasterReplacement(main),
+                  Sub(w)
+                      Assert.True(w.panConfig9MasterReplacement.Visible)
+                      w.cbo9Master.SelectedItem = "Master 1"
+                      Assert.Contains("erfolgreich konfiguriert", Answer(AddressOf w.grpNext.PerformClick, "OK"))
+                  End Sub)
+        Assert.Equal("0A12F0", Devices.DeviceSet.Load().Devices.Single().Info.MacId)
     End Sub
 
 End Class
