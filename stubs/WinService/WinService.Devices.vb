@@ -15,10 +15,6 @@ Partial Public Class WinService
         Return FindMaster(Function(m) m.Id = masterId)
     End Function
 
-    Public Function GetMasterInfoByMacId(macId As String) As MasterDevice
-        Return FindMaster(Function(m) m.MacId = macId)
-    End Function
-
     Public Function GetMasterInfoByName(name As String) As MasterDevice
         Return FindMaster(Function(m) m.Name = name)
     End Function
@@ -27,17 +23,6 @@ Partial Public Class WinService
         Dim master As MasterDevice = GetAllMasterDevices().FirstOrDefault(match)
         If master Is Nothing Then Throw New MasterNotFoundException
         Return master
-    End Function
-
-    ''' <summary>The preferred name if no master has it, else "<kind> n".</summary>
-    Public Function GetNewMasterName(deviceType As DeviceTypeEnum, preferredName As String, macId As String) As String
-        Dim names As List(Of String) = GetAllMasterDevices().Select(Function(m) m.Name).ToList()
-        If preferredName <> "" AndAlso Not names.Contains(preferredName) Then Return preferredName
-        Dim n As Integer = 1
-        Do While names.Contains(Util.GetDeviceTypeName(deviceType) & " " & n)
-            n += 1
-        Loop
-        Return Util.GetDeviceTypeName(deviceType) & " " & n
     End Function
 
     ''' <summary>The revision that the master's slaves need (as in GetFWUpdateRequiredMasters); 1 for a master not stored.</summary>
@@ -51,17 +36,6 @@ Partial Public Class WinService
         Return GetMasterInfoByMacId(macId).ConnectPW
     End Function
 
-    Public Function SaveMasterDevice(master As MasterDevice, isNew As Boolean) As MasterDevice
-        If isNew Then
-            mHost.DB.Execute("INSERT INTO [masterDevice] ([macId]) VALUES (?)", master.MacId)
-            master.Id = mHost.DB.GetLastInsertId()
-        End If
-        mHost.DB.Execute("UPDATE [masterDevice] SET [macId]=?, [name]=?, [type]=?, [fwrevision]=?, [ipAddress]=?, [useDhcp]=?, [tcpPort]=?, [hostname]=?, [connectPW]=?, [channelNo]=?, [replacementOrdered]=? WHERE [id]=?",
-                         master.MacId, master.Name, CInt(master.DeviceType), CInt(master.FWRevision), master.IPAddress, master.UseDhcp, master.TcpPort, master.Hostname, master.ConnectPW, master.ChannelNo, master.ReplacementOrdered, master.Id)
-        Console.WriteLine("Master {0} ({1}) gespeichert", master.Name, master.MacId)
-        Return GetMasterInfoById(master.Id)
-    End Function
-
     ''' <summary>The two masters exchange their MAC ids, so each takes the other's configuration and slaves.</summary>
     Public Sub SwitchMasterConfig(macId1 As String, macId2 As String)
         Dim id1 As Integer = GetMasterInfoByMacId(macId1).Id
@@ -70,19 +44,6 @@ Partial Public Class WinService
         mHost.DB.Execute("UPDATE [masterDevice] SET [macId]=? WHERE [id]=?", macId1, id2)
     End Sub
 
-    ''' <summary>The stand-in reads masters and slaves at each call and keeps none to reload.</summary>
-    Public Sub CacheReloadMasterConfig()
-    End Sub
-
-    Public Sub CacheReloadSlaveConfig(slaveId As Short)
-        If Not mHost.Devices.ContainsKey(slaveId) Then mHost.Devices(slaveId) = New SimulatedDevice
-    End Sub
-
-    Public Function GetSlaveStateDefinitionsByDeviceType(deviceType As DeviceTypeEnum) As List(Of SlaveStateDefinition)
-        Return mHost.DB.GetDataTable("SELECT * FROM [slaveState] ORDER BY [id]").Rows.Cast(Of DataRow).Select(Function(r) New SlaveStateDefinition With {
-            .Id = CInt(r("id")), .Name = r("name").ToString(), .DefaultColor = Util.ColorFromString(r("defColor").ToString()), .Productive = CType(CInt(r("defProductive")), ProductiveState),
-            .InternalState = CType(CInt(r("internalState")), SlaveStateInternalState), .DefaultSlavePos = If(IsDBNull(r("defSlavePos")), 0, CInt(r("defSlavePos")))}).ToList()
-    End Function
 #End Region
 
 #Region "Connector"

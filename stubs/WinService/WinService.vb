@@ -236,7 +236,7 @@ Partial Public Class WinService
             Case "connect", "disconnect"
                 DeviceCommand(words)
             Case "view"
-                mHost.DB.Execute("INSERT INTO [view] ([name], [number]) VALUES (?, ?)", fields(1), mHost.DB.GetSqlResult("SELECT COUNT(*) FROM [view]", 0) + 1)
+                mHost.DB.Execute("INSERT INTO [view] ([name], [number]) VALUES (?, ?)", fields(1), mHost.DB.GetSqlResult("SELECT MAX([number]) FROM [view]", 0) + 1)
                 Dim viewId As Integer = mHost.DB.GetLastInsertId()
                 For Each slaveName As String In fields.Skip(2)
                     mHost.DB.Execute("INSERT INTO [viewSlaves] ([viewId], [slaveId]) VALUES (?, ?)", viewId, GetSlaveId(slaveName))
