@@ -239,4 +239,22 @@ Public Class DevicesTests
         Assert.Equal("0A12F0", Devices.DeviceSet.Load().Devices.Single().Info.MacId)
     End Sub
 
+
+    <Fact>
+    Public Sub SlaveConfigurationRefusesATakenNameAndBlinkingOnTheCounterTier()
+        ServiceCommand("slave;Count6;0483B6;PerformanceSlave;solid;solid;solid;solid")
+        Dim main As MainForm = StartClient()
+        Dim slaveId = MainModule.gDB.GetSqlResult("SELECT [id] FROM [slaveDevice] WHERE [name]=?", 0, "Count6")
+        RunDialog(Of frmConfigSlave)(Sub() ViewHandler.ShowSlaveConfig(slaveId, 0, main),
+                  Sub(f)
+                      f.SlaveConfig.txtSlaveName.Text = "Press1"
+                      Assert.Contains("bereits für einen anderen", Answer(AddressOf f.grpOk.PerformClick, "OK"))
+                      f.SlaveConfig.txtSlaveName.Text = "Count6"
+                      Assert.Contains("genau eine Stufe als Zählereingang", Answer(AddressOf f.grpOk.PerformClick, "OK"))
+                      f.SlaveConfig.cboSlaveColor4.SelectedItem = f.SlaveConfig.cboSlaveColor4.Items.Cast(Of Object).Single(Function(c As Object) c.GetType().Name = "ColorComboEntry" AndAlso c.RGB = Configuration.Colors.ColorCounterString)
+                      f.SlaveConfig.chkChannelBlink4.Checked = True
+                      Assert.Contains("Blinkerkennung nicht verwendet", Answer(AddressOf f.grpOk.PerformClick, "OK"))
+                  End Sub)
+    End Sub
+
 End Class
