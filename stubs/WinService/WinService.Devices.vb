@@ -106,7 +106,8 @@ Partial Public Class WinService
             Return
         End If
         Dim info As New DeviceInfo With {.MacId = words(2), .DeviceType = CType([Enum].Parse(GetType(DeviceTypeEnum), words(3)), DeviceTypeEnum), .SerialNo = "SIM" & words(2),
-                                         .FirmwareRevision = If(words.Length > 4, CInt(words(4)), 1), .Country = DeviceCountry.Europe, .ChannelNo = 103}
+                                         .FirmwareRevision = If(words.Length > 4, CInt(words(4)), 1), .Country = DeviceCountry.Europe, .ChannelNo = 103,
+                                         .EthernetConfig = New EthernetConfig With {.IPAddress = "192.168.0.10", .Netmask = "255.255.255.0", .Gateway = "192.168.0.1", .DNS = "192.168.0.1", .TcpPort = 8081}}
         If words(1) = "master" Then
             devices.Devices.Add(New Devices.SimulatedDevice With {.Info = info})
             devices.Save()

@@ -257,4 +257,42 @@ Public Class DevicesTests
                   End Sub)
     End Sub
 
+
+    <Fact>
+    Public Sub FirstStartSetsUpTheMasterPackageWithItsEthernetSettings()
+        ServiceCommand("connect master 1C2002 GATEWAY 15")
+        Dim main As MainForm = StartClient()
+        Dim masters = MainModule.gDB.GetDataTable("SELECT * FROM [masterDevice]")
+        MainModule.gDB.Execute("DELETE FROM [masterDevice]")
+        Try
+            RunDialog(Of frmSetupAssistent)(Sub() Call New frmSetupAssistent().StartInitialConfig(main),
+                      Sub(w)
+                          Assert.True(w.panConfig0PackageSelect.Visible)
+                          w.grpNext.PerformClick()
+                      End Sub,
+                      Sub(w)
+                          Assert.True(w.opt13UseStatic.Checked)
+                          w.txt13IPAddress.Text = "192.168.10.20"
+                          w.txt13Netmask.Text = "255.255.0.255"
+                          Assert.Contains("Subnetzmaske ist nicht gültig", Answer(AddressOf w.grpNext.PerformClick, "OK"))
+                          w.txt13Netmask.Text = "255.255.255.0"
+                          w.grpNext.PerformClick()
+                          Dim watch = Stopwatch.StartNew()
+                          Do Until w.panConfig7WINtelligentFinish.Visible OrElse watch.Elapsed.TotalSeconds > 15
+                              Application.DoEvents()
+                              Threading.Thread.Sleep(50)
+                          Loop
+                          Assert.True(w.panConfig7WINtelligentFinish.Visible)
+                      End Sub)
+            Dim master = MainModule.gService.GetMasterInfoByMacId("1C2002")
+            Assert.Equal({"WIN NetController 1", "192.168.10.20"}, {master.Name, master.IPAddress})
+        Finally
+            MainModule.gDB.Execute("DELETE FROM [masterDevice]")
+            For Each row As DataRow In masters.Rows
+                MainModule.gDB.Execute("INSERT INTO [masterDevice] (" & String.Join(", ", masters.Columns.Cast(Of DataColumn).Select(Function(c) "[" & c.ColumnName & "]")) & ") VALUES (" &
+                                       String.Join(", ", masters.Columns.Cast(Of DataColumn).Select(Function(c) "?")) & ")", row.ItemArray)
+            Next
+        End Try
+    End Sub
+
 End Class
