@@ -295,4 +295,30 @@ Public Class DevicesTests
         End Try
     End Sub
 
+
+    <Fact>
+    Public Sub NewSlaveControlGetsItsPowerOnStatesWritten()
+        ServiceCommand("connect slave 0F0001 SlaveWinControl")
+        Dim main As MainForm = StartClient()
+        RunDialog(Of frmSetupAssistent)(Sub() Call New frmSetupAssistent().StartSlaveConfig(main),
+                  Sub(w) w.grpNext.PerformClick(),
+                  Sub(w)
+                      w.cboMasterForSlave.SelectedItem = "Master 1"
+                      w.grpNext.PerformClick()
+                  End Sub,
+                  Sub(w)
+                      Assert.True(w.panConfig10SwitchPowerOn.Visible)
+                      w.cbo10PowerOnState2.SelectedIndex = 2
+                      w.grpNext.PerformClick()
+                  End Sub,
+                  Sub(w)
+                      Assert.True(w.opt11SwitchExternOff.Checked)
+                      w.grpNext.PerformClick()
+                  End Sub,
+                  Sub(w) Assert.True(w.panConfig6Finish.Visible))
+        Using connector As New Connector.ClientBase("de")
+            Assert.Equal(SlaveTierState.Blink, connector.GetConnectedSlaves().Single().Control.PowerOnTier2)
+        End Using
+    End Sub
+
 End Class
