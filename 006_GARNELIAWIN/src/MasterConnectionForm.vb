@@ -22,9 +22,10 @@ Public Class MasterConnectionForm
 
     Protected Overrides Sub OnLoad(e As EventArgs)
         MyBase.OnLoad(e)
-        Dim client As New Connector.Client(Configuration.Language)
-        For Each master As MasterDevice In MainModule.gService.GetAllMasterDevices()
-            lvMasters.Items.Add(New ListViewItem({master.Name, UtilOld.FormatMAC(master.MacId), If(client.IsMasterConnected(master.MacId), Translate._T("Ja"), Translate._T("Nein"))}))
-        Next
+        Using client As New Connector.Client(Configuration.Language)
+            For Each master As MasterDevice In MainModule.gService.GetAllMasterDevices()
+                lvMasters.Items.Add(New ListViewItem({master.Name, UtilOld.FormatMAC(master.MacId), If(client.IsMasterConnected(master.MacId), Translate._T("Ja"), Translate._T("Nein"))}))
+            Next
+        End Using
     End Sub
 End Class
