@@ -9,9 +9,17 @@ Public Class DevicesTests
 
     Private ReadOnly mDevices As String = Path.Combine(DataDir, "Devices-" & Guid.NewGuid().ToString("N") & ".xml")
 
+    ''' <summary>The last ids before the test: what the test adds is deleted again, for the other test classes.</summary>
+    Private ReadOnly mLastIds As New Dictionary(Of String, Integer)
+
     Public Sub New()
         StartService()
         Environment.SetEnvironmentVariable("GARNELIA_WIN_DEVICES", mDevices)
+        Dim db = MainModule.GetDBObject()
+        For Each table In {"masterDevice", "slaveDevice", "slaveState", "view"}
+            mLastIds(table) = db.GetSqlResult("SELECT MAX([id]) FROM [" & table & "]", 0)
+        Next
+        db.Close()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -26,6 +34,15 @@ Public Class DevicesTests
         Next
         Environment.SetEnvironmentVariable("GARNELIA_WIN_DEVICES", Nothing)
         File.Delete(mDevices)
+        Dim db = MainModule.GetDBObject()
+        For Each table In {"slaveStateRef", "slaveDeviceTier", "slaveData", "currentSlaveState", "configNotifySlaveState", "viewSlaves"}
+            db.Execute("DELETE FROM [" & table & "] WHERE [slaveId]>?", mLastIds("slaveDevice"))
+        Next
+        db.Execute("DELETE FROM [viewSlaves] WHERE [viewId]>?", mLastIds("view"))
+        For Each table In mLastIds.Keys
+            db.Execute("DELETE FROM [" & table & "] WHERE [id]>?", mLastIds(table))
+        Next
+        db.Close()
     End Sub
 
     ''' <summary>Runs start, which shows a dialog T; every 50 ms the next step acts on it, and after the last one it closes.</summary>
