@@ -16,7 +16,7 @@ Partial Public Class WinService
     Public Function GetSlaveStateDefinitionsByDeviceType(deviceType As DeviceTypeEnum) As List(Of SlaveStateDefinition)
         Return mHost.DB.GetDataTable("SELECT * FROM [slaveState] WHERE [internalState]=0 OR ([internalState]=3 AND ?=1) ORDER BY [id]", If(deviceType = DeviceTypeEnum.PerformanceSlave, 1, 0)).
             Rows.Cast(Of DataRow).Select(Function(r) New SlaveStateDefinition With {.Id = CInt(r("id")), .Name = r("name").ToString(), .DefaultColor = Util.ColorFromString(r("defColor").ToString()),
-                .Productive = CType(CInt(r("defProductive")), ProductiveState), .InternalState = CType(CInt(r("internalState")), SlaveStateInternalState), .DefaultSlavePos = CInt(r("defSlavePos"))}).ToList()
+                .Productive = CType(CInt(r("defProductive")), ProductiveState), .InternalState = CType(CInt(r("internalState")), SlaveStateInternalState), .DefaultSlavePos = If(IsDBNull(r("defSlavePos")), 0, CInt(r("defSlavePos")))}).ToList()
     End Function
 
     Public Function IsNotifyMailEnabled() As Boolean
@@ -80,11 +80,12 @@ Partial Public Class WinService
 
     Public Function GetNewMasterName(deviceType As DeviceTypeEnum, preferredName As String, macId As String) As String
         Dim names = GetAllMasterDevices().Where(Function(m) m.MacId <> macId).Select(Function(m) m.Name).ToList()
-        Dim name As String = preferredName
+        Dim baseName As String = If(preferredName = "", Util.GetDeviceTypeName(deviceType), preferredName)
+        Dim name As String = If(preferredName = "", baseName & " 1", baseName)
         Dim n As Integer = 1
         While names.Contains(name)
             n += 1
-            name = preferredName & " " & n
+            name = baseName & " " & n
         End While
         Return name
     End Function
@@ -94,8 +95,8 @@ Partial Public Class WinService
             mHost.DB.Execute("INSERT INTO [masterDevice] ([macId]) VALUES (?)", master.MacId)
             master.Id = mHost.DB.GetLastInsertId()
         End If
-        mHost.DB.Execute("UPDATE [masterDevice] SET [macId]=?, [name]=?, [type]=?, [fwrevision]=?, [ipAddress]=?, [useDhcp]=?, [tcpPort]=?, [hostname]=?, [connectPW]=?, [channelNo]=? WHERE [id]=?",
-                         master.MacId, master.Name, CInt(master.DeviceType), CInt(master.FWRevision), master.IPAddress, master.UseDhcp, master.TcpPort, master.Hostname, master.ConnectPW, master.ChannelNo, master.Id)
+        mHost.DB.Execute("UPDATE [masterDevice] SET [macId]=?, [name]=?, [type]=?, [fwrevision]=?, [ipAddress]=?, [useDhcp]=?, [tcpPort]=?, [hostname]=?, [connectPW]=?, [channelNo]=?, [replacementOrdered]=? WHERE [id]=?",
+                         master.MacId, master.Name, CInt(master.DeviceType), CInt(master.FWRevision), master.IPAddress, master.UseDhcp, master.TcpPort, master.Hostname, master.ConnectPW, master.ChannelNo, master.ReplacementOrdered, master.Id)
         Return master
     End Function
 
@@ -103,7 +104,9 @@ Partial Public Class WinService
     Public Sub CacheReloadMasterConfig()
     End Sub
 
+    ''' <summary>A slave new to the service (saved by the set-up wizard) gets its simulated device.</summary>
     Public Sub CacheReloadSlaveConfig(slaveId As Short)
+        If Not mHost.Devices.ContainsKey(slaveId) Then mHost.Devices(slaveId) = New SimulatedDevice
     End Sub
 #End Region
 
