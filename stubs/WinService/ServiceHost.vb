@@ -20,6 +20,8 @@ Public Class SimulatedDevice
     Public Counter As Decimal
     ''' <summary>Signals counted since the last FlushCounter.</summary>
     Public Pending As Integer
+    ''' <summary>The states queued for the tiers of a WIN slave control, Unknown where none is.</summary>
+    Public Targets As SlaveControlTierState() = {SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown}
 End Class
 
 ''' <summary>
@@ -28,7 +30,7 @@ End Class
 ''' </summary>
 Public Class ServiceHost
 
-    Public Const COMMANDS As String = "Befehle: state <slaveId> <t1> <t2> <t3> <t4> (0 aus, 1 an, 2 blinkt) | count <slaveId> [<n>] | slave;... rule;... order;... wie in der Seed-Datei | quit"
+    Public Const COMMANDS As String = "Befehle: state <slaveId> <t1> <t2> <t3> <t4> (0 aus, 1 an, 2 blinkt) | count <slaveId> [<n>] | slave;... rule;... order;... wie in der Seed-Datei | connect master|slave <macid> <typ> [<fw>] | disconnect <macid> | quit"
 
     Private ReadOnly mDatabase As String
     Private ReadOnly mSeedFile As String
@@ -38,7 +40,13 @@ Public Class ServiceHost
     Private ReadOnly mEventQueues As New List(Of BlockingCollection(Of String))
     Friend ReadOnly SyncRoot As New Object
     Friend ReadOnly Devices As New Dictionary(Of Short, SimulatedDevice)
+    ''' <summary>The shift active on each slave at the last look.</summary>
+    Friend ReadOnly ActiveShifts As New Dictionary(Of Short, Integer?)
+    ''' <summary>The slaves plugged in by USB (the connector's GetConnectedSlaves).</summary>
+    Friend ReadOnly ConnectedSlaves As New List(Of GARNELIA.WIN.USB.SlaveConfig)
     Friend DB As SqlDatabase
+    ''' <summary>The control rules' last results (rule id).</summary>
+    Friend ReadOnly RuleResults As New Dictionary(Of Integer, SlaveTierState)
     ''' <summary>Keeps the slaves' current state spans ending at the present moment.</summary>
     Private mSpanTimer As Timer
 
@@ -77,6 +85,7 @@ Public Class ServiceHost
         mSpanTimer = New Timer(Sub()
                                    SyncLock SyncRoot
                                        DB.Execute("UPDATE [slaveData] SET [datEnd]=? WHERE [id] IN (SELECT [slaveDataId] FROM [currentSlaveState])", DateTime.Now)
+                                       Call New WinService(Me).QueueShiftChanges()
                                    End SyncLock
                                End Sub, Nothing, 0, 10000)
     End Sub

@@ -16,25 +16,30 @@ Partial Public Class WinService
 
     ''' <summary>View 0 is the main view: all slaves, placed where [viewSlaves] of view 0 says.</summary>
     Public Function GetViewById(viewId As Integer) As ViewInfo
-        If viewId = 0 Then Return New ViewInfo With {.Id = 0, .Name = "Alle", .ViewSlaves = ReadViewSlaves(0)}
+        If viewId = 0 Then Return ReadMainViewBackground(New ViewInfo With {.Id = 0, .Name = "Alle", .ViewSlaves = ReadViewSlaves(0)})
         Dim row As DataRow = mHost.DB.GetDataRow("SELECT [id], [name], [number], [backgroundImage], [backgroundImageScale] FROM [view] WHERE [id]=?", viewId)
         Return If(row Is Nothing, Nothing, ReadView(row))
     End Function
 
     ''' <summary>Adds (mode Add) or updates the view and keeps its slaves as given; of view 0 only the slaves' places.</summary>
     Public Function SaveView(view As ViewInfo, mode As SaveDTOMode, reloadCache As Boolean) As ViewInfo
+        Dim before As ViewInfo = If(mode = SaveDTOMode.Add, Nothing, GetViewById(view.Id))
         If mode = SaveDTOMode.Add Then
             mHost.DB.Execute("INSERT INTO [view] ([name], [number], [backgroundImage], [backgroundImageScale]) VALUES (?, ?, ?, ?)",
                              view.Name, mHost.DB.GetSqlResult("SELECT MAX([number]) FROM [view]", 0) + 1, view.BackgroundImage, view.BackgroundImageScale)
             view.Id = mHost.DB.GetLastInsertId()
         ElseIf view.Id <> 0 Then
             mHost.DB.Execute("UPDATE [view] SET [name]=?, [backgroundImage]=?, [backgroundImageScale]=? WHERE [id]=?", view.Name, view.BackgroundImage, view.BackgroundImageScale, view.Id)
+        Else
+            SaveMainViewBackground(view)
         End If
         mHost.DB.Execute("DELETE FROM [viewSlaves] WHERE [viewId]=?", view.Id)
         For Each s As ViewSlaveInfo In view.ViewSlaves
             mHost.DB.Execute("INSERT INTO [viewSlaves] ([viewId], [slaveId], [x], [y], [displayMode], [productiveStyle], [productiveSize]) VALUES (?, ?, ?, ?, ?, ?, ?)",
                              view.Id, s.SlaveId, s.X, s.Y, CInt(s.DisplayMode), If(s.ProductiveStyle.HasValue, CInt(s.ProductiveStyle.Value), CObj(DBNull.Value)), CInt(s.ProductiveSize))
         Next
+        ' A view that shows another background picture is reported (its dialog notifies no one).
+        If before IsNot Nothing AndAlso (before.BackgroundImage <> view.BackgroundImage OrElse before.BackgroundImageScale <> view.BackgroundImageScale) Then FireViewChangedEvent(view.Id, True)
         Return GetViewById(view.Id)
     End Function
 

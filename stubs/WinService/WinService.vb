@@ -117,21 +117,14 @@ Partial Public Class WinService
         Return New ControlCenterViewInfo With {.ViewInfo = GetViewById(viewId), .SlaveStates = slaves.Select(AddressOf GetState).ToList()}
     End Function
 
-    ''' <summary>The device takes the tier states at once.</summary>
-    Public Sub Control_QueueSlaveState(slaveId As Short, tierStates As ControlTierState())
-        Dim states As SlaveTierState() = GetDevice(slaveId).Tiers.ToArray()
-        For Each tier As ControlTierState In tierStates
-            states(tier.Pos - 1) = CType(tier.State, SlaveTierState)
-        Next
-        SetTierStates(slaveId, states)
-    End Sub
-
     Public Sub FireSlaveStateChangedEvent(slaveId As Short)
         GetDevice(slaveId)
         mHost.QueueEvent(GetType(SlaveStateChangedEvent), GetSlaveState(slaveId))
     End Sub
 
+    ''' <summary>The slave's state holds its order, so its state changes too.</summary>
     Public Sub FireOrderChangedEvent(slaveState As SlaveStateInfo)
+        mHost.QueueEvent(GetType(SlaveStateChangedEvent), slaveState)
         mHost.QueueEvent(GetType(OrderChangedEvent), slaveState)
     End Sub
 
@@ -144,11 +137,16 @@ Partial Public Class WinService
     Private Function ReadSlaves(where As String, ParamArray values() As Object) As List(Of SlaveInfo)
         Dim refs As DataTable = mHost.DB.GetDataTable("SELECT r.[slaveId], r.[pos], r.[blink], r.[color], s.[name] FROM [slaveStateRef] r LEFT JOIN [slaveState] s ON s.[id]=r.[stateId]")
         Dim result As New List(Of SlaveInfo)
-        For Each row As DataRow In mHost.DB.GetDataTable("SELECT [id], [macId], [name], [type] FROM [slaveDevice] " & where & " ORDER BY [id]", values).Rows
-            Dim slave As New SlaveInfo With {.Id = CShort(row("id")), .MacId = CStr(row("macId")), .Name = CStr(row("name")), .DeviceType = CType(CInt(row("type")), DeviceTypeEnum)}
+        For Each row As DataRow In mHost.DB.GetDataTable("SELECT [id], [macId], [name], [type], [masterId], [fwrevision], (SELECT m.[macId] FROM [masterDevice] m WHERE m.[id]=[slaveDevice].[masterId]) AS [masterMacId] FROM [slaveDevice] " & where & " ORDER BY [id]", values).Rows
+            Dim slave As New SlaveInfo With {.Id = CShort(row("id")), .MacId = CStr(row("macId")), .Name = CStr(row("name")), .DeviceType = CType(CInt(row("type")), DeviceTypeEnum),
+                .MasterId = CInt(row("masterId")), .MasterMacId = row("masterMacId").ToString(), .FWRevision = CUShort(row("fwrevision"))}
+            slave.NotifyMailConfig = ReadNotifyMailConfig(slave.Id)
             For Each ref As DataRow In refs.Select("slaveId=" & slave.Id)
                 GetType(SlaveInfo).GetProperty("Tier" & CInt(ref("pos")) & If(CBool(ref("blink")), "Blink", "Solid")).
                     SetValue(slave, New SlaveStateRef With {.Name = ref("name").ToString(), .Color = ColorTranslator.FromHtml("#" & ref("color").ToString())})
+            Next
+            For Each tier As DataRow In mHost.DB.GetDataTable("SELECT [pos] FROM [slaveDeviceTier] WHERE [slaveId]=? AND [isControl]=1", slave.Id).Rows
+                GetType(SlaveInfo).GetProperty("Tier" & CInt(tier("pos"))).SetValue(slave, New SlaveTierInfo With {.IsControl = True})
             Next
             result.Add(slave)
         Next
@@ -168,7 +166,8 @@ Partial Public Class WinService
         If slave.DeviceType = DeviceTypeEnum.SlaveWinControl Then
             Dim ruled As List(Of Integer) = mHost.DB.GetDataTable("SELECT t.[pos] FROM [controlRuleSwitchTier] t INNER JOIN [controlRule] r ON r.[id]=t.[ruleId] WHERE t.[slaveId]=? AND r.[enabled]=1", slave.Id).
                 Rows.Cast(Of DataRow).Select(Function(r) CInt(r("pos"))).ToList()
-            state.ControlTargetState = New ControlTargetState With {.Tier1RuleSwitched = ruled.Contains(1), .Tier2RuleSwitched = ruled.Contains(2), .Tier3RuleSwitched = ruled.Contains(3), .Tier4RuleSwitched = ruled.Contains(4)}
+            state.ControlTargetState = New ControlTargetState With {.Tier1RuleSwitched = ruled.Contains(1), .Tier2RuleSwitched = ruled.Contains(2), .Tier3RuleSwitched = ruled.Contains(3), .Tier4RuleSwitched = ruled.Contains(4),
+                .Tier1State = device.Targets(0), .Tier2State = device.Targets(1), .Tier3State = device.Targets(2), .Tier4State = device.Targets(3)}
         End If
         Return state
     End Function
@@ -184,6 +183,7 @@ Partial Public Class WinService
         RecordStates(slaveId, states)
         If signal Then StartWaitingOrder(slaveId, OrderWaitForStartMode.OrderSignal)
         FireSlaveStateChangedEvent(slaveId)
+        ApplyRules()
     End Sub
 
     ''' <summary>The state history: the slave's current span of [slaveData] ends now and a new one begins (channel n: the state of tier n, 0 off).</summary>
@@ -232,11 +232,13 @@ Partial Public Class WinService
                 SaveOrder(New OrderProperties With {.Number = fields(1), .SlaveId = GetSlaveId(fields(2)), .TargetAmount = Decimal.Parse(fields(3), CultureInfo.InvariantCulture), .AutoStopTime = Date.Today}, True, Nothing)
             Case "master"
                 mHost.DB.Execute("INSERT INTO [masterDevice] ([name], [macId], [type], [fwrevision]) VALUES (?, ?, ?, ?)", fields(1), fields(2), CInt([Enum].Parse(GetType(DeviceTypeEnum), fields(3))), CInt(fields(4)))
+            Case "connect", "disconnect"
+                DeviceCommand(words)
             Case "view"
-                mHost.DB.Execute("INSERT INTO [view] ([name], [number]) VALUES (?, ?)", fields(1), mHost.DB.GetSqlResult("SELECT COUNT(*) FROM [view]", 0) + 1)
+                mHost.DB.Execute("INSERT INTO [view] ([name], [number]) VALUES (?, ?)", fields(1), mHost.DB.GetSqlResult("SELECT MAX([number]) FROM [view]", 0) + 1)
                 Dim viewId As Integer = mHost.DB.GetLastInsertId()
                 For Each slaveName As String In fields.Skip(2)
-                    mHost.DB.Execute("INSERT INTO [viewSlaves] ([viewId], [slaveId]) VALUES (?, ?)", viewId, GetSlaveId(slaveName))
+                    PlaceInView(viewId, GetSlaveId(slaveName))
                 Next
             Case Else
                 Throw New ArgumentException("Unbekannter Befehl. " & ServiceHost.COMMANDS)
@@ -249,12 +251,14 @@ Partial Public Class WinService
         Dim id As Short = CShort(mHost.DB.GetLastInsertId())
         For pos As Integer = 1 To 4
             If tiers(pos - 1) = "-" Then Continue For
+            If type = DeviceTypeEnum.SlaveWinControl Then mHost.DB.Execute("INSERT INTO [slaveDeviceTier] ([slaveId], [pos], [isControl]) VALUES (?, ?, 1)", id, pos)
             For Each blink As Boolean In If(tiers(pos - 1) = "blink", {False, True}, {False})
                 mHost.DB.Execute("INSERT INTO [slaveStateRef] ([slaveId], [pos], [blink], [stateId], [color], [productive]) SELECT ?, ?, ?, [id], ISNULL(?, [defColor]), [defProductive] FROM [slaveState] WHERE [defSlavePos]=?",
                                  id, pos, blink, If(tiers(pos - 1) = "signal", ORDER_SIGNAL_COLOR, Nothing), pos)
             Next
         Next
         mHost.Devices(id) = New SimulatedDevice
+        PlaceInView(0, id)
         mHost.QueueEvent(GetType(NewSlaveEvent), id, "", mHost.Devices.Count)
     End Sub
 
