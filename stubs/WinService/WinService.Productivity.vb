@@ -69,7 +69,7 @@ Partial Public Class WinService
         Dim windows As List(Of Tuple(Of DateTime, DateTime)) = GetShiftWindows(slaveId, options)
         Dim slave As New SlaveProductivity With {.SlaveId = slaveId, .SlaveName = device("name").ToString(), .DeviceType = CType(CInt(device("type")), DeviceTypeEnum),
             .TotalTime = TimeSpan.FromSeconds(windows.Sum(Function(w) (w.Item2 - w.Item1).TotalSeconds)),
-            .ShiftFilterSupported = mHost.DB.GetSqlResult("SELECT COUNT(*) FROM [slaveShift] WHERE [slaveId]=?", 0, slaveId) > 0}
+            .ShiftFilterSupported = options.SlaveShiftResolveMode <> ShiftResolveMode.ResolveSingle OrElse windows.Count > 0}
         slave.IsCounter = slave.DeviceType = DeviceTypeEnum.PerformanceSlave
         ' The database keeps no signal times, so the counter productivity (per signal) is 0.
         slave.OrderProductivityPercentage = 0 : slave.OrderRealTimePerSignal = 0 : slave.OrderTargetTimePerSignal = 0

@@ -169,6 +169,35 @@ Public Class ReportsTests
         Assert.Contains("|Welle 15|60,0|", texts)
     End Sub
 
+    ''' <summary>View 1 for 08:00-12:00 of the day: Press1 (slave 1) produces 1 h, Saw2 (slave 2) 4 h; shares in percent.</summary>
+    Private Function Productivity(day As DateTime, total As Boolean) As ProductivenessDataSourceArgument
+        For Each s In {Tuple.Create(1, 9), Tuple.Create(2, 12)}
+            MainModule.gDB.Execute("INSERT INTO [slaveData] ([slaveId], [datStart], [datEnd], [channel1], [channel2], [channel3], [channel4], [error]) VALUES (?, ?, ?, 1, 0, 0, 0, 0)", s.Item1, day.AddHours(8), day.AddHours(s.Item2))
+        Next
+        Return New ProductivenessDataSourceArgument(1, New DB.DTO.CalculateSlaveProductivityOptions With {.StartDate = day.AddHours(8), .EndDate = day.AddHours(12),
+            .SelectedSlaves = {1, 2}.Select(Function(id) New DB.DTO.SlaveSelection With {.SlaveId = id, .Selected = True}).ToList(), .ChartType = ProductivenessFormChartType.Bar,
+            .DisplayTimeInPercent = True, .CalcTotalProductivity = total, .IgnoreNotEvaluated = total, .ShowOnlyProductivity = total}) With {.ShowTotalProductivity = True}
+    End Function
+
+    <Fact>
+    Public Sub ProductivityDetailReportsShowEachSlavesStateShares()
+        For Each day In {1, 2}
+            Dim texts = ShowReport(GetType(IProductivenessDetailReport), Productivity(New DateTime(2025, 6, day), False), {"ProductivenessDetailTableReport", "ProductivenessDetailGraphReport"}(day - 1))
+            Assert.Contains("|25%|Produktion|", texts)
+            Assert.Contains("|100%|Produktion|", texts)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ProductivityTotalReportsShowEachSlavesProductiveShare()
+        Dim texts = ShowReport(GetType(IProductivenessTotalReport), Productivity(New DateTime(2025, 6, 3), True), "ProductivenessTotalTableReport")
+        Assert.Contains("|25%|0%|75%|", texts)
+        Assert.Contains("|100%|0%|0%|", texts)
+        texts = ShowReport(GetType(IProductivenessTotalReport), Productivity(New DateTime(2025, 6, 4), True), "ProductivenessTotalGraphReport")
+        Assert.Contains("|0%|75%|25%|", texts)
+        Assert.Contains("|0%|0%|100%|", texts)
+    End Sub
+
     <Fact>
     Public Sub ControlCenterOrderReportShowsTheRunningOrders()
         MainModule.gDB.Execute("INSERT INTO [order] ([number], [reference], [description], [slaveId], [targetAmount], [autoStopTime]) VALUES (?, ?, ?, ?, ?, ?)", "4714", "Welle 16", "Wellen", 4, 60, Today)

@@ -114,5 +114,11 @@ Namespace Reporting
         Public Property FormatString As String = ""
         Public Property XlsxFormatString As String = ""
         Public Property Color As Color
+
+        Public ReadOnly Property DisplayValue As String
+            Get
+                Return If(DisplayTimeInPercent, ActiveTimePercentage.ToString("0%"), ActiveTimeText)
+            End Get
+        End Property
     End Class
 End Namespace
