@@ -169,10 +169,13 @@ Public Class OrdersTests
     End Sub
 
     <Fact>
-    Public Sub OrderSwitchesToItsRuntimeAndIsFoundByItsSlave()
+    Public Sub OrderSwitchesToItsProductivityAndRuntimeAndIsFoundByItsSlave()
         Dim form = OpenOrders()
         Focus(form, "A-1001")
         form.RibbonStartPressed()
+        form.mnuSwichToProductivity.PerformClick()
+        Assert.IsType(Of frmProductiveness)(MainModule.gfMain.ActiveMdiChild)
+        form.Activate()
         form.mnuSwitchToRuntime.PerformClick()
         Assert.IsType(Of frmSlaveRuntime)(MainModule.gfMain.ActiveMdiChild)
         MainModule.gfMain.ShowProcessingOrders(State("A-1001").SlaveId.Value)

@@ -273,7 +273,7 @@ Partial Public Class OrdersForm
         Dim order = TryCast(viewOrders.GetFocusedRow(), XPO.Order)
         If order Is Nothing OrElse Not order.RealBeginTime.HasValue Then Return
         Dim view = gService.GetViewWithSlaves(New List(Of Integer) From {order.SlaveId}, Nothing)
-        gfMain.ShowProductivenessView(view.Id, CStr(-1), order.RealBeginTime, If(order.RealEndTime, Now), False)
+        gfMain.ShowProductivenessView(If(view Is Nothing, 0, view.Id), CStr(-1), order.RealBeginTime, If(order.RealEndTime, Now), False)
     End Sub
 
     Private Sub mnuSwitchToRuntime_Click(sender As Object, e As EventArgs) Handles mnuSwitchToRuntime.Click
