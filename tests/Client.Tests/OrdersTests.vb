@@ -18,7 +18,7 @@ Public Class OrdersTests
     Private Function OpenOrders() As OrdersForm
         Dim main As MainForm = StartClient()
         main.Show()
-        MainModule.gDB.Execute("DELETE FROM [order] WHERE [number] NOT LIKE 'A-%'")
+        MainModule.gDB.Execute("DELETE FROM [order] WHERE [number] NOT LIKE '100_'")
         MainModule.gDB.Execute("UPDATE [order] SET [orderState]=0, [waitMode]=0, [reference]=[number], [realBeginTime]=NULL, [realEndTime]=NULL")
         MainModule.gDB.Execute("DELETE FROM [orderTemplate]")
         main.ShowOrder()
@@ -65,13 +65,13 @@ Public Class OrdersTests
         Dim form = OpenOrders()
         Assert.Equal(6, form.viewOrders.RowCount)
         form.cboSlaveFilter.SelectedItem = form.cboSlaveFilter.Properties.Items.Cast(Of Object).First(Function(i) i.ToString() = "Lathe3")
-        Assert.Equal({"A-1003", "A-1005"}, Orders(form).Select(Function(o) o.Number).OrderBy(Function(n) n))
+        Assert.Equal({"1003", "1005"}, Orders(form).Select(Function(o) o.Number).OrderBy(Function(n) n))
         form.cboSlaveFilter.SelectedIndex = 0
         form.txtOrderFilter.Text = "*4"
         Do While form.tmrFilterReload.Enabled
             Application.DoEvents()
         Loop
-        Assert.Equal("A-1004", Orders(form).Single().Number)
+        Assert.Equal("1004", Orders(form).Single().Number)
         Assert.Equal("Press1", form.txtSlaveName.Text)
         Assert.Equal("Gestoppt", form.txtOrderState.Text)
     End Sub
@@ -120,23 +120,23 @@ Public Class OrdersTests
     <Fact>
     Public Sub OrdersStartStopAndWaitForTheirSignal()
         Dim form = OpenOrders()
-        Focus(form, "A-1003")
+        Focus(form, "1003")
         form.RibbonStartPressed()
-        Focus(form, "A-1005")
+        Focus(form, "1005")
         WithDialogs(AddressOf form.RibbonStartPressed, Click("Yes"))
-        Assert.Equal(OrderState.Stopped, State("A-1003").OrderState)
-        Assert.Equal(OrderState.Working, State("A-1005").OrderState)
+        Assert.Equal(OrderState.Stopped, State("1003").OrderState)
+        Assert.Equal(OrderState.Working, State("1005").OrderState)
         form.RibbonStopPressed()
-        Focus(form, "A-1003")
+        Focus(form, "1003")
         form.RibbonStartOnCounterPressed()
         Assert.Equal("Warten beenden", form.GetStopText(form.GetSelectedOrder()))
-        ServiceCommand("count " & State("A-1003").SlaveId & " 1")
-        Assert.Equal(OrderState.Working, State("A-1003").OrderState)
-        Focus(form, "A-1002")
+        ServiceCommand("count " & State("1003").SlaveId & " 1")
+        Assert.Equal(OrderState.Working, State("1003").OrderState)
+        Focus(form, "1002")
         form.RibbonStartOnOrderSignalPressed()
         Assert.True(form.IsWaitForStartOnSignal(form.GetSelectedOrder()))
         form.RibbonStopPressed()
-        Assert.Equal(OrderWaitForStartMode.None, State("A-1002").WaitMode)
+        Assert.Equal(OrderWaitForStartMode.None, State("1002").WaitMode)
     End Sub
 
     <Fact>
@@ -145,11 +145,11 @@ Public Class OrdersTests
         WithDialogs(AddressOf form.RibbonQuickStartOrderPressed, Sub(f)
                                                                      Dim quick = DirectCast(f, QuickStartOrderForm)
                                                                      quick.optSearchByReference.Checked = True
-                                                                     quick.txtNumber.Text = "A-1002"
+                                                                     quick.txtNumber.Text = "1002"
                                                                      quick.cmdOK.PerformClick()
                                                                  End Sub, Click("OK"))
-        Assert.Equal(OrderState.Working, State("A-1002").OrderState)
-        Assert.Equal("A-1002", form.GetSelectedOrder().Number)
+        Assert.Equal(OrderState.Working, State("1002").OrderState)
+        Assert.Equal("1002", form.GetSelectedOrder().Number)
     End Sub
 
     <Fact>
@@ -158,7 +158,7 @@ Public Class OrdersTests
         ' The import's workers report to the window's thread, as in the program (not to the test's context).
         Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim file = Path.Combine(DataDir, "orders.csv")
-        IO.File.WriteAllText(file, "JobNumber;Description;Quantity" & vbCrLf & "A-1001;Doppelt;10" & vbCrLf & "C-1;Neu;20" & vbCrLf)
+        IO.File.WriteAllText(file, "JobNumber;Description;Quantity" & vbCrLf & "1001;Doppelt;10" & vbCrLf & "C-1;Neu;20" & vbCrLf)
         WithDialogs(AddressOf form.RibbonCSVImportPressed, Sub(f)
                                                                Dim import = DirectCast(f, CSVImportForm)
                                                                import.txtFilename.Text = file
@@ -171,13 +171,13 @@ Public Class OrdersTests
     <Fact>
     Public Sub OrderSwitchesToItsRuntimeAndIsFoundByItsSlave()
         Dim form = OpenOrders()
-        Focus(form, "A-1001")
+        Focus(form, "1001")
         form.RibbonStartPressed()
         form.mnuSwitchToRuntime.PerformClick()
         Assert.IsType(Of frmSlaveRuntime)(MainModule.gfMain.ActiveMdiChild)
-        MainModule.gfMain.ShowProcessingOrders(State("A-1001").SlaveId.Value)
+        MainModule.gfMain.ShowProcessingOrders(State("1001").SlaveId.Value)
         Assert.Same(form, MainModule.gfMain.ActiveMdiChild)
-        Assert.Equal("A-1001", form.GetSelectedOrder().Number)
+        Assert.Equal("1001", form.GetSelectedOrder().Number)
     End Sub
 
     <Fact>
@@ -197,8 +197,8 @@ Public Class OrdersTests
         Assert.Equal({"Auftrag beenden", "Warten beenden"}, {working, waiting}.Select(Function(o) form.GetStopText(o)))
         Assert.True(form.IsWaitForStartOnCounter(waiting) AndAlso Not form.IsWaitForStartOnSignal(waiting))
         ' Only a slave with a tier of the order-signal colour (Saw2) can wait for the order signal.
-        Assert.True(form.CanWaitForStartOnOrderSignal(State("A-1001")))
-        Assert.False(form.CanWaitForStartOnOrderSignal(State("A-1003")))
+        Assert.True(form.CanWaitForStartOnOrderSignal(State("1001")))
+        Assert.False(form.CanWaitForStartOnOrderSignal(State("1003")))
     End Sub
 
     <Fact>
