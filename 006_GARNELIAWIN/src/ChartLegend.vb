@@ -32,7 +32,6 @@ Public Class ChartLegend
     End Structure
 
 
-    Dim mbNeedRecalc As Boolean
     Dim mLegendItems As List(Of SeriesInfo)
     Dim mDrawInfo As DrawPositions
     Dim mbShowColumnLines As Boolean
@@ -133,7 +132,7 @@ Public Class ChartLegend
         item.bBlink = bBlink
         item.bProductivity = bProductivity
         mLegendItems.Add(item)
-        mbNeedRecalc = True
+        mDrawInfo.bNeedRecalc = True
     End Sub
 
     Public Sub ClearLegendItems()
@@ -231,8 +230,7 @@ Public Class ChartLegend
         e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
 
         ' All three painters read mDrawInfo, so the layout must be current before drawing.
-        If mbNeedRecalc OrElse NeedRecalc Then PaintRecalc(e.Graphics)
-        mbNeedRecalc = False
+        If NeedRecalc Then PaintRecalc(e.Graphics)
 
         PaintBorder(e.Graphics)
         PaintLegendItems(e.Graphics)
