@@ -218,8 +218,11 @@ Public Class ChartLegend
     Public Function GetOptimumSize() As Size
         Dim szOptimum As New Size
 
-        ' Computes the layout at once instead of waiting for a paint.
-        PaintRecalc(CreateGraphics)
+        ' Computes the layout at once instead of waiting for a paint, on a bitmap: CreateGraphics would
+        ' create the handle before the parent's, and Mono leaves such a window outside its parent.
+        Using bmp As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(bmp)
+            PaintRecalc(g)
+        End Using
         szOptimum.Width = mDrawInfo.nLegendWidth
         szOptimum.Height = mDrawInfo.nLegendHeight
 

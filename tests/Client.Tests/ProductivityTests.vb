@@ -75,6 +75,10 @@ Public Class ProductivityTests
             values = Calculate(form)
             Assert.Equal({25, 75, 0, 0}, values("Press1"))
             Assert.Equal({62.5, 37.5, 0, 0}, values("Total"))
+            ' The total's legend, rows laid out before the panel had a window, is a window inside the panel.
+            Dim legend = form.panTotalProductivtiy.crtStatesLegend
+            Assert.Equal(3, legend.LegendItemsCount)
+            Assert.Equal(form.panTotalProductivtiy.PointToScreen(legend.Location), legend.PointToScreen(Point.Empty))
             main.ProductivenessShowTotalProductivityMenuItem.PerformClick()
             Assert.True(form.splProductivenessDetail.Collapsed)
         End Using
