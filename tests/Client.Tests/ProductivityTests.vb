@@ -231,4 +231,57 @@ Public Class ProductivityTests
         Assert.Equal(50D, lathe.ProductiveStates.Single(Function(p) p.ProductiveState = ProductiveState.Productive).ProductiveStateTotalPercentage)
     End Sub
 
+    <Fact>
+    Public Sub SlaveIsAddedFromTheRibbon()
+        Using main As MainForm = StartClient()
+            Dim form = OpenView(main, Monday)
+            Try
+                Answer(AddressOf main.ProductivenessAddSlaveMenuItem.PerformClick, "OK",
+                       Sub(d) CType(d, frmSelectSlave).broSlaves.SelectedIndex = Enumerable.Range(0, CType(d, frmSelectSlave).broSlaves.Items.Count).First(Function(i) CType(d, frmSelectSlave).broSlaves.ItemText(i) = "Lathe3"))
+                WaitUntil(Function() Charts(form).ContainsKey("Lathe3"))
+                Assert.Contains("Lathe3", Charts(form).Keys)
+            Finally
+                MainModule.gDB.Execute("DELETE FROM [viewSlaves] WHERE [viewId]=1 AND [slaveId]=3")
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BackgroundIsChosenFromTheRibbonWithItsZoom()
+        Using main As MainForm = StartClient()
+            Dim form = OpenView(main, Monday)
+            Dim file = IO.Path.Combine(DataDir, "Halle.png")
+            Using bitmap As New Bitmap(400, 300)
+                bitmap.Save(file)
+            End Using
+            Try
+                Answer(AddressOf main.ProductivenessSelectBackgroundMenuItem.PerformClick, "OK",
+                       Sub(d)
+                           Dim dialog = CType(d, frmConfigBackground)
+                           dialog.optCustomBackground.Checked = True
+                           dialog.txtBackgroundFile.Text = file
+                           dialog.optSizeCustom.Checked = True
+                           dialog.txtSizeCustom.Value = 50
+                       End Sub)
+                WaitUntil(Function() form.panBackgroundImage.Image IsNot Nothing)
+                Assert.Equal(200, form.panBackgroundImage.Width)
+            Finally
+                ViewHandler.DeleteBackground(MainModule.gService, 1)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditButtonOpensTheSlavesConfigurationAndZoomEnlargesTheTotal()
+        Using main As MainForm = StartClient()
+            Dim form = OpenView(main, Monday)
+            Dim saw = form.panContentTop.Controls.OfType(Of ProductivePanel).Single(Function(p) p.SlaveName = "Saw2")
+            Assert.Equal("Slave konfigurieren", Answer(Sub() Mouse(saw, "OnMouseUp", MouseButtons.Left, saw.Width - 10, 5), "Abbrechen"))
+            Dim total = form.panTotalProductivtiy
+            Dim width = total.Width
+            Mouse(total.picZoom, "OnMouseDown", MouseButtons.Left, 5, 5)
+            Assert.NotEqual(width, total.Width)
+        End Using
+    End Sub
+
 End Class
