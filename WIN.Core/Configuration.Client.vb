@@ -398,7 +398,7 @@ Partial Public Class Configuration
         End Property
         Public Shared Property SplitterPosition As Integer
             Get
-                Return UserValue(SECTION, 300)
+                Return UserValue(SECTION, 0)
             End Get
             Set(value As Integer)
                 SetUserValue(SECTION, value)

@@ -281,6 +281,8 @@ Public Class ProductivityTests
             Dim width = total.Width
             Mouse(total.picZoom, "OnMouseDown", MouseButtons.Left, 5, 5)
             Assert.NotEqual(width, total.Width)
+            ' The splitter's first position leaves the total room for its zoomed size.
+            Assert.InRange(total.Bottom, 1, form.splProductivenessDetail.Panel2.Height)
         End Using
     End Sub
 
