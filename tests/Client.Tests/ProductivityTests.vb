@@ -237,11 +237,12 @@ Public Class ProductivityTests
             Dim form = OpenView(main, Monday)
             Try
                 Answer(AddressOf main.ProductivenessAddSlaveMenuItem.PerformClick, "OK",
-                       Sub(d) CType(d, frmSelectSlave).broSlaves.SelectedIndex = Enumerable.Range(0, CType(d, frmSelectSlave).broSlaves.Items.Count).First(Function(i) CType(d, frmSelectSlave).broSlaves.ItemText(i) = "Lathe3"))
-                WaitUntil(Function() Charts(form).ContainsKey("Lathe3"))
-                Assert.Contains("Lathe3", Charts(form).Keys)
+                       Sub(d) CType(d, frmSelectSlave).broSlaves.SelectedIndex = Enumerable.Range(0, CType(d, frmSelectSlave).broSlaves.Items.Count).First(Function(i) CType(d, frmSelectSlave).broSlaves.ItemText(i) = "Counter4"))
+                WaitUntil(Function() Charts(form).ContainsKey("Counter4"))
+                ' A performance slave's panel takes the range style.
+                Assert.Equal(ProductiveDisplayStyle.Range, form.panContentTop.Controls.OfType(Of ProductivePanel).Single(Function(p) p.SlaveName = "Counter4").DisplayStyle)
             Finally
-                MainModule.gDB.Execute("DELETE FROM [viewSlaves] WHERE [viewId]=1 AND [slaveId]=3")
+                MainModule.gDB.Execute("DELETE FROM [viewSlaves] WHERE [viewId]=1 AND [slaveId]=4")
             End Try
         End Using
     End Sub
