@@ -29,7 +29,17 @@ Public Class ProductivePanel
     Public Event DisplayStyleChanged(sender As Object, e As EventArgs)
 
     Public Property SlaveId As Integer
+    Private mSlaveName As String
     Public Property SlaveName As String
+        Get
+            Return mSlaveName
+        End Get
+        Set(value As String)
+            mSlaveName = value
+            ' The caption shows the name, e.g. after the slave's configuration renamed it.
+            Invalidate()
+        End Set
+    End Property
     Public Property SlaveDeviceType As DeviceTypeEnum
     Public Property MacId As String
     Public Property IsCounter As Boolean
