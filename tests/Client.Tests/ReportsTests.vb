@@ -185,18 +185,25 @@ Public Class ReportsTests
             Dim texts = ShowReport(GetType(IProductivenessDetailReport), Productivity(New DateTime(2025, 6, day), False), {"ProductivenessDetailTableReport", "ProductivenessDetailGraphReport"}(day - 1))
             Assert.Contains("|25%|Produktion|", texts)
             Assert.Contains("|100%|Produktion|", texts)
+            For Each name In {SlaveName(1), SlaveName(2), MainModule.gService.GetViewById(1).NameWithoutHotkey}
+                Assert.Contains("|" & name & "|", texts)
+            Next
         Next
     End Sub
 
     <Fact>
     Public Sub ProductivityTotalReportsShowEachSlavesProductiveShare()
         Dim texts = ShowReport(GetType(IProductivenessTotalReport), Productivity(New DateTime(2025, 6, 3), True), "ProductivenessTotalTableReport")
-        Assert.Contains("|25%|0%|75%|", texts)
-        Assert.Contains("|100%|0%|0%|", texts)
+        Assert.Contains("|25%|0%|75%|" & SlaveName(1) & "|100%|0%|0%|" & SlaveName(2) & "|63%|0%|38%|" & MainModule.gService.GetViewById(1).NameWithoutHotkey & "|", texts)
         texts = ShowReport(GetType(IProductivenessTotalReport), Productivity(New DateTime(2025, 6, 4), True), "ProductivenessTotalGraphReport")
-        Assert.Contains("|0%|75%|25%|", texts)
-        Assert.Contains("|0%|0%|100%|", texts)
+        Assert.Contains("|" & SlaveName(1) & "|0%|75%|25%|", texts)
+        Assert.Contains("|" & SlaveName(2) & "|0%|0%|100%|", texts)
+        Assert.Contains("|" & MainModule.gService.GetViewById(1).NameWithoutHotkey & "|", texts)
     End Sub
+
+    Private Function SlaveName(id As Integer) As String
+        Return MainModule.gService.GetSlaveConfigById(id).Name
+    End Function
 
     <Fact>
     Public Sub ControlCenterOrderReportShowsTheRunningOrders()

@@ -43,6 +43,7 @@ Public Class ProductivenessDetailGraphReport
         End If
 
         Me.Detail.Visible = True
+        Me.XrLabel6.Text = currentDataRowWrapper.SlaveName
 
         ' Returning here leaves panel, chart and subreport visibility untouched, since the whole
         ' states sub-band is hidden.

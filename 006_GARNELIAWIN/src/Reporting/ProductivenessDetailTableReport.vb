@@ -27,6 +27,7 @@ Public Class ProductivenessDetailTableReport
 
 		' Reset here, since an earlier row may have hidden the band.
 		Detail.Visible = True
+		SlaveNameTitle.Text = dataSource.SlaveName
 
 		If Not dataSource.IsShiftSelectionSupported Then
 			'COMBINATION of TIER and SHIFT selection is not supported because:

@@ -34,6 +34,7 @@ Public Class ProductivenessTotalGraphReport
             Return
         Else
             Detail.Visible = True
+            SlaveNameLabel.Text = DataRow.SlaveName
         End If
 
         ' The total productivity row gets the dashed divider instead of the placeholder sub-band.

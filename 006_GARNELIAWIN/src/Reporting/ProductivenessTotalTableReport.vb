@@ -20,6 +20,7 @@ Public Class ProductivenessTotalTableReport
                     ' The same band object prints every row, so visibility is set again here; a
                     ' False left over from a hidden earlier row would otherwise hide this one.
                     Me.Detail.Visible = True
+                    Me.SlaveNameLabel.Text = dataRow.SlaveName
 
                     'Show divier line for total productivity
                     If dataRow.IsTotalProductivity Then
