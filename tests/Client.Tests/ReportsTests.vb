@@ -201,6 +201,16 @@ Public Class ReportsTests
         Assert.Contains("|" & MainModule.gService.GetViewById(1).NameWithoutHotkey & "|", texts)
     End Sub
 
+    <Fact>
+    Public Sub ProductivityReportOfAFailedCalculationEndsWithTheError()
+        ' The error goes to the program's handler as WMain sets it up: a message box (answered) and a report file.
+        ExceptionHandler.Initialize(ExceptionHandlingAction.ShowBox)
+        Dim argument = Productivity(New DateTime(2025, 6, 5), False)
+        argument.Options.SelectedSlaves.Add(New DB.DTO.SlaveSelection With {.SlaveId = 999, .Selected = True})
+        Assert.Null(ShowReport(GetType(IProductivenessDetailReport), argument, "ProductivenessDetailTableReport"))
+        Assert.Contains(Directory.GetFiles(Configuration.TempDir, "ErrorReport_*.xml"), Function(f) File.ReadAllText(f).Contains("Object reference not set"))
+    End Sub
+
     Private Function SlaveName(id As Integer) As String
         Return MainModule.gService.GetSlaveConfigById(id).Name
     End Function

@@ -108,8 +108,8 @@ Public Class ReportProgressForm
             ElseIf exType = GetType(UserAbortException) Then
             Else
                 Log.Error("Die Report-Daten konnten nicht abgefragt werden", Exception)
-                ' Thrown on the UI thread, so the dialog is not closed on this path.
-                Throw New System.Reflection.TargetInvocationException(Exception)
+                ' Handed to the program's handler: Mono drops what RunWorkerCompleted throws, and the dialog would stay open.
+                ExceptionHandler.HandleException(Exception)
             End If
 
             Me.DialogResult = DialogResult.Cancel
