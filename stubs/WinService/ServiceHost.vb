@@ -83,10 +83,15 @@ Public Class ServiceHost
         mListener.Start()
         Call New Thread(AddressOf Accept) With {.IsBackground = True}.Start()
         mSpanTimer = New Timer(Sub()
-                                   SyncLock SyncRoot
-                                       DB.Execute("UPDATE [slaveData] SET [datEnd]=? WHERE [id] IN (SELECT [slaveDataId] FROM [currentSlaveState])", DateTime.Now)
-                                       Call New WinService(Me).QueueShiftChanges()
-                                   End SyncLock
+                                   ' An error on the timer's thread would end the process.
+                                   Try
+                                       SyncLock SyncRoot
+                                           DB.Execute("UPDATE [slaveData] SET [datEnd]=? WHERE [id] IN (SELECT [slaveDataId] FROM [currentSlaveState])", DateTime.Now)
+                                           Call New WinService(Me).QueueShiftChanges()
+                                       End SyncLock
+                                   Catch ex As Exception
+                                       Console.WriteLine("Fehler im Zeitgeber: {0}", ex.Message)
+                                   End Try
                                End Sub, Nothing, 0, 10000)
     End Sub
 

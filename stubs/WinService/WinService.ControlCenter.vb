@@ -38,15 +38,20 @@ Partial Public Class WinService
         FireSlaveStateChangedEvent(slaveId)
         Dim timer As Timer = Nothing
         timer = New Timer(Sub()
-                              timer.Dispose()
-                              SyncLock mHost.SyncRoot
-                                  Dim states As SlaveTierState() = device.Tiers.ToArray()
-                                  For pos As Integer = 0 To 3
-                                      If device.Targets(pos) <> SlaveControlTierState.Unknown Then states(pos) = CType(device.Targets(pos), SlaveTierState)
-                                  Next
-                                  device.Targets = {SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown}
-                                  SetTierStates(slaveId, states)
-                              End SyncLock
+                              ' A slow machine may run this before timer is assigned; an error here would end the process.
+                              timer?.Dispose()
+                              Try
+                                  SyncLock mHost.SyncRoot
+                                      Dim states As SlaveTierState() = device.Tiers.ToArray()
+                                      For pos As Integer = 0 To 3
+                                          If device.Targets(pos) <> SlaveControlTierState.Unknown Then states(pos) = CType(device.Targets(pos), SlaveTierState)
+                                      Next
+                                      device.Targets = {SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown}
+                                      SetTierStates(slaveId, states)
+                                  End SyncLock
+                              Catch ex As Exception
+                                  Console.WriteLine("Fehler im Zeitgeber: {0}", ex.Message)
+                              End Try
                           End Sub, Nothing, 1000, Timeout.Infinite)
     End Sub
 

@@ -150,7 +150,8 @@ Public Class ClientTests
         Using main As MainForm = StartClient()
             main.Show()
             MainModule.gService.Close()
-            Assert.Equal("Verbindungsfehler", Answer(AddressOf main.RefreshMasterPollingState, "Wiederholen"))
+            ' An event that reaches the main window meanwhile calls the service too and asks again.
+            Assert.Equal("Verbindungsfehler", Answer(AddressOf main.RefreshMasterPollingState, "Wiederholen", every:=True))
             Assert.True(MainModule.gService.Connected)
         End Using
     End Sub

@@ -124,7 +124,7 @@ Public Class ControlCenterTests
             tcp.Client.Shutdown(Net.Sockets.SocketShutdown.Receive)
             Assert.True(WaitFor(Function() Application.OpenForms.OfType(Of ServiceExceptionForm).Any()))
             Dim dialog = Application.OpenForms.OfType(Of ServiceExceptionForm).Single()
-            dialog.Invoke(Sub() dialog.cmdOK.PerformClick())
+            dialog.BeginInvoke(New Action(Sub() dialog.cmdOK.PerformClick()))
             Assert.True(WaitFor(Function() saw.Left = CInt(MainModule.gDB.GetSqlResult("SELECT [x] FROM [viewSlaves] WHERE [viewId]=0 AND [slaveId]=2", 0))))
         End Using
     End Sub

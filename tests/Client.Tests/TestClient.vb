@@ -10,6 +10,7 @@ Friend Module TestClient
 
     Public ReadOnly DataDir As String = Path.Combine(Path.GetTempPath(), "Client.Tests-" & Guid.NewGuid().ToString("N"))
     Private mHost As WinService.ServiceHost
+    Private mHeartbeat As Windows.Forms.Timer
 
     ''' <summary>A line for the stand-in's console (state, count ...).</summary>
     Public Sub ServiceCommand(line As String)
@@ -18,6 +19,10 @@ Friend Module TestClient
 
     Public Sub StartService()
         If mHost IsNot Nothing Then Return
+        ' Under Mono a message loop may miss the wake-up of a message posted from another thread (a
+        ' BackgroundWorker's completion) and sleep until the next event; the program's own timers and the
+        ' user's mouse give it one, here a timer on the tests' thread does.
+        mHeartbeat = New Windows.Forms.Timer With {.Interval = 200, .Enabled = True}
         Environment.SetEnvironmentVariable(Configuration.DATA_DIR_VARIABLE, DataDir)
         Configuration.Initialize(ConfigurationMode.Client)
         mHost = New WinService.ServiceHost(DataDir, "GARNELIA", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WinService.seed.txt"))
@@ -66,17 +71,18 @@ Friend Module TestClient
         MainModule.gService?.Close()
     End Sub
 
-    ''' <summary>Runs the action; the first new window (with the button) is answered at idle time (after prepare, if given) by a click on the button. Returns its text (a message box's message).</summary>
-    Public Function Answer(action As Action, button As String, Optional prepare As Action(Of Form) = Nothing) As String
+    ''' <summary>Runs the action; the first new window (with the button) is answered at idle time (after prepare, if given) by a click on the button. With every also each later new window. Returns the first one's text (a message box's message).</summary>
+    Public Function Answer(action As Action, button As String, Optional prepare As Action(Of Form) = Nothing, Optional every As Boolean = False) As String
         Dim known = Application.OpenForms.Cast(Of Form).ToList()
         Dim message As String = Nothing
         Dim handler As EventHandler = Nothing
         handler = Sub()
                       Dim dialog = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible AndAlso Not known.Contains(f) AndAlso FindButton(f, button) IsNot Nothing)
                       If dialog Is Nothing Then Return
-                      RemoveHandler Application.Idle, handler
+                      If Not every Then RemoveHandler Application.Idle, handler
+                      known.Add(dialog)
                       Dim text = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                      message = If(text Is Nothing, dialog.Text, CStr(text.GetValue(dialog)))
+                      If message Is Nothing Then message = If(text Is Nothing, dialog.Text, CStr(text.GetValue(dialog)))
                       prepare?.Invoke(dialog)
                       FindButton(dialog, button).PerformClick()
                   End Sub
