@@ -144,7 +144,7 @@ Public Class RuleTests
                 Using tree As Process = Process.Start(New ProcessStartInfo("xwininfo", "-root -tree") With {.UseShellExecute = False, .RedirectStandardOutput = True})
                     windows = tree.StandardOutput.ReadToEnd()
                 End Using
-                If windows.Contains("""WINtoApplication - GARNELIA Signaltechnik GmbH + Co. KG""") Then Exit For
+                If windows.Contains("""WINtoApplication - GARNELIA Signaltechnik GmbH + Co. KG""") AndAlso windows.Contains("""OK""") Then Exit For
             Next
             p.Kill()
             Assert.Contains("""OK""", windows)
