@@ -82,18 +82,24 @@ Public Class ServiceHost
         mListener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         mListener.Start()
         Call New Thread(AddressOf Accept) With {.IsBackground = True}.Start()
-        mSpanTimer = New Timer(Sub()
-                                   ' An error on the timer's thread would end the process.
-                                   Try
-                                       SyncLock SyncRoot
-                                           DB.Execute("UPDATE [slaveData] SET [datEnd]=? WHERE [id] IN (SELECT [slaveDataId] FROM [currentSlaveState])", DateTime.Now)
-                                           Call New WinService(Me).QueueShiftChanges()
-                                       End SyncLock
-                                   Catch ex As Exception
-                                       Console.WriteLine("Fehler im Zeitgeber: {0}", ex.Message)
-                                   End Try
-                               End Sub, Nothing, 0, 10000)
+        mSpanTimer = StartTimer(Sub()
+                                    SyncLock SyncRoot
+                                        DB.Execute("UPDATE [slaveData] SET [datEnd]=? WHERE [id] IN (SELECT [slaveDataId] FROM [currentSlaveState])", DateTime.Now)
+                                        Call New WinService(Me).QueueShiftChanges()
+                                    End SyncLock
+                                End Sub, 0, 10000)
     End Sub
+
+    ''' <summary>A timer whose errors are written to the console: an error on the timer's thread would end the process.</summary>
+    Friend Shared Function StartTimer(action As Action, dueTime As Integer, period As Integer) As Timer
+        Return New Timer(Sub()
+                             Try
+                                 action()
+                             Catch ex As Exception
+                                 Console.WriteLine("Fehler im Zeitgeber: {0}", ex.Message)
+                             End Try
+                         End Sub, Nothing, dueTime, period)
+    End Function
 
     Public Sub [Stop]()
         mSpanTimer.Dispose()

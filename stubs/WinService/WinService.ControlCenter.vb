@@ -37,22 +37,18 @@ Partial Public Class WinService
         Next
         FireSlaveStateChangedEvent(slaveId)
         Dim timer As Timer = Nothing
-        timer = New Timer(Sub()
-                              ' A slow machine may run this before timer is assigned; an error here would end the process.
-                              timer?.Dispose()
-                              Try
-                                  SyncLock mHost.SyncRoot
-                                      Dim states As SlaveTierState() = device.Tiers.ToArray()
-                                      For pos As Integer = 0 To 3
-                                          If device.Targets(pos) <> SlaveControlTierState.Unknown Then states(pos) = CType(device.Targets(pos), SlaveTierState)
-                                      Next
-                                      device.Targets = {SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown}
-                                      SetTierStates(slaveId, states)
-                                  End SyncLock
-                              Catch ex As Exception
-                                  Console.WriteLine("Fehler im Zeitgeber: {0}", ex.Message)
-                              End Try
-                          End Sub, Nothing, 1000, Timeout.Infinite)
+        timer = ServiceHost.StartTimer(Sub()
+                                           ' A slow machine may run this before timer is assigned.
+                                           timer?.Dispose()
+                                           SyncLock mHost.SyncRoot
+                                               Dim states As SlaveTierState() = device.Tiers.ToArray()
+                                               For pos As Integer = 0 To 3
+                                                   If device.Targets(pos) <> SlaveControlTierState.Unknown Then states(pos) = CType(device.Targets(pos), SlaveTierState)
+                                               Next
+                                               device.Targets = {SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown, SlaveControlTierState.Unknown}
+                                               SetTierStates(slaveId, states)
+                                           End SyncLock
+                                       End Sub, 1000, Timeout.Infinite)
     End Sub
 
     ''' <summary>Each slave whose active shift changed since the last look (every 10 s; at first none is known) is reported.</summary>
