@@ -237,7 +237,10 @@ Public Class ProductivityTests
             Dim form = OpenView(main, Monday)
             Try
                 Answer(AddressOf main.ProductivenessAddSlaveMenuItem.PerformClick, "OK",
-                       Sub(d) CType(d, frmSelectSlave).broSlaves.SelectedIndex = Enumerable.Range(0, CType(d, frmSelectSlave).broSlaves.Items.Count).First(Function(i) CType(d, frmSelectSlave).broSlaves.ItemText(i) = "Counter4"))
+                       Sub(d)
+                           Dim slaves = CType(d, frmSelectSlave).broSlaves
+                           slaves.SelectedIndex = Enumerable.Range(0, slaves.Items.Count).First(Function(i) slaves.ItemText(i) = "Counter4")
+                       End Sub)
                 WaitUntil(Function() Charts(form).ContainsKey("Counter4"))
                 ' A performance slave's panel takes the range style.
                 Assert.Equal(ProductiveDisplayStyle.Range, form.panContentTop.Controls.OfType(Of ProductivePanel).Single(Function(p) p.SlaveName = "Counter4").DisplayStyle)
