@@ -98,7 +98,7 @@ Public Class INI
 
     Private Shared Function IsKey(line As String, key As String) As Boolean
         Dim pos As Integer = line.IndexOf("="c)
-        Return pos > 0 AndAlso String.Equals(line.Substring(0, pos).Trim(), key, StringComparison.OrdinalIgnoreCase)
+        Return pos >= 0 AndAlso String.Equals(line.Substring(0, pos).Trim(), key, StringComparison.OrdinalIgnoreCase)
     End Function
 End Class
 

@@ -23,7 +23,7 @@ Public Class StartupOptions
     NoRunCheck = False
 
     AutostartModule = INI.GetValue(Configuration.UserConfigPath, _C("Settings"), _C("AutostartModule"), 0)
-    AutostartFullscreen = INI.GetValue(Configuration.UserConfigPath, _C("Settings"), _C("AutostartFullscreen"), 0)
+    AutostartFullscreen = INI.GetValue(Configuration.UserConfigPath, _C("Settings"), _C(""), 0)
     AutostartView = INI.GetValue(Configuration.UserConfigPath, _C("Settings"), _C("AutostartView"), "")
     AutostartTime = INI.GetValue(Configuration.UserConfigPath, _C("Settings"), _C("AutostartTime"), _C("-1"))
   End Sub

@@ -354,7 +354,7 @@ Partial Class frmSettings
         INI.SetValue(path, "Settings", "AutostartModule", CInt(If(autostart Is Nothing, StartupOptions.AutostartModules.None, autostart.Id)))
         INI.SetValue(path, "Settings", "AutostartView", If(view Is Nothing, "", CStr(view.Id)))
         INI.SetValue(path, "Settings", "AutostartTime", CStr(PageCommonAutostartTimeComboBox.SelectedIndex))
-        INI.SetValue(path, "Settings", "AutostartFullscreen", If(chkAutostartFullscreen.Checked, 1, 0))
+        INI.SetValue(path, Translate._C("Settings"), Translate._C(""), If(chkAutostartFullscreen.Checked, 1, 0))
         mClientSetting.SlaveStateOffText = Page09OffTextCombo.Text.Trim()
         mClientSetting.SlaveStateConnectionErrorText = Page09ErrorTextCombo.Text.Trim()
         mClientSetting.SlaveStateOffColor = Page09OffTextColor.BackColor

@@ -194,11 +194,11 @@ Public Class ReportsTests
     <Fact>
     Public Sub ProductivityTotalReportsShowEachSlavesProductiveShare()
         Dim texts = ShowReport(GetType(IProductivenessTotalReport), Productivity(New DateTime(2025, 6, 3), True), "ProductivenessTotalTableReport")
-        Assert.Contains("|25%|0%|75%|" & SlaveName(1) & "|100%|0%|0%|" & SlaveName(2) & "|63%|0%|38%|" & MainModule.gService.GetViewById(1).NameWithoutHotkey & "|", texts)
+        Assert.Contains("|25%|0%|75%|" & SlaveName(1) & "|100%|0%|0%|" & SlaveName(2) & "|63%|0%|38%|" & Translate._T("", MainModule.gService.GetViewById(1).NameWithoutHotkey) & "|", texts)
         texts = ShowReport(GetType(IProductivenessTotalReport), Productivity(New DateTime(2025, 6, 4), True), "ProductivenessTotalGraphReport")
         Assert.Contains("|" & SlaveName(1) & "|0%|75%|25%|", texts)
         Assert.Contains("|" & SlaveName(2) & "|0%|0%|100%|", texts)
-        Assert.Contains("|" & MainModule.gService.GetViewById(1).NameWithoutHotkey & "|", texts)
+        Assert.Contains("|" & Translate._T("", MainModule.gService.GetViewById(1).NameWithoutHotkey) & "|", texts)
     End Sub
 
     <Fact>

@@ -209,7 +209,7 @@ Public MustInherit Class ProductivenessReportProviderBase(Of ReportType As XtraR
         result = GetDataRowPrototype(options.DisplayTimeInPercent, headerInfo)
 
         'setup row
-        result.SlaveName = viewName
+        result.SlaveName = Translate._T("", viewName)
         result.IsTotalProductivity = options.CalcTotalProductivity
         result.ProductivityConfigured = Not ppi.IsNoProductiveStateConfigured
         result.DisplayTimeInPercent = options.DisplayTimeInPercent
