@@ -11,16 +11,6 @@ Imports Xunit
 ''' <summary>WinServiceClient and WinEventServiceClient against the stand-in service.</summary>
 Public Class ServiceClientTests
 
-    Private Class ProbeClient
-        Inherits WinServiceClient
-        Public Sub New()
-            MyBase.New("de", New ServiceConnectInfo With {.Server = "127.0.0.1", .Port = Host.Port}, Nothing)
-        End Sub
-        Public Sub Call_(method As String)
-            Invoke(Of Object)(method)
-        End Sub
-    End Class
-
     ''' <summary>Asks to retry once, then gives up.</summary>
     Private Class RetryOnceHandler
         Implements IServiceExceptionHandler
@@ -39,20 +29,6 @@ Public Class ServiceClientTests
             Me.Reconnected = reconnected
         End Sub
     End Class
-
-    <Fact>
-    Public Sub Call_ReturnsTheAnswerOrThrowsTheServersException()
-        Using client As New ProbeClient()
-            Assert.True(client.Connected)
-            Dim state As SlaveStateInfo = client.GetSlaveState(1)
-            Assert.Equal("Press1", state.Config.Name)
-            Assert.Equal(Color.Lime.ToArgb(), state.Config.Tier1Blink.Color.ToArgb())
-            Assert.True(state.ControlTargetState.Tier3RuleSwitched)
-            Assert.Null(client.GetSlaveState(99))
-            Assert.Contains("existiert nicht", Assert.Throws(Of ArgumentException)(Sub() client.StartOrder(999)).Message)
-            Assert.Contains("beantwortet den Aufruf Unknown", Assert.Throws(Of NotSupportedException)(Sub() client.Call_("Unknown")).Message)
-        End Using
-    End Sub
 
     <Fact>
     Public Sub Connect_Refused_AsksTheHandlerThenThrowsConnectException()

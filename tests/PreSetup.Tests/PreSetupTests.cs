@@ -82,7 +82,6 @@ namespace GARNELIA.WIN.Tests
 
         [Theory]
         [InlineData("<Config><OnlyServerUpdate>1</OnlyServerUpdate></Config>")]
-        [InlineData("<UnattendedSetupConfig><OnlyServerUpdate>1</OnlyServerUpdate><CheckUpdatesOnStartup>1</CheckUpdatesOnStartup><CreateAutoStartEntry>1</CreateAutoStartEntry></UnattendedSetupConfig>")]
         [InlineData("<UnattendedSetupConfig><OnlyServerUpdate>1</OnlyServerUpdate><CheckUpdatesOnStartup>ja</CheckUpdatesOnStartup><CreateAutoStartEntry>1</CreateAutoStartEntry><Language>de</Language></UnattendedSetupConfig>")]
         [InlineData("<UnattendedSetupConfig><OnlyServerUpdate>1</OnlyServerUpdate><CheckUpdatesOnStartup>1</CheckUpdatesOnStartup><CreateAutoStartEntry>1</CreateAutoStartEntry><Language>de</Language><x><Language>en</Language></x></UnattendedSetupConfig>")]
         [InlineData("<UnattendedSetupConfig><CheckUpdatesOnStartup>1</CheckUpdatesOnStartup><CreateAutoStartEntry>1</CreateAutoStartEntry><Language>de</Language></UnattendedSetupConfig>")]

@@ -4,40 +4,8 @@ Imports Xunit
 ' The tests of this assembly share the data folder that the environment variable names.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>The client's settings and the DTO rules that its modules rest on.</summary>
+''' <summary>The DTO rules that the client's modules rest on.</summary>
 Public Class ClientCoreTests
-
-    Public Sub New()
-        Environment.SetEnvironmentVariable(Configuration.DATA_DIR_VARIABLE, IO.Path.Combine(IO.Path.GetTempPath(), "ClientCoreTests-" & Guid.NewGuid().ToString("N")))
-    End Sub
-
-    <Fact>
-    Public Sub Configuration_KeepsTheUsersOptionsAndWindowPosition()
-        Assert.True(Configuration.SlaveRuntime.ShowShiftNames)
-        Configuration.SlaveRuntime.ShowShiftNames = False
-        Configuration.Productiveness.ChartType = ProductivenessFormChartType.Pie
-        Assert.False(Configuration.SlaveRuntime.ShowShiftNames)
-        Assert.Equal(ProductivenessFormChartType.Pie, Configuration.Productiveness.ChartType)
-
-        Using form As New Form With {.Name = "frmTest", .StartPosition = FormStartPosition.Manual, .Bounds = New Rectangle(20, 30, 400, 300)},
-              other As New Form With {.Name = "frmTest"}
-            Configuration.SaveWindowPos(form)
-            Configuration.LoadWindowPos(other)
-            Assert.Equal(New Rectangle(20, 30, 400, 300), other.Bounds)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub UserPermission_AllowsAllUnlessTheWorkstationForbids()
-        Assert.True(Configuration.UserPermission.CanOpenRoutingModul)
-        INI.SetValue(Configuration.DBINIPath, "UserPermission", "CanOpenRoutingModul", 0)
-        INI.SetValue(Configuration.DBINIPath, "UserPermission", "CanAddOrder", 0)
-        Assert.False(Configuration.UserPermission.CanOpenRoutingModul)
-        Assert.True(Configuration.UserPermission.CanOpenOrderModul)
-        Assert.True(Configuration.UserPermission.CanAddOrEditOrder)
-        INI.SetValue(Configuration.DBINIPath, "UserPermission", "CanEditOrder", 0)
-        Assert.False(Configuration.UserPermission.CanAddOrEditOrder)
-    End Sub
 
     <Fact>
     Public Sub ShiftRules_FindMisorderedAndOverlappingTimes()

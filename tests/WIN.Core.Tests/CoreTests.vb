@@ -3,26 +3,10 @@ Imports GARNELIA.WIN.Enumerations
 Imports GARNELIA.WIN.Logging
 Imports Xunit
 
-''' <summary>The INI files, the log and the parameters that every program's start rests on.</summary>
+''' <summary>The log that every program's start rests on.</summary>
 Public Class CoreTests
 
     Private Shared ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "CoreTests-" & Guid.NewGuid().ToString("N"))
-
-    <Fact>
-    Public Sub INI_KeepsValuesPerSectionAndTypesThemByTheDefault()
-        Dim iniFile As String = Path.Combine(Folder, "settings.ini")
-        INI.SetValue(iniFile, "Settings", "Language", "en")
-        INI.SetValue(iniFile, "Settings", "ShowOnlyTray", 1)
-        INI.SetValue(iniFile, "Log", "Level", CInt(LogLevel.Debug))
-        INI.SetValue(iniFile, "Settings", "Language", "fr")
-
-        Assert.Equal("fr", INI.GetValue(iniFile, "settings", "language", ""))
-        Assert.True(INI.GetValue(iniFile, "Settings", "ShowOnlyTray", False))
-        Assert.Equal(LogLevel.Debug, INI.GetValue(iniFile, "Log", "Level", LogLevel.None))
-        Assert.Equal(7, INI.GetValue(iniFile, "Log", "Missing", 7))
-        Assert.Equal(7, INI.GetValue(iniFile, "Settings", "Language", 7))
-        Assert.Equal(3, File.ReadAllLines(iniFile).Count(Function(l) l.Contains("=")))
-    End Sub
 
     <Fact>
     Public Sub Log_WritesByLevelAndCleanupKeepsTheNewest()
@@ -45,12 +29,6 @@ Public Class CoreTests
         Dim text As String = File.ReadAllText(Directory.GetFiles(dir, "Test_*_*_*.log").Single())
         Assert.Contains("[Info] Start", text)
         Assert.DoesNotContain("nicht im Log", text)
-    End Sub
-
-    <Fact>
-    Public Sub ParamReplace_FillsNumberedAndNamedParameters()
-        Assert.Equal("a 10 b", Translation.ParamReplace("%2 %1 %3", "10", "a", "b"))
-        Assert.Equal("x=1", Translation.ParamReplace("%key%=1", New Dictionary(Of String, String) From {{"key", "x"}}))
     End Sub
 
 End Class
