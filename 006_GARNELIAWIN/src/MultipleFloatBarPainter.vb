@@ -43,6 +43,8 @@ Public Class MultipleFloatBarPainter
 
     Public Sub DrawToGraphics(g As Graphics, options As MultipleFloatBarDrawOptions)
         mLastSize = options.GraphicsSize
+        ' A fresh bitmap for an image is black; on screen the control paints its own ground.
+        If ScaleMode = MultipleFloatBarScalingModeEnum.Image Then g.Clear(Color.White)
         If options.DrawBorder Then g.DrawRectangle(Pens.Gray, 0, 0, options.GraphicsSize.Width - 1, options.GraphicsSize.Height - 1)
         If DataSource Is Nothing Then Return
         Dim top = GetTop(options.DrawTitle)

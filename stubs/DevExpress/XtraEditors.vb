@@ -961,21 +961,24 @@ Namespace DevExpress.XtraEditors
         End Property
 
         Protected Overrides Sub OnClick(e As EventArgs)
+            ' A checked radio of a group stays checked, with no uncheck in between that a handler would see.
             If Properties.RadioGroupIndex >= 0 AndAlso Checked Then
+                AutoCheck = False
                 MyBase.OnClick(e)
-                Checked = True
+                AutoCheck = True
                 Return
             End If
             MyBase.OnClick(e)
         End Sub
 
         Protected Overrides Sub OnCheckedChanged(e As EventArgs)
-            MyBase.OnCheckedChanged(e)
+            ' The group's other radios are unchecked first, so a handler sees one checked radio.
             If Checked AndAlso Properties.RadioGroupIndex >= 0 AndAlso Parent IsNot Nothing Then
                 For Each other As CheckEdit In Parent.Controls.OfType(Of CheckEdit)()
                     If other IsNot Me AndAlso other.Properties.RadioGroupIndex = Properties.RadioGroupIndex Then other.Checked = False
                 Next
             End If
+            MyBase.OnCheckedChanged(e)
             OnStateChanged()
         End Sub
 

@@ -106,7 +106,11 @@ Public Class ReportsTests
     Private Class GraphGenerator
         Implements ISlaveRuntimeGraphGenerator
 
+        ''' <summary>The runtime window's chart of several slaves, if given; else two blank pictures.</summary>
+        Public Bar As MultipleFloatBar
+
         Public Function GetImages(size As Size, progressInfo As IProgress) As Image() Implements ISlaveRuntimeGraphGenerator.GetImages
+            If Bar IsNot Nothing Then Return Bar.GetImages(size)
             Return {New Bitmap(size.Width, size.Height), New Bitmap(size.Width, size.Height)}
         End Function
     End Class
@@ -117,6 +121,36 @@ Public Class ReportsTests
         argument.GraphGenerator = New GraphGenerator
         Dim texts = ShowReport(GetType(ISlaveRuntimeReport), argument, "SlaveRuntimeGraphReport")
         Assert.Contains("|Halle 1|Laufzeit - Grafik|", texts)
+    End Sub
+
+    <Fact>
+    Public Sub GraphReportPictureTakesTheBandsWidthOnWhite()
+        Dim bar As New MultipleFloatBar
+        bar.SetDataSource(New DB.DTO.SlaveRuntimeResult With {.StartDate = Now.AddHours(-3), .EndDate = Now, .Slaves = {New DB.DTO.SlaveRuntimeInfo With {.SlaveName = SlaveName(1)}}.ToList()}, Nothing)
+        Dim argument = Runtime()
+        argument.GraphGenerator = New GraphGenerator With {.Bar = bar}
+        Dim picture = DirectCast(New SlaveRuntimeGraphReportProvider().GetCurrentData(Nothing, argument, Nothing)(0).Image, Bitmap)
+        Dim report As New SlaveRuntimeGraphReport
+        Dim printable = Reporting.Util.SizeToPixel(report, report.PageWidth - report.Margins.Left - report.Margins.Right, 300)
+        ' To a pixel: the page's width is rounded to whole units.
+        Assert.InRange(picture.Width, printable - 1, printable)
+        Assert.Equal(Color.White.ToArgb(), picture.GetPixel(picture.Width - 1, 0).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub ReportChosenByItsRadioInTheSelectionOpens()
+        ' The notes report is preselected; at idle time, before ShowReport's OK, the jobs report's radio is checked.
+        Dim choose As EventHandler = Sub()
+                                         For Each dialog In Application.OpenForms.OfType(Of ReportSelectionForm)().Where(Function(f) f.Visible)
+                                             dialog.grpData.Controls.OfType(Of DevExpress.XtraEditors.CheckEdit)().First(Function(c) c.Text = "Tabellarische Darstellung der Stückzahlen").Checked = True
+                                         Next
+                                     End Sub
+        AddHandler Application.Idle, choose
+        Try
+            Assert.Contains("|Laufzeit - Stückzahlen|", ShowReport(GetType(ISlaveRuntimeReport), Runtime(), "SlaveRuntimeNotesReport"))
+        Finally
+            RemoveHandler Application.Idle, choose
+        End Try
     End Sub
 
     <Fact>
