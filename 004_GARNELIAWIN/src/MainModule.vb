@@ -43,8 +43,8 @@ Module MainModule
         Translation.SetThreadLanguage("en")
 
         ' Setting the width throws if 150 is wider than the largest window the screen allows, or
-        ' if no console window is attached.
-        System.Console.WindowWidth = 150
+        ' if no console window is attached. Mono refuses it in a real terminal; the program goes on.
+        Try : System.Console.WindowWidth = 150 : Catch ex As NotSupportedException : End Try
 
         System.Console.WriteLine("GARNELIA Signaltechnik GmbH + Co. KG")
         System.Console.WriteLine("WIN USB + WIN ethernet diagnostic")

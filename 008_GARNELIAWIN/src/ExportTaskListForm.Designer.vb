@@ -54,7 +54,7 @@ Partial Class ExportTaskListForm
         '
         'cmdOK
         '
-        Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.None
         Me.cmdOK.Image = My.Resources.Resources.ok_22x22
         resources.ApplyResources(Me.cmdOK, "cmdOK")
         Me.cmdOK.Name = "cmdOK"

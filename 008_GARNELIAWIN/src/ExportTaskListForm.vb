@@ -18,8 +18,8 @@ Public Class ExportTaskListForm
 
         If String.IsNullOrWhiteSpace(path) Then
             GlobalFunctions.MsgBox(Translate._T("Es wurde keine Datei ausgewählt."), MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Hand, Me)
-            ' The button sets the form's DialogResult before this handler runs; resetting it to
-            ' None keeps the dialog open so a file can still be chosen.
+            ' The button sets no DialogResult (under Mono one set by the button closes the modal
+            ' form before this handler runs), so the dialog stays open and a file can still be chosen.
             DialogResult = DialogResult.None
             Return
         End If

@@ -29,12 +29,13 @@ Namespace UDPLocator
 
     Public Class NetworkScan
 
-        ''' <summary>The ethernet masters (CENTRAL) and gateways with an IP address answer.</summary>
+        ''' <summary>The ethernet masters (CENTRAL) and gateways with an IP address answer; the masters listen from then on.</summary>
         Public Function QueryServices() As List(Of ServiceInfo)
-            Return DeviceSet.Load().Connected().
+            Dim found As List(Of SimulatedDevice) = DeviceSet.Load().Connected().
                 Where(Function(d) (d.Info.DeviceType = DeviceTypeEnum.CENTRAL OrElse d.Info.DeviceType = DeviceTypeEnum.GATEWAY) AndAlso
-                                  Not String.IsNullOrEmpty(d.Info.EthernetConfig.IPAddress)).
-                Select(Function(d) New ServiceInfo With {.Type = d.Info.DeviceType, .MacId = d.Info.MacId, .IPAddress = d.Info.EthernetConfig.IPAddress,
+                                  Not String.IsNullOrEmpty(d.Info.EthernetConfig.IPAddress)).ToList()
+            SimulatedEthernetMaster.Listen(found.Where(Function(d) d.Info.DeviceType = DeviceTypeEnum.CENTRAL))
+            Return found.Select(Function(d) New ServiceInfo With {.Type = d.Info.DeviceType, .MacId = d.Info.MacId, .IPAddress = d.Info.EthernetConfig.IPAddress,
                                                          .TcpPort = d.Info.EthernetConfig.TcpPort, .NetId = d.Info.RadioConfigV3.NetId}).ToList()
         End Function
 

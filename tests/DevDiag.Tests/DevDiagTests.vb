@@ -41,12 +41,26 @@ Public Class DevDiagTests
         Return DeviceSet.Load().Devices.First(Function(d) d.Info.SerialNo = serial)
     End Function
 
-    ''' <summary>An HTTP server on a free loopback port that answers every request with the status.</summary>
-    Private Function StartServer(status As Integer) As Integer
+    Private Shared Function FreePort() As Integer
         Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
         probe.Start()
         Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
+        Return port
+    End Function
+
+    ''' <summary>The simulated ethernet master (127.0.0.1 in the sample) on a free port, found by the network scan.</summary>
+    Private Shared Function ScannedMasterPort() As Integer
+        Dim devices As DeviceSet = DeviceSet.Load()
+        devices.Devices(0).Info.EthernetConfig.TcpPort = FreePort()
+        devices.Save()
+        Call New UDPLocator.NetworkScan().QueryServices()
+        Return devices.Devices(0).Info.EthernetConfig.TcpPort
+    End Function
+
+    ''' <summary>An HTTP server on a free loopback port that answers every request with the status.</summary>
+    Private Function StartServer(status As Integer) As Integer
+        Dim port As Integer = FreePort()
         mServer = New HttpListener
         mServer.Prefixes.Add("http://127.0.0.1:" & port & "/")
         mServer.Start()
@@ -97,9 +111,7 @@ Public Class DevDiagTests
 
     <Fact>
     Public Sub ScanUDPChecksMastersAndListsGateways()
-        Dim devices As DeviceSet = DeviceSet.Load()
-        devices.Devices(0).Info.EthernetConfig.TcpPort = StartServer(401)
-        devices.Save()
+        ScannedMasterPort()
         Dim lines As String() = Run("", AddressOf DevDiagToolBox.ScanUDP).Split(CChar(vbLf))
         Assert.Contains(lines, Function(l) l.StartsWith("WIN Profi Net") AndAlso l.Contains("ms       OK"))
         Assert.Contains(lines, Function(l) l.StartsWith("WIN NetController") AndAlso l.Contains("8081  4711"))
@@ -107,7 +119,7 @@ Public Class DevDiagTests
 
     <Fact>
     Public Sub ConnectTcpIpCountsUnauthorizedAsConnected()
-        Dim text As String = Run("127.0.0.1" & vbLf & StartServer(401) & vbLf, AddressOf DevDiagToolBox.ConnectTcpIp)
+        Dim text As String = Run("127.0.0.1" & vbLf & ScannedMasterPort() & vbLf, AddressOf DevDiagToolBox.ConnectTcpIp)
         Assert.Contains("Ping: ", text)
         Assert.Contains("Connect: OK", text)
     End Sub
@@ -171,9 +183,17 @@ Public Class DevDiagTests
         Assert.Contains("Reset successfully finished", text)
     End Sub
 
+    ''' <summary>In a terminal (a pty), where Mono refuses to set the window width.</summary>
     <Fact>
-    Public Sub EmptyLineQuits()
-        Assert.EndsWith("Goodbye!", Run("n" & vbLf & vbLf, AddressOf MainModule.Main).TrimEnd())
+    Public Sub StartsInATerminalAndEmptyLineQuits()
+        Dim start As New ProcessStartInfo("script", "-qc ""mono WIN.DevDiag.exe"" /dev/null") With {
+            .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}
+        start.EnvironmentVariables("TERM") = "xterm"
+        Using diag As Process = Process.Start(start)
+            diag.StandardInput.Write("n" & vbLf & "x" & vbLf)
+            diag.StandardInput.Close()
+            Assert.Contains("Goodbye!", diag.StandardOutput.ReadToEnd())
+        End Using
     End Sub
 
     <Fact>

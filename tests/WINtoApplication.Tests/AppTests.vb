@@ -149,11 +149,18 @@ Public Class AppTests
         Dim client As WinServiceClient = Reset()
         Dim file As String = Path.Combine(DataDir, "export.xml")
         Using list As TaskListForm = NewTaskList(client, "Eins", "Zwei")
+            Dim asked As List(Of String) = Nothing
             OnDialog(Of ExportTaskListForm)(Sub(export)
-                                                export.txtFilename.Text = file
+                                                asked = AnswerMessageBox("OK")
                                                 export.cmdOK.PerformClick()
+                                                OnDialog(Of ExportTaskListForm)(Sub(stillOpen)
+                                                                                    stillOpen.txtFilename.Text = file
+                                                                                    stillOpen.cmdOK.PerformClick()
+                                                                                End Sub)
                                             End Sub)
             list.menuExport.PerformClick()
+            Assert.Equal({"Es wurde keine Datei ausgewählt."}, asked)
+            Assert.True(IO.File.Exists(file))
             TaskInfoItemCache.DeleteTask(TaskInfoItemCache.GetAll().First(Function(i) i.TaskConfig.Name = "Eins").TaskConfig)
             OnDialog(Of ImportTaskListForm)(Sub(import)
                                                 import.txtFilename.Text = file
