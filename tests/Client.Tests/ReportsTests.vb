@@ -157,6 +157,7 @@ Public Class ReportsTests
     Public Sub ControlCenterStatesReportShowsTheSlavesOfTheView()
         Dim states = ShowReport(GetType(IControlCenterReport), New ControlCenterDataSourceArgument(1), "ControlCenterStatesReport")
         Assert.Contains("|" & MainModule.gService.GetSlaveConfigById(1).Name & "|", states)
+        Assert.DoesNotContain("|-|", states)
     End Sub
 
     <Fact>
