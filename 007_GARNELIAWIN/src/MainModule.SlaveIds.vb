@@ -11,7 +11,7 @@ Partial Module MainModule
         If options.ReloadSlave = "" AndAlso options.ResetCounterSlave = "" AndAlso options.SwitchControlOptions.Count = 0 Then Return
 
         Dim slaves = client.GetAllSlavesConfig(DeviceTypeFilter.Tastercode Or DeviceTypeFilter.WinControl Or DeviceTypeFilter.PneuTec)
-        Dim slaveTypes = {DeviceTypeEnum.Slave, DeviceTypeEnum.SlaveWinControl}
+        Dim slaveTypes = {DeviceTypeEnum.Slave, DeviceTypeEnum.SlaveWinControl, DeviceTypeEnum.PerformanceSlave}
         If options.ReloadSlave <> "" Then
             options.ReloadSlave = "id:" & GetSlaveIdFromCommandLineArg(slaves, options.ReloadSlave, slaveTypes)
         End If

@@ -55,9 +55,13 @@ Public Class CliTests
     <Fact>
     Public Sub ResetCounter_ByName_ZeroesTheSlavesCounter()
         Host.Command("count 3 2")
+        Host.Command("count 4 2")
         RunCli("/resetcounter", "name:Lathe3")
+        ' The counting slave too.
+        RunCli("/resetcounter", "id:4")
         Using client As WinServiceClient = NewClient()
             Assert.Equal(0D, client.GetSlaveState(3).CounterInfo.RawCounterValue)
+            Assert.Equal(0D, client.GetSlaveState(4).CounterInfo.RawCounterValue)
         End Using
     End Sub
 
