@@ -73,10 +73,11 @@ Namespace DTOToolBox
 
     Public NotInheritable Class Order
 
-        ''' <summary>A new order with the data of the order, not started.</summary>
+        ''' <summary>A new order with the data of the order, not started; the service gives it a number of its own.</summary>
         Public Shared Function GetNewOrderCopy(order As OrderProperties) As OrderProperties
             Dim copy As OrderProperties = DirectCast(Newtonsoft.Json.JsonConvert.DeserializeObject(Newtonsoft.Json.JsonConvert.SerializeObject(order), GetType(OrderProperties)), OrderProperties)
             copy.Id = Nothing
+            copy.Number = Nothing
             copy.OrderState = OrderState.Stopped
             copy.RealBeginTime = Nothing
             copy.RealEndTime = Nothing

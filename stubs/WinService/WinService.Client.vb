@@ -38,8 +38,8 @@ Partial Public Class WinService
             mHost.DB.Execute("INSERT INTO [viewSlaves] ([viewId], [slaveId], [x], [y], [displayMode], [productiveStyle], [productiveSize]) VALUES (?, ?, ?, ?, ?, ?, ?)",
                              view.Id, s.SlaveId, s.X, s.Y, CInt(s.DisplayMode), If(s.ProductiveStyle.HasValue, CInt(s.ProductiveStyle.Value), CObj(DBNull.Value)), CInt(s.ProductiveSize))
         Next
-        ' A view that shows another background picture is reported (its dialog notifies no one).
-        If before IsNot Nothing AndAlso (before.BackgroundImage <> view.BackgroundImage OrElse before.BackgroundImageScale <> view.BackgroundImageScale) Then FireViewChangedEvent(view.Id, True)
+        ' A view that is added, renamed or shows another background picture is reported (its dialog notifies no one); a panel moved is not.
+        If before Is Nothing OrElse before.Name <> view.Name OrElse before.BackgroundImage <> view.BackgroundImage OrElse before.BackgroundImageScale <> view.BackgroundImageScale Then FireViewChangedEvent(view.Id, True)
         Return GetViewById(view.Id)
     End Function
 

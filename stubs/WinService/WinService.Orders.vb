@@ -28,8 +28,10 @@ Partial Public Class WinService
         Return ReadOrders("WHERE o.[description]=?", description)
     End Function
 
-    ''' <summary>A new order without a number gets its id as number.</summary>
+    ''' <summary>A new order without a number gets its id as number; an order saved again needs an amount and pieces per signal.</summary>
     Public Function SaveOrder(order As OrderProperties, isNew As Boolean, options As OrderSaveOptions) As OrderProperties
+        If Not isNew AndAlso order.TargetAmount <= 0D Then Throw New AmountRequiredException()
+        If Not isNew AndAlso order.PiecesPerSignal <= 0D Then Throw New PiecesPerSignalRequiredException()
         Dim id As Integer = SaveRow("order", order, If(isNew, Nothing, order.Id))
         If order.Number = "" Then mHost.DB.Execute("UPDATE [order] SET [number]=? WHERE [id]=?", CStr(id), id)
         Return GetOrderById(id)

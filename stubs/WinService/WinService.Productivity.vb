@@ -1,5 +1,5 @@
 ' Stand-in for the WIN service's productivity calculation: each slave's state spans ([slaveData]) in the
-' range and its shifts, summed per state and per productivity rating.
+' range and its shifts, summed per state and per productivity rating; its orders in the range give the counter figures.
 Imports GARNELIA.WIN
 Imports GARNELIA.WIN.Client.Task
 Imports GARNELIA.WIN.DTO
@@ -10,6 +10,7 @@ Partial Public Class WinService
     Private Shared ReadOnly RATING_ORDER As ProductiveState() = {ProductiveState.Unproductive, ProductiveState.Productive, ProductiveState.Undefined, ProductiveState.NotToEvaluate}
 
     Public Function CalculateSlaveProductivityBegin(options As SlaveProductivityCalculationOptions) As TaskInfo
+        FlushCounter()
         Return StartTask(Function() CalculateSlaveProductivity(options))
     End Function
 
@@ -66,14 +67,25 @@ Partial Public Class WinService
     ''' </summary>
     Private Function CalculateSlave(slaveId As Integer, options As SlaveProductivityCalculationOptions) As SlaveProductivity
         Dim device As DataRow = mHost.DB.GetDataRow("SELECT [name], [type], [productiveOffState], [productiveErrorState] FROM [slaveDevice] WHERE [id]=?", slaveId)
+        If device Is Nothing Then Throw New ArgumentException(String.Format("Der Slave {0} existiert nicht.", slaveId))
         Dim windows As List(Of Tuple(Of DateTime, DateTime)) = GetShiftWindows(slaveId, options)
+        Dim inside = Function(start As DateTime, [end] As DateTime) windows.Sum(Function(w) Math.Max(0, (If([end] < w.Item2, [end], w.Item2) - If(start > w.Item1, start, w.Item1)).TotalSeconds))
         Dim slave As New SlaveProductivity With {.SlaveId = slaveId, .SlaveName = device("name").ToString(), .DeviceType = CType(CInt(device("type")), DeviceTypeEnum),
             .TotalTime = TimeSpan.FromSeconds(windows.Sum(Function(w) (w.Item2 - w.Item1).TotalSeconds)),
             .ShiftFilterSupported = options.SlaveShiftResolveMode <> ShiftResolveMode.ResolveSingle OrElse windows.Count > 0}
         slave.IsCounter = slave.DeviceType = DeviceTypeEnum.PerformanceSlave
-        ' The database keeps no signal times, so the counter productivity (per signal) is 0.
-        slave.OrderProductivityPercentage = 0 : slave.OrderRealTimePerSignal = 0 : slave.OrderTargetTimePerSignal = 0
-        slave.TotalProductivityPercentage = 0 : slave.TotalRealTimePerSignal = 0 : slave.TotalTargetTimePerSignal = 0
+        ' The counter productivity of the slave's orders that ran in the range: target = the time per signal, real = the running time
+        ' in the range per signal (the database keeps no signal times: all the order's signals count); the order figures are the last order's.
+        Dim runtime As Func(Of OrderProperties, Decimal) = Function(o) CDec(inside(o.RealBeginTime.Value, If(o.OrderState = OrderState.Working OrElse Not o.RealEndTime.HasValue, DateTime.Now, o.RealEndTime.Value)))
+        Dim orders As List(Of OrderProperties) = ReadOrders("WHERE o.[slaveId]=? AND o.[realBeginTime] IS NOT NULL", slaveId).Where(Function(o) runtime(o) > 0).OrderBy(Function(o) o.RealBeginTime).ToList()
+        Dim figures = Function(list As List(Of OrderProperties)) As Decimal()
+                          Dim signals As Decimal = list.Sum(Function(o) o.RealSignals)
+                          Dim real As Decimal = If(signals = 0, 0D, list.Sum(runtime) / signals), target As Decimal = If(signals = 0, 0D, list.Sum(Function(o) o.TimePerSignal * o.RealSignals) / signals)
+                          Return {If(real = 0, 0D, target * 100D / real), real, target}
+                      End Function
+        Dim order As Decimal() = figures(orders.Skip(orders.Count - 1).ToList()), total As Decimal() = figures(orders)
+        slave.OrderProductivityPercentage = order(0) : slave.OrderRealTimePerSignal = order(1) : slave.OrderTargetTimePerSignal = order(2)
+        slave.TotalProductivityPercentage = total(0) : slave.TotalRealTimePerSignal = total(1) : slave.TotalTargetTimePerSignal = total(2)
         For Each row As DataRow In mHost.DB.GetDataTable("SELECT r.[pos], r.[blink], r.[stateId], r.[color], r.[productive], s.[name] FROM [slaveStateRef] r INNER JOIN [slaveState] s ON s.[id]=r.[stateId] WHERE r.[slaveId]=? ORDER BY r.[pos], r.[blink]", slaveId).Rows
             slave.SlaveStates.Add(New SlaveStateProductivity With {.SlaveId = slaveId, .Pos = CInt(row("pos")), .IsBlink = CBool(row("blink")), .StateId = CInt(row("stateId")),
                 .StateName = row("name").ToString(), .StateColor = ColorTranslator.FromHtml("#" & row("color").ToString()), .ProductiveState = CType(CInt(row("productive")), ProductiveState)})
@@ -97,7 +109,7 @@ Partial Public Class WinService
         For Each span As DataRow In mHost.DB.GetDataTable("SELECT [datStart], [datEnd], [channel1], [channel2], [channel3], [channel4], [error] FROM [slaveData] WHERE [slaveId]=? AND [datStart]<? AND [datEnd]>? ORDER BY [datStart]",
                                                           slaveId, options.CalculationEndTimestamp, options.CalculationStartTimestamp).Rows
             Dim start As DateTime = CDate(span("datStart")), [end] As DateTime = CDate(span("datEnd"))
-            Dim seconds As Double = windows.Sum(Function(w) Math.Max(0, (If([end] < w.Item2, [end], w.Item2) - If(start > w.Item1, start, w.Item1)).TotalSeconds))
+            Dim seconds As Double = inside(start, [end])
             If seconds = 0 Then Continue For
             covered += seconds
             If CBool(span("error")) Then

@@ -58,6 +58,7 @@ Partial Public Class WinService
     Public Sub DeleteView(viewId As Integer)
         mHost.DB.Execute("DELETE FROM [viewSlaves] WHERE [viewId]=?", viewId)
         mHost.DB.Execute("DELETE FROM [view] WHERE [id]=?", viewId)
+        FireViewChangedEvent(viewId, True)
     End Sub
 
     Public Sub SwapViewNumber(viewId1 As Integer, viewId2 As Integer)

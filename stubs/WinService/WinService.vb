@@ -202,8 +202,9 @@ Partial Public Class WinService
     Friend Sub CountSignals(slaveId As Short, count As Integer)
         Dim device As SimulatedDevice = GetDevice(slaveId)
         device.Counter += count
-        device.Pending += count
         StartWaitingOrder(slaveId, OrderWaitForStartMode.Counter)
+        ' Signals counted while no order runs belong to no order.
+        If RunningOrderId(slaveId) <> 0 Then device.Pending += count
         FireSlaveStateChangedEvent(slaveId)
     End Sub
 

@@ -79,15 +79,20 @@ Public Class OrdersTests
     <Fact>
     Public Sub OrdersAreCreatedCopiedAndDeleted()
         Dim form = OpenOrders()
+        Dim refused As String = Nothing
+        ' Without an amount the order is refused; with one it is saved.
         WithDialogs(AddressOf form.RibbonAddNewPressed, Sub(f)
                                                             Dim edit = DirectCast(f, EditOrderForm)
                                                             edit.txtReference.Text = "B-1"
+                                                            refused = Answer(AddressOf edit.btnOk.PerformClick, "OK")
                                                             edit.txtAmount.EditValue = 10D
                                                             edit.btnOk.PerformClick()
                                                         End Sub)
+        Assert.Equal("Bitte geben Sie eine Menge ein.", refused)
         Assert.Equal("B-1", form.GetSelectedOrder().Reference)
         WithDialogs(AddressOf form.mnuCtxCopyOrder.PerformClick, Sub(f) DirectCast(f, EditOrderForm).btnOk.PerformClick())
-        Assert.Equal(2, Orders(form).Where(Function(o) o.Reference = "B-1").Count())
+        ' The copy has a number of its own.
+        Assert.Equal(2, Orders(form).Where(Function(o) o.Reference = "B-1").Select(Function(o) o.Number).Distinct().Count())
         WithDialogs(AddressOf form.RibbonDeletePressed, Click("Yes"))
         Assert.Equal(7, form.viewOrders.RowCount)
     End Sub

@@ -186,7 +186,7 @@ Public Class ProductivityTests
     End Function
 
     <Fact>
-    Public Sub ServiceSumsTheSpansInTheRangePerStateAndRating()
+    Public Sub PanelInfoTakesTheStatesRatingsAndCounterFiguresOfTheRange()
         StartClient()
         Dim day = Monday.AddDays(7)
         MakeSpans(day)
@@ -195,17 +195,23 @@ Public Class ProductivityTests
         Dim blink = MainModule.gDB.GetLastInsertId()
         MainModule.gDB.Execute("UPDATE [slaveStateRef] SET [stateId]=?, [productive]=3 WHERE [slaveId]=1 AND [pos]=1 AND [blink]=1", blink)
         Span(1, day.AddHours(11), day.AddHours(11.5), blink, 0, 0, 0)
+        ' Counter4 (slave 4) runs order 1006 (id 6, 10 s per signal) 10 minutes from 08:00 and counts 30 signals; those before its start are not its.
+        MainModule.gService.FlushCounter()
+        MainModule.gDB.Execute("UPDATE [order] SET [orderState]=0, [realSignals]=0, [timePerSignal]=10 WHERE [slaveId]=4")
+        ServiceCommand("count 4 5")
+        MainModule.gService.StartOrder(6)
+        ServiceCommand("count 4 30")
+        MainModule.gService.FlushCounter()
+        MainModule.gDB.Execute("UPDATE [order] SET [realBeginTime]=?, [realEndTime]=?, [orderState]=0 WHERE [id]=6", day.AddHours(8), day.AddHours(8).AddMinutes(10))
         Dim result = CalculateInService(New SlaveProductivityCalculationOptions With {.CalculationStartTimestamp = day.AddHours(8), .CalculationEndTimestamp = day.AddHours(12),
-                                        .SlaveIds = {1}.ToList(), .SlaveShiftResolveMode = ShiftResolveMode.DoeNotResolve, .IgnoreDoNotEvaluateStates = True})
-        Dim press = result.SlaveProductivityList.Single()
-        Assert.Equal(TimeSpan.FromHours(4), press.TotalTime)
-        Assert.Equal(TimeSpan.FromHours(1), press.SlaveStates.Single(Function(s) s.Pos = 1 AndAlso Not s.IsBlink).StateTotalTime)
-        Assert.Equal(TimeSpan.FromHours(0.5), press.SlaveStates.Single(Function(s) s.IsBlink).StateTotalTime)
-        Assert.Equal(TimeSpan.FromHours(1), press.OffStateTotalTime)
-        Assert.Equal(TimeSpan.FromHours(0.5), press.ConnectionErrorStateTotalTime)
+                                        .SlaveIds = {1, 4}.ToList(), .SlaveShiftResolveMode = ShiftResolveMode.DoeNotResolve, .IgnoreDoNotEvaluateStates = True})
+        Dim press = ProductivenessToolbox.GetSlavePanelInfoFromCalculationResult(result.SlaveProductivityList(0), False)
+        Assert.Equal({3600.0, 1800, 3600, 1800}, {press.State1Solid.ActiveTime, press.State1Blink.ActiveTime, press.OffTime, press.TotalTime - press.TotalConnectedTime})
         ' Rated: 1 h productive, 2.5 h unproductive (setup, off, no span), the blinking half hour left out.
-        Assert.Equal({28.57D, 71.43D}, {ProductiveState.Productive, ProductiveState.Unproductive}.Select(Function(r) Math.Round(press.ProductiveStates.Single(Function(p) p.ProductiveState = r).ProductiveStateTotalPercentage, 2)))
-        Assert.Equal(28.57D, Math.Round(result.ProductiveStateTotalPercentage, 2))
+        Assert.Equal({28.57D, 71.43D}, {press.TotalProductivePercentage, press.TotalUnproductivePercentage}.Select(Function(p) Math.Round(CDec(p), 2)))
+        ' 600 s for 30 signals: 20 s each, half as fast as planned.
+        Dim counter = ProductivenessToolbox.GetSlavePanelInfoFromCalculationResult(result.SlaveProductivityList(1), False).RangeProductivity
+        Assert.Equal({50D, 20D, 10D}, {counter.Productivity, counter.RealTimePerSignal, counter.TargetTimePerSignal})
 
         ' Lathe3's shift, Mondays 08:00-09:00 since the day: of its spans only that hour counts.
         MainModule.gDB.Execute("INSERT INTO [shift] ([name]) VALUES ('Früh')")
@@ -214,10 +220,10 @@ Public Class ProductivityTests
         MainModule.gDB.Execute("INSERT INTO [slaveShift] ([slaveId], [shiftId], [validFrom]) VALUES (3, ?, ?)", shift, day)
         Span(3, day.AddHours(7), day.AddHours(8.5), 1, 0, 0, 0)
         Span(3, day.AddHours(8.5), day.AddHours(12), 0, 2, 0, 0)
-        Dim lathe As SlaveProductivity
+        Dim lathe As DB.DTO.ProductivityPanelInfo
         Try
-            lathe = CalculateInService(New SlaveProductivityCalculationOptions With {.CalculationStartTimestamp = day, .CalculationEndTimestamp = day.AddDays(7),
-                                       .SlaveIds = {3}.ToList(), .SlaveShiftResolveMode = ShiftResolveMode.ResolveSingle, .ShiftId = shift}).SlaveProductivityList.Single()
+            lathe = ProductivenessToolbox.GetSlavePanelInfoFromCalculationResult(CalculateInService(New SlaveProductivityCalculationOptions With {.CalculationStartTimestamp = day, .CalculationEndTimestamp = day.AddDays(7),
+                                       .SlaveIds = {3}.ToList(), .SlaveShiftResolveMode = ShiftResolveMode.ResolveSingle, .ShiftId = shift}).SlaveProductivityList.Single(), False)
         Finally
             ' Other tests find the shifts and states as the seed has them.
             For Each table In {"shiftTime", "slaveShift"}
@@ -227,8 +233,8 @@ Public Class ProductivityTests
             MainModule.gDB.Execute("UPDATE [slaveStateRef] SET [stateId]=1, [productive]=1 WHERE [slaveId]=1 AND [pos]=1 AND [blink]=1")
             MainModule.gDB.Execute("DELETE FROM [slaveState] WHERE [id]=?", blink)
         End Try
-        Assert.Equal(TimeSpan.FromHours(1), lathe.TotalTime)
-        Assert.Equal(50D, lathe.ProductiveStates.Single(Function(p) p.ProductiveState = ProductiveState.Productive).ProductiveStateTotalPercentage)
+        Assert.Equal(3600.0, lathe.TotalTime)
+        Assert.Equal(50.0, lathe.TotalProductivePercentage)
     End Sub
 
     <Fact>

@@ -208,7 +208,7 @@ Public Class ReportsTests
         Dim argument = Productivity(New DateTime(2025, 6, 5), False)
         argument.Options.SelectedSlaves.Add(New DB.DTO.SlaveSelection With {.SlaveId = 999, .Selected = True})
         Assert.Null(ShowReport(GetType(IProductivenessDetailReport), argument, "ProductivenessDetailTableReport"))
-        Assert.Contains(Directory.GetFiles(Configuration.TempDir, "ErrorReport_*.xml"), Function(f) File.ReadAllText(f).Contains("Object reference not set"))
+        Assert.Contains(Directory.GetFiles(Configuration.TempDir, "ErrorReport_*.xml"), Function(f) File.ReadAllText(f).Contains("Der Slave 999 existiert nicht."))
     End Sub
 
     Private Function SlaveName(id As Integer) As String
