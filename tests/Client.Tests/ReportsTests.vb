@@ -220,7 +220,7 @@ Public Class ReportsTests
             Dim texts = ShowReport(GetType(IProductivenessDetailReport), Productivity(New DateTime(2025, 6, day), False), {"ProductivenessDetailTableReport", "ProductivenessDetailGraphReport"}(day - 1))
             Assert.Contains("|25%|Produktion|", texts)
             Assert.Contains("|100%|Produktion|", texts)
-            For Each name In {SlaveName(1), SlaveName(2), MainModule.gService.GetViewById(1).NameWithoutHotkey}
+            For Each name In {SlaveName(1), SlaveName(2), Translate._T("", MainModule.gService.GetViewById(1).NameWithoutHotkey)}
                 Assert.Contains("|" & name & "|", texts)
             Next
         Next
@@ -234,6 +234,20 @@ Public Class ReportsTests
         Assert.Contains("|" & SlaveName(1) & "|0%|75%|25%|", texts)
         Assert.Contains("|" & SlaveName(2) & "|0%|0%|100%|", texts)
         Assert.Contains("|" & Translate._T("", MainModule.gService.GetViewById(1).NameWithoutHotkey) & "|", texts)
+    End Sub
+
+    <Fact>
+    Public Sub ProductivityDetailReportShowsACountingSlavesTimesPerSignal()
+        ' Counter4 (slave 4) runs order 1006 (id 6, 10 s per signal) 10 minutes and counts 30 signals: 20 s each.
+        Dim day = New DateTime(2025, 6, 6)
+        MainModule.gDB.Execute("UPDATE [order] SET [orderState]=0, [realSignals]=0, [timePerSignal]=10 WHERE [slaveId]=4")
+        MainModule.gService.StartOrder(6)
+        ServiceCommand("count 4 30")
+        MainModule.gService.FlushCounter()
+        MainModule.gDB.Execute("UPDATE [order] SET [realBeginTime]=?, [realEndTime]=?, [orderState]=0 WHERE [id]=6", day.AddHours(8), day.AddHours(8).AddMinutes(10))
+        Dim argument = Productivity(day, False)
+        argument.Options.SelectedSlaves = {New DB.DTO.SlaveSelection With {.SlaveId = 4, .Selected = True}}.ToList()
+        Assert.Contains("|" & (20D).ToString("n1") & "|" & (10D).ToString("n1") & "|", ShowReport(GetType(IProductivenessDetailReport), argument, "ProductivenessDetailTableReport"))
     End Sub
 
     <Fact>

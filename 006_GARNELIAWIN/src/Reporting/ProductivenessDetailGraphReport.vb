@@ -58,6 +58,8 @@ Public Class ProductivenessDetailGraphReport
 
         If currentDataRowWrapper.DeviceType = DeviceTypeEnum.PerformanceSlave Then
             Me.TimePerPiecesPanel.Visible = True
+            Me.RealTimePerSignalValueLabel.Text = currentDataRowWrapper.RealTimePerPiecesValue.ToString("n1")
+            Me.TargetTimePerSignalValueLabel.Text = currentDataRowWrapper.TargetTimePerPiecesValue.ToString("n1")
             Me.TimePerSignalDividerLine.Visible = currentDataRowWrapper.TierInfoList.Count > 0
             Me.ProductivityPanel.Visible = True
         Else

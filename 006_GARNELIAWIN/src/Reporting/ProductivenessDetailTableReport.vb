@@ -56,6 +56,8 @@ Public Class ProductivenessDetailTableReport
 
 			If dataSource.DeviceType = DeviceTypeEnum.PerformanceSlave Then
 				SubBandTimePerSignal.Visible = True
+				RealTimePerSignalValueLabel.Text = dataSource.RealTimePerPiecesValue.ToString("n1")
+				TargetTimePerSignalValueLabel.Text = dataSource.TargetTimePerPiecesValue.ToString("n1")
 				' The divider shows only when the tier subreport prints above it.
 				TimePerSignalDividerLine.Visible = dataSource.TierInfoList.Count > 0
 			Else
