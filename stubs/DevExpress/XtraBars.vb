@@ -257,6 +257,8 @@ Namespace DevExpress.XtraBars
                 If link.BeginGroup AndAlso target.Count > 0 Then target.Add(New ToolStripSeparator)
                 target.Add(link.Item.CreateTool(link))
             Next
+            ' A strip that grew lays its items out again; else Mono leaves a new item in its overflow.
+            target.Cast(Of ToolStripItem)().FirstOrDefault()?.Owner?.PerformLayout()
         End Sub
     End Class
 
