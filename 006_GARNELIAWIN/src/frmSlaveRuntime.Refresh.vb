@@ -27,6 +27,10 @@ Partial Class frmSlaveRuntime
             ShowStatusPanel(SlaveRuntimeDisplayStatusOptions.CreateNew(SlaveRuntimeDisplayStatusType.PleaseSelectSlaveToDisplay))
             Exit Sub
         End If
+        If GetEndDate(True) < GetStartDate(True) Then
+            MsgBox(Translate._T("Ungültiger Zeitraum ausgewählt. Das 'von Datum' muss vor dem 'bis Datum' liegen!"), MsgBoxStyle.Exclamation, gsAppTitle)
+            Exit Sub
+        End If
 
         ' The progress of the calculation comes back through the window's handle.
         If Not IsHandleCreated Then CreateHandle()

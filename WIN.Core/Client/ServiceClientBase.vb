@@ -85,10 +85,10 @@ Namespace Client
             Return TypeOf ex Is IOException OrElse TypeOf ex Is SocketException OrElse TypeOf ex Is ObjectDisposedException
         End Function
 
-        ''' <summary>Closes the connection and returns when the handler wants another try; else throws ConnectException.</summary>
+        ''' <summary>Closes the connection and returns when the handler wants another try (without a handler: once, for a connection that the server ended, as a restarted service does); else throws ConnectException.</summary>
         Protected Sub HandleConnectionError(ex As Exception, retryCount As Integer, connecting As Boolean)
             MyClass.Close()
-            Dim retry As Boolean = False
+            Dim retry As Boolean = mHandler Is Nothing AndAlso Not connecting AndAlso retryCount = 1
             If mHandler IsNot Nothing AndAlso connecting Then mHandler.ConnectException(ex, retryCount, retry)
             If mHandler IsNot Nothing AndAlso Not connecting Then mHandler.ServiceException(ex, retryCount, retry)
             If Not retry Then
@@ -140,7 +140,7 @@ Namespace Client
                     retryCount += 1
                     HandleConnectionError(ex, retryCount, False)
                     Connect("Login")
-                    mHandler.ReconnectEvent(True)
+                    mHandler?.ReconnectEvent(True)
                 End Try
             Loop
         End Function

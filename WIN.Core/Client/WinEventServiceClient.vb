@@ -52,7 +52,7 @@ Namespace Client
                         If mClosed OrElse Thread.CurrentThread.ThreadState.HasFlag(ThreadState.AbortRequested) Then Return
                         HandleConnectionError(ex, 1, False)
                         Connect("Listen")
-                        mHandler.ReconnectEvent(True)
+                        mHandler?.ReconnectEvent(True)
                         Raise(New ServiceMessage With {.Method = GetType(ReconnectEvent).Name, .Args = New JArray})
                     End Try
                 Loop

@@ -282,6 +282,7 @@ Namespace DevExpress.XtraEditors
 
         Private mCollapsePanel As SplitCollapsePanel
         Private mCollapsed As Boolean
+        Private mSplitterPosition As Integer
 
         Public Event SplitGroupPanelCollapsed As SplitGroupPanelCollapsedEventHandler
 
@@ -313,19 +314,32 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
+        ''' <summary>The position is kept until the control has a size that holds both panels' minimum sizes (the designer sets it before the control is docked), and then applied within them.</summary>
         Public Property SplitterPosition As Integer
             Get
                 Return SplitterDistance
             End Get
             Set(value As Integer)
-                If value > 0 Then
-                    Try
-                        SplitterDistance = value
-                    Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is InvalidOperationException
-                    End Try
-                End If
+                mSplitterPosition = value
+                If value <= SplitterLimit() Then ApplySplitterPosition()
             End Set
         End Property
+
+        ''' <summary>The largest position that leaves Panel2 its minimum size.</summary>
+        Private Function SplitterLimit() As Integer
+            Return If(Horizontal, Width, Height) - SplitterWidth - Panel2MinSize
+        End Function
+
+        Private Sub ApplySplitterPosition()
+            If mSplitterPosition <= 0 OrElse SplitterLimit() < Panel1MinSize Then Return
+            SplitterDistance = Math.Max(Panel1MinSize, Math.Min(mSplitterPosition, SplitterLimit()))
+            mSplitterPosition = 0
+        End Sub
+
+        Protected Overrides Sub OnSizeChanged(e As EventArgs)
+            MyBase.OnSizeChanged(e)
+            ApplySplitterPosition()
+        End Sub
 
         Public ReadOnly Property SplitterBounds As Rectangle
             Get

@@ -157,6 +157,36 @@ Public Class ClientTests
     End Sub
 
     <Fact>
+    Public Sub StoppedServiceLeavesTheClientRunningAndItResumesOnRetry()
+        Using main As MainForm = StartClient()
+            main.Show()
+            StopService()
+            ' The event client asks first, on its own thread; the main window's polling waits for it.
+            Dim question As Form = Nothing
+            Dim until = Date.Now.AddSeconds(10)
+            Do Until question IsNot Nothing OrElse Date.Now > until
+                Thread.Sleep(50)
+                question = Application.OpenForms.OfType(Of ServiceExceptionForm)().FirstOrDefault(Function(f) f.IsHandleCreated)
+            Loop
+            StartService()
+            question.Invoke(Sub() FindButton(question, "Wiederholen").PerformClick())
+            Do While ServiceExceptionHandler.ReconnectDialogVisible
+                Thread.Sleep(50)
+            Loop
+            ' The main window's connections (service and connector) were ended too.
+            Assert.Equal("Verbindungsfehler", Answer(AddressOf main.RefreshMasterPollingState, "Wiederholen"))
+            Dim changed As SlaveStateInfo = Nothing
+            MainModule.gEventService.Subscribe(New Client.Events.SlaveStateChangedEvent(Sub(state) changed = state))
+            ServiceCommand("state 1 0 0 0 0")
+            until = Date.Now.AddSeconds(10)
+            Do Until changed IsNot Nothing OrElse Date.Now > until
+                Thread.Sleep(50)
+            Loop
+            Assert.Equal(1S, changed.Config.Id)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LampStateOfTheNotifyConfigurationQueuesAPopup()
         Using main As MainForm = StartClient()
             Dim config As New DB.DTO.SlaveNotifyConfig(1)

@@ -11,13 +11,22 @@ Friend Module TestClient
     Public ReadOnly DataDir As String = Path.Combine(Path.GetTempPath(), "Client.Tests-" & Guid.NewGuid().ToString("N"))
     Private mHost As WinService.ServiceHost
     Private mHeartbeat As Windows.Forms.Timer
+    Private mStoppedPort As Integer?
 
     ''' <summary>A line for the stand-in's console (state, count ...).</summary>
     Public Sub ServiceCommand(line As String)
         mHost.Command(line)
     End Sub
 
+    ''' <summary>Stops the stand-in as the WIN service stops; StartService starts it again on its port.</summary>
+    Public Sub StopService()
+        mStoppedPort = mHost.Port
+        mHost.Stop()
+    End Sub
+
     Public Sub StartService()
+        If mStoppedPort.HasValue Then mHost.Start(mStoppedPort.Value)
+        mStoppedPort = Nothing
         If mHost IsNot Nothing Then Return
         ' Under Mono a message loop may miss the wake-up of a message posted from another thread (a
         ' BackgroundWorker's completion) and sleep until the next event; the program's own timers and the
