@@ -174,7 +174,7 @@ Public Class ClientTests
                 Thread.Sleep(50)
             Loop
             ' The main window's connections (service and connector) were ended too.
-            Assert.Equal("Verbindungsfehler", Answer(AddressOf main.RefreshMasterPollingState, "Wiederholen"))
+            Assert.Equal("Verbindungsfehler", Answer(AddressOf main.RefreshMasterPollingState, "Wiederholen", every:=True))
             Dim changed As SlaveStateInfo = Nothing
             MainModule.gEventService.Subscribe(New Client.Events.SlaveStateChangedEvent(Sub(state) changed = state))
             ServiceCommand("state 1 0 0 0 0")
