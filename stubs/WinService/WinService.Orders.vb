@@ -63,6 +63,11 @@ Partial Public Class WinService
         Return TimeSpan.FromMinutes(order.TargetSetupTime) + TimeSpan.FromSeconds(CDbl(If(order.PiecesPerSignal = 0D, 0D, left / order.PiecesPerSignal * order.TimePerSignal)))
     End Function
 
+    ''' <summary>Where a started order's run ends: now while it runs or has no end yet, else its end.</summary>
+    Private Shared Function RunEnd(o As OrderProperties) As DateTime
+        Return If(o.OrderState = OrderState.Working OrElse Not o.RealEndTime.HasValue, DateTime.Now, o.RealEndTime.Value)
+    End Function
+
     Public Function GetOrderStatistic(orderId As Integer) As OrderStatistic
         FlushCounter()
         Dim o As OrderProperties = GetOrderById(orderId)
@@ -84,7 +89,7 @@ Partial Public Class WinService
             s.RealCurrentCompletition = s.RealTotalCompletition
         End If
         If o.RealBeginTime.HasValue Then
-            Dim runtime As TimeSpan = If(o.OrderState = OrderState.Working OrElse Not o.RealEndTime.HasValue, DateTime.Now, o.RealEndTime.Value) - o.RealBeginTime.Value
+            Dim runtime As TimeSpan = RunEnd(o) - o.RealBeginTime.Value
             s.RealCurrentProductionTime = runtime
             s.RealTotalGrossProductionTime = runtime
             s.RealTotalNetProductionTime = runtime

@@ -76,7 +76,7 @@ Partial Public Class WinService
         slave.IsCounter = slave.DeviceType = DeviceTypeEnum.PerformanceSlave
         ' The counter productivity of the slave's orders that ran in the range: target = the time per signal, real = the running time
         ' in the range per signal (the database keeps no signal times: all the order's signals count); the order figures are the last order's.
-        Dim runtime As Func(Of OrderProperties, Decimal) = Function(o) CDec(inside(o.RealBeginTime.Value, If(o.OrderState = OrderState.Working OrElse Not o.RealEndTime.HasValue, DateTime.Now, o.RealEndTime.Value)))
+        Dim runtime As Func(Of OrderProperties, Decimal) = Function(o) CDec(inside(o.RealBeginTime.Value, RunEnd(o)))
         Dim orders As List(Of OrderProperties) = ReadOrders("WHERE o.[slaveId]=? AND o.[realBeginTime] IS NOT NULL", slaveId).Where(Function(o) runtime(o) > 0).OrderBy(Function(o) o.RealBeginTime).ToList()
         Dim figures = Function(list As List(Of OrderProperties)) As Decimal()
                           Dim signals As Decimal = list.Sum(Function(o) o.RealSignals)

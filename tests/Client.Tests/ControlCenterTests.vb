@@ -22,16 +22,6 @@ Public Class ControlCenterTests
         Return cc.panContent.Controls.OfType(Of ControlPanel).SingleOrDefault(Function(p) p.SlaveName = slaveName)
     End Function
 
-    ''' <summary>Lets the window work until the condition holds (at most 5 s).</summary>
-    Private Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 5) As Boolean
-        Dim until = Date.Now.AddSeconds(seconds)
-        Do Until condition() OrElse Date.Now > until
-            Application.DoEvents()
-            Thread.Sleep(20)
-        Loop
-        Return condition()
-    End Function
-
     ''' <summary>A mouse or click event as the control gets it from Windows.</summary>
     Private Sub Raise(control As Control, method As String, e As EventArgs)
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {e})

@@ -99,30 +99,22 @@ Public Class SettingsTests
     Public Sub ViewsAreCopiedMovedAndDeleted()
         MainModule.gfMain.Show()
         ' Once the service reports the change, the main window's ribbon shows each view (beyond five in its "more" menu).
-        Dim shown = Function(name As String, expected As Boolean)
-                        Dim captions = Function() MainModule.gfMain.ProductivenessViewsRibbonGroup.ItemLinks.Cast(Of BarItemLink).Select(Function(l) DirectCast(l.Item, BarButtonItem)).
-                                           SelectMany(Function(b) If(b.DropDownControl Is Nothing, {b.Caption}, b.DropDownControl.ItemLinks.Cast(Of BarItemLink).Select(Function(l) l.Item.Caption)))
-                        Dim until = Date.Now.AddSeconds(20)
-                        Do Until captions().Contains(name) = expected OrElse Date.Now > until
-                            Application.DoEvents()
-                            Threading.Thread.Sleep(50)
-                        Loop
-                        Return captions().Contains(name)
-                    End Function
+        Dim captions = Function() MainModule.gfMain.ProductivenessViewsRibbonGroup.ItemLinks.Cast(Of BarItemLink).Select(Function(l) DirectCast(l.Item, BarButtonItem)).
+                           SelectMany(Function(b) If(b.DropDownControl Is Nothing, {b.Caption}, b.DropDownControl.ItemLinks.Cast(Of BarItemLink).Select(Function(l) l.Item.Caption)))
         Using f = OpenSettings(Function(s) s.Page02Views)
             Dim names = Function() DirectCast(f.Page02ViewGrid.DataSource, List(Of ViewInfo)).Select(Function(v) v.Name).ToList()
             Dim before = names()
             f.Page02ViewGridView.FocusedRowHandle = 0
             Answer(AddressOf f.Page02CopyViewButton.PerformClick, "OK")
             Assert.Equal(before.Concat({"Kopie von " & before(0)}), names())
-            Assert.True(shown("Kopie von " & before(0), True))
+            Assert.True(WaitFor(Function() captions().Contains("Kopie von " & before(0)), 20))
             Assert.Equal(before.Count, f.Page02ViewGridView.FocusedRowHandle)
             f.Page02MoveViewUpButton.PerformClick()
             Assert.Equal("Kopie von " & before(0), names()(before.Count - 1))
             f.Page02ViewGridView.FocusedRowHandle = before.Count - 1
             Answer(AddressOf f.Page02DeleteViewButton.PerformClick, "Yes")
             Assert.Equal(before, names())
-            Assert.False(shown("Kopie von " & before(0), False))
+            Assert.True(WaitFor(Function() Not captions().Contains("Kopie von " & before(0)), 20))
         End Using
     End Sub
 

@@ -104,6 +104,16 @@ Friend Module TestClient
         Return message
     End Function
 
+    ''' <summary>Lets the windows work until the condition holds (at most 5 s).</summary>
+    Public Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 5) As Boolean
+        Dim until = Date.Now.AddSeconds(seconds)
+        Do Until condition() OrElse Date.Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return condition()
+    End Function
+
     Friend Function FindButton(parent As Control, text As String) As Button
         For Each c As Control In parent.Controls
             ' A button of the Softwork command panels carries its caption on the panel.
