@@ -218,7 +218,7 @@ Module MainModule
                                 Console.Write("Do you want to repeat the firmware update? [y/N]")
                                 ' Only "y" or "Y" starts the update. Any other answer, including
                                 ' "yes", counts as no.
-                                If Console.ReadLine().ToLower() = "y" Then
+                                If (Console.ReadLine() & "").ToLower() = "y" Then
                                     Dim modem As New USBYModem(comm)
                                     Dim updateInfo As USB.UpdateInfo = Nothing
 
