@@ -78,19 +78,23 @@ Public NotInheritable Class RebootUtil
     End Function
 
     ''' <summary>
-    ''' A missing value reads as the default 0 and counts as not pending. Any other value counts as
-    ''' pending, and the check below works the same way.
+    ''' A missing subkey counts as not pending. The presence of the subkey counts as pending,
+    ''' and the check below works the same way.
     ''' </summary>
     Private Shared Function IsCBSRebootPending() As Boolean
         'https://technet.microsoft.com/de-de/library/dn469826(v=exchg.150).aspx
-        If Registry.GetValue(Translate._C("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\Component Based Servicing"), Translate._C("RebootPending"), 0) <> 0 Then Return True
+        Using key As RegistryKey = Registry.LocalMachine.OpenSubKey(Translate._C("SOFTWARE\Microsoft\Windows\CurrentVersion\Component Based Servicing\RebootPending"))
+            If key IsNot Nothing Then Return True
+        End Using
 
         Return False
     End Function
 
     Private Shared Function IsWindowsUpdateRebootPending() As Boolean
         'https://technet.microsoft.com/de-de/library/dn469826(v=exchg.150).aspx
-        If Registry.GetValue(Translate._C("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\WindowsUpdate\Auto Update"), Translate._C("RebootRequired"), 0) <> 0 Then Return True
+        Using key As RegistryKey = Registry.LocalMachine.OpenSubKey(Translate._C("SOFTWARE\Microsoft\Windows\CurrentVersion\WindowsUpdate\Auto Update\RebootRequired"))
+            If key IsNot Nothing Then Return True
+        End Using
 
         Return False
     End Function
