@@ -36,6 +36,7 @@ Public Class SetupLogWriter
         If mSetupLogStreamWriter IsNot Nothing Then
             mSetupLogStreamWriter.Flush()
             mSetupLogStreamWriter.Close()
+            mSetupLogStreamWriter = Nothing
         End If
     End Sub
 
