@@ -130,6 +130,9 @@ Public Class ControlRuleTierSelectForm
         End If
 
         Dim tierList = CType(Me.grdTier.DataSource, List(Of TierRow))
+        If tierList Is Nothing Then
+            Exit Sub
+        End If
         Dim tierItem = tierList.Where(Function(qItem) qItem.Pos = selection.Pos).SingleOrDefault
         If tierItem IsNot Nothing Then
             Dim tierRowHandle As Int32 = Me.viewTier.GetRowHandle(tierList.IndexOf(tierItem))
