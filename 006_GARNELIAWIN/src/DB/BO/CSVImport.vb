@@ -233,6 +233,7 @@ Public Class CSVImport
             Loop
             ' Rewinds so the second pass starts again at the header.
             reader.BaseStream.Position = 0
+            reader = New StreamReader(importInfo.FileStream, importInfo.Encoding)
 
 
             'Header auslesen
