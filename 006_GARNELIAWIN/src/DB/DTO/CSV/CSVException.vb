@@ -290,7 +290,7 @@ Public Class FieldCountException
     ''' Passing an Integer row selects this overload rather than New(message).
     ''' </summary>
     Public Sub New(row As Integer)
-        MyBase.New(_T("Eine Zeichenfolge in der CSV-Datei wurde nicht abgeschlossen (Zeile %1).", row))
+        MyBase.New(_T("Die Anzahl der Felder in der CSV-Datei stimmt nicht mit der Felddefinition überein (Zeile %1).", row))
     End Sub
 
 
