@@ -47,7 +47,7 @@ Public Class EditShiftForm
         ' dialog returns False.
         If shift Is Nothing Then shift = DTOToolBox.Shift.CreateNewShiftDto("", Nothing)
 
-        mShift = shift
+        mShift = DirectCast(shift.Clone(), Shift)
         Me.ShiftNameText.Text = mShift.Name
         Me.DialogResult = DialogResult.Cancel
         ' Each row wraps the shift's own ShiftTime object, so cell edits write straight into
@@ -266,6 +266,15 @@ Public Class EditShiftForm
             ViewShiftTimes.Focus()
             Return False
         End If
+
+        For Each row As ShiftTimeRow In mShiftTimeRows
+            Dim errorMessage As String = ValidateShiftTimeRow(row)
+            If errorMessage IsNot Nothing Then
+                GlobalFunctions.MsgBox(errorMessage, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Hand, Me)
+                ViewShiftTimes.Focus()
+                Return False
+            End If
+        Next
 
         Return True
     End Function
