@@ -172,7 +172,7 @@ Partial Public Class MainForm
             ' Only the first app node with the matching name is used; later duplicates are ignored
             ' because of Exit For.
             For Each oNode As Xml.XmlNode In oDocument.DocumentElement.ChildNodes
-                If oNode.Name = _C("app") And _
+                If oNode.Name = _C("app") AndAlso _
                     (oNode.Attributes(_C("name")).Value = UPDATE_XMLINFO_APPNAME) Then
 
                     Dim oLatestVersion = New Version(oNode.Attributes(_C("version")).Value)
@@ -196,6 +196,7 @@ Partial Public Class MainForm
         Catch ex As Exception
 
         Finally
+            oWebClient.Dispose()
             e.Result = oResult
         End Try
 
@@ -432,7 +433,9 @@ Partial Public Class MainForm
 
         ' The background is filled with the item's normal back colour first so text, glyph and
         ' check box paint on top of it. Handled True then suppresses the default drawing.
-        e.Graphics.FillRectangle(New SolidBrush(CType(oLinkCheckBox.Item, DevExpress.XtraBars.BarItem).ItemAppearance.Normal.BackColor), e.Bounds)
+        Using oBrush = New SolidBrush(CType(oLinkCheckBox.Item, DevExpress.XtraBars.BarItem).ItemAppearance.Normal.BackColor)
+            e.Graphics.FillRectangle(oBrush, e.Bounds)
+        End Using
         e.DrawText()
         e.DrawGlyph()
         e.DrawCheckBox()
