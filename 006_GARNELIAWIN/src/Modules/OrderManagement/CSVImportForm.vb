@@ -276,6 +276,10 @@ Public Class CSVImportForm
 
         Catch ex As CSVException
             e.Result = ex
+            If Not importInfo.DB Is Nothing Then
+                importInfo.DB.Close()
+                importInfo.DB = Nothing
+            End If
         End Try
     End Sub
 
@@ -302,6 +306,10 @@ Public Class CSVImportForm
         Me.prgImport.Value = Me.prgImport.Maximum
 
         If Not Me.DuplicationCheck(importInfo) Then
+            If Not importInfo.DB Is Nothing Then
+                importInfo.DB.Close()
+                importInfo.DB = Nothing
+            End If
             Me.CloseImport(False)
             Exit Sub
         End If
