@@ -361,8 +361,9 @@ Public Class EditOrderForm
 
     ''' <returns>True bei Erfolg</returns>
     Private Function SaveOrderTemplate() As Boolean
-        Me.mOrderTemplate = Me.GetOrderTemplateObject()
-        If Me.mOrderTemplate Is Nothing Then Return False
+        Dim template As OrderTemplateProperties = Me.GetOrderTemplateObject()
+        If template Is Nothing Then Return False
+        Me.mOrderTemplate = template
 
         ' The count is checked only after the template has been built, so invalid setup times are
         ' reported first.
@@ -900,6 +901,7 @@ Public Class EditOrderForm
     ''' Start times are kept at minute precision on every change.
     ''' </summary>
     Private Sub txtStartTime_EditValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtStartTime.EditValueChanged
+        If Me.txtStartTime.EditValue Is Nothing Then Exit Sub
         Me.RoundOrderTemplateStartTimeValue()
     End Sub
 
