@@ -96,9 +96,14 @@ Partial Public Class QuickStartOrderForm
         Select Case GetOrderQueryField()
             Case OrderQueryFieldEnum.Number
                 ' Val reads only the leading numeric part, so "12abc" searches for 12 and "abc"
-                ' for 0. A value beyond the Integer range makes CInt throw OverflowException,
-                ' which is not caught here.
-                order = gService.GetOrderByNumber(CInt(Val(queryField)))
+                ' for 0. A value beyond the Integer range cannot match any ID and is reported
+                ' as not found.
+                Dim number As Double = Val(queryField)
+                If number > Integer.MaxValue OrElse number < Integer.MinValue Then
+                    order = Nothing
+                Else
+                    order = gService.GetOrderByNumber(CInt(number))
+                End If
                 If order Is Nothing Then
                     MsgBox(Translate._T("Es wurde kein Auftrag mit der ID '%1' gefunden!", queryField), MsgBoxStyle.Exclamation, gsAppTitle)
                     txtNumber.Focus()
@@ -141,7 +146,7 @@ Partial Public Class QuickStartOrderForm
         Try
             gService.StartOrder(order.Id.Value)
         Catch ex As SlaveWorkingException
-            If MsgBox(ex.Message + vbNewLine + vbNewLine + Translate._T("Möchten Sie den laufenden Auftrag beenden und diesen Auftrag starten?"), MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.YesNo, gsAppTitle) = MsgBoxResult.No Then
+            If MsgBox(ex.Message + vbNewLine + vbNewLine + Translate._T("Möchten Sie den laufenden Auftrag beenden und diesen Auftrag starten?"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, gsAppTitle) = MsgBoxResult.No Then
                 txtNumber.Focus()
                 Exit Sub
             End If
