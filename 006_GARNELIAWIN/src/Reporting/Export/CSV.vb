@@ -40,9 +40,9 @@ Namespace Reporting.Export
                     value = """" + value.Replace("""", """""") + """"
                 End If
 
-                ' Only CR LF pairs become spaces; a lone CR or LF stays in the value, and quoting
+                ' CR LF pairs and lone CR or LF become spaces, and quoting
                 ' was already decided before this replacement.
-                value = value.Replace(vbCrLf, " ")
+                value = value.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ")
 
                 line += value
                 first = False
