@@ -37,11 +37,11 @@ Namespace Reporting.Export
             handled = True
 
             ' CSV Options anzeigen und warten, dass Speichern geklickt wurde
-            Dim csvOptsFrm As New CSVExportOptionsForm()
+            Dim savedAt As String
+            Using csvOptsFrm As New CSVExportOptionsForm()
             If csvOptsFrm.ShowDialog <> DialogResult.OK Then Return
 
-            Dim savedAt As String
-            Dim saveDlg As New SaveFileDialog()
+            Using saveDlg As New SaveFileDialog()
             saveDlg.AddExtension = True
             saveDlg.AutoUpgradeEnabled = True
             saveDlg.CheckPathExists = True
@@ -57,6 +57,7 @@ Namespace Reporting.Export
             ' Cancelling here means no file is written.
             If saveDlg.ShowDialog() <> DialogResult.OK Then Return
             savedAt = saveDlg.FileName
+            End Using
 
             ' Custom Export
             Dim reportProvider As ReportProvider = Util.GetReportProvider(Report)
@@ -71,6 +72,7 @@ Namespace Reporting.Export
                 mExceptionHandler?.HandleException(Me, ex)
                 Return
             End Try
+            End Using
 
             ' Reached only after the file was written.
             If command = PrintingSystemCommand.ExportCsv Then
