@@ -177,7 +177,7 @@ Public Class ReportSelectionForm
    ''' An empty list counts as all checked, and this test runs first, so the box shows checked.
    ''' </summary>
    Private Function AllFieldsChecked() As Boolean
-      For i = 0 To lst2Fields.Items.Count - 1
+      For i = 0 To lst2Fields.ItemCount - 1
          If lst2Fields.GetItemCheckState(i) <> CheckState.Checked Then
             Return False
          End If
@@ -187,7 +187,7 @@ Public Class ReportSelectionForm
    End Function
 
    Private Function AllFieldsUnchecked() As Boolean
-      For i = 0 To lst2Fields.Items.Count - 1
+      For i = 0 To lst2Fields.ItemCount - 1
          If lst2Fields.GetItemCheckState(i) <> CheckState.Unchecked Then
             Return False
          End If
