@@ -76,7 +76,7 @@ Namespace Reporting
 
         Private Function GetStateImageSize() As System.Nullable(Of Size)
             ' A throwaway instance, used only to read the layout size of the picture box.
-            Dim dummyReport As New SlaveRuntimeGraphReport
+            Using dummyReport As New SlaveRuntimeGraphReport
             Dim pictureBox = DirectCast(dummyReport.FindControl(_C("SlaveStateImage"), True), XRPictureBox)
             If pictureBox Is Nothing Then
                 Return Nothing
@@ -84,6 +84,7 @@ Namespace Reporting
             ' Width and height use the same factor of 300, so the pixel size keeps the picture
             ' box's aspect ratio.
             Return New Size(Util.SizeToPixel(dummyReport, pictureBox.WidthF, 300), Util.SizeToPixel(dummyReport, pictureBox.HeightF, 300))
+            End Using
         End Function
 
 #End Region
