@@ -16,8 +16,8 @@ Namespace Reporting
         End Sub
 
         ''' <summary>
-        ''' Rows are equal when they are the same instance or their hash codes match, so equality
-        ''' only considers the fields folded into GetHashCode.
+        ''' Rows are equal when they are the same instance or every field folded into GetHashCode
+        ''' matches, so equality only considers those fields.
         ''' </summary>
         Public Overrides Function Equals(obj As Object) As Boolean
             Dim o As SlaveRuntimeSlaveDataDataRow = TryCast(obj, SlaveRuntimeSlaveDataDataRow)
@@ -26,7 +26,20 @@ Namespace Reporting
             ElseIf MyBase.Equals(o) Then
                 Return True
             Else
-                Return GetHashCode() = o.GetHashCode()
+                Return SlaveId = o.SlaveId AndAlso
+                    EqualityComparer(Of String).Default.Equals(Selection, o.Selection) AndAlso
+                    ViewStartDate = o.ViewStartDate AndAlso
+                    ViewEndDate = o.ViewEndDate AndAlso
+                    IsDataRow = o.IsDataRow AndAlso
+                    StartDate = o.StartDate AndAlso
+                    EndDate = o.EndDate AndAlso
+                    StateError = o.StateError AndAlso
+                    EqualityComparer(Of SlaveTierState).Default.Equals(State1, o.State1) AndAlso
+                    EqualityComparer(Of SlaveTierState).Default.Equals(State2, o.State2) AndAlso
+                    EqualityComparer(Of SlaveTierState).Default.Equals(State3, o.State3) AndAlso
+                    EqualityComparer(Of SlaveTierState).Default.Equals(State4, o.State4) AndAlso
+                    ClipStartDate = o.ClipStartDate AndAlso
+                    ClipEndDate = o.ClipEndDate
             End If
         End Function
 
