@@ -16,6 +16,7 @@ Public Class SlaveRuntimeSlaveDataReport
             Detail.Visible = False
             Exit Sub
         End If
+        Detail.Visible = True
 
         ClipWarningLabel.Visible = CurrentTableRow.AnyClipping
         ' Controls keep their settings from row to row, so both branches set the format; the
