@@ -185,14 +185,16 @@ Public NotInheritable Class Util
 
         gService.FlushCounter()
 
-        Dim progressForm = New ReportProgressForm(provider, dataSourceArgument)
+        Dim dataSource As Object
+        Using progressForm = New ReportProgressForm(provider, dataSourceArgument)
         ' Cancelling the data load shows nothing and restores the cursor.
         If progressForm.ShowDialog(owner) <> DialogResult.OK Then
             Cursor.Current = Cursors.Default
             Return
         End If
 
-        Dim dataSource As Object = progressForm.DataSource
+        dataSource = progressForm.DataSource
+        End Using
         Dim report As XtraReport
 
         ' Verhindert das Flackern wenn die Standard-PrintPreview angezeigt wird
@@ -291,7 +293,7 @@ Public NotInheritable Class Util
         End If
 
         ' Show Dialog
-        Dim dlg = New ReportSelectionForm(ProviderList.ToArray(), result)
+        Using dlg = New ReportSelectionForm(ProviderList.ToArray(), result)
         If dlg.ShowDialog(owner) <> DialogResult.OK Then
             Return Nothing
         End If
@@ -299,6 +301,7 @@ Public NotInheritable Class Util
         ' Save default report to INI
         INI.SetValue(Configuration.UserConfigPath, _C("DefaultReport"), moduleReportInterface.Name, dlg.SelectedProvider.ReportInternalName)
         Return dlg.SelectedProvider
+        End Using
     End Function
 End Class
 
