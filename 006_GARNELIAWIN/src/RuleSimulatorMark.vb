@@ -8,6 +8,7 @@ Public Class RuleSimulatorMark
         path.AddRectangle(New Rectangle(4, Me.Height - 4, Me.Width - 8, Me.Height))
         ' Clipping to four 4-pixel strips shows only the red back colour as a border.
         Me.Region = New Region(path)
+        path.Dispose()
     End Sub
 
 End Class
