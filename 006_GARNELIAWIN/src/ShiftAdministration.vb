@@ -67,7 +67,7 @@ Public Class ShiftAdministration
 		Dim listRow = DirectCast(Me.ShiftListBoxControl.SelectedItem, ShiftListRow)
 		If listRow Is Nothing Then Return
 		' DefaultButton2 makes "No" the default, so pressing Enter does not delete.
-		If GlobalFunctions.MsgBox(Translate._T("Möchten Sie die Schicht '%1' wirklich löschen?", listRow.Name), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, MainModule.gsAppTitle) <> MsgBoxResult.Yes Then
+		If GlobalFunctions.MsgBox(Translate._T("Möchten Sie die Schicht '%1' wirklich löschen?", listRow.Name), MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, MainModule.gsAppTitle) <> MsgBoxResult.Yes Then
 			Return
 		End If
 		Try
@@ -140,6 +140,7 @@ Public Class ShiftAdministration
 		' then a result below 0 to the first row.
 		newSelectIndex = Math.Min(oldSelIndex + relativeFocusOffset, rows.Count - 1)
 		If newSelectIndex < 0 Then newSelectIndex = 0
+		If newSelectIndex > rows.Count - 1 Then newSelectIndex = rows.Count - 1
 		Me.ShiftListBoxControl.SelectedIndex = newSelectIndex
 		Me.ShiftListBoxControl.MakeItemVisible(Me.ShiftListBoxControl.SelectedIndex)
 		Me.SetControlState()
