@@ -169,22 +169,22 @@ Partial Public Class SlaveConfig
             Dim sState As String = gDB.GetSqlResult(_C("SELECT [slaveState].[name] FROM [slaveStateRef] INNER JOIN [slaveState] ON [slaveStateRef].[stateId]=[slaveState].[id] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=1 AND [slaveStateRef].[blink]=0"), "", nId)
             SelectState(cboSlaveState1, TranslateString(sState), False)
             ' Solid and blink rows of a tier share one colour, because SaveConfig passes the same
-            ' colour combo to both. That is why the colour and solid productive queries filter
-            ' only by pos and slaveId, not by blink.
+            ' colour combo to both. That is why the colour query filters only by pos and slaveId,
+            ' not by blink.
             SelectColor(cboSlaveColor1, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[color] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=1"), "", nId))
-            SelectProductive(cboStateProductive1, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[productive] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=1"), "", nId), False)
+            SelectProductive(cboStateProductive1, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[productive] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=1 AND [slaveStateRef].[blink]=0"), "", nId), False)
             sState = gDB.GetSqlResult(_C("SELECT [slaveState].[name] FROM [slaveStateRef] INNER JOIN [slaveState] ON [slaveStateRef].[stateId]=[slaveState].[id] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=2 AND [slaveStateRef].[blink]=0"), "", nId)
             SelectState(cboSlaveState2, TranslateString(sState), False)
             SelectColor(cboSlaveColor2, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[color] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=2"), "", nId))
-            SelectProductive(cboStateProductive2, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[productive] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=2"), "", nId), False)
+            SelectProductive(cboStateProductive2, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[productive] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=2 AND [slaveStateRef].[blink]=0"), "", nId), False)
             sState = gDB.GetSqlResult(_C("SELECT [slaveState].[name] FROM [slaveStateRef] INNER JOIN [slaveState] ON [slaveStateRef].[stateId]=[slaveState].[id] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=3 AND [slaveStateRef].[blink]=0"), "", nId)
             SelectState(cboSlaveState3, TranslateString(sState), False)
             SelectColor(cboSlaveColor3, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[color] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=3"), "", nId))
-            SelectProductive(cboStateProductive3, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[productive] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=3"), "", nId), False)
+            SelectProductive(cboStateProductive3, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[productive] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=3 AND [slaveStateRef].[blink]=0"), "", nId), False)
             sState = gDB.GetSqlResult(_C("SELECT [slaveState].[name] FROM [slaveStateRef] INNER JOIN [slaveState] ON [slaveStateRef].[stateId]=[slaveState].[id] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=4 AND [slaveStateRef].[blink]=0"), "", nId)
             SelectState(cboSlaveState4, TranslateString(sState), False)
             SelectColor(cboSlaveColor4, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[color] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=4"), "", nId))
-            SelectProductive(cboStateProductive4, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[productive] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=4"), "", nId), False)
+            SelectProductive(cboStateProductive4, gDB.GetSqlResult(_C("SELECT [slaveStateRef].[productive] FROM [slaveStateRef] WHERE [slaveStateRef].[slaveId]=? AND [slaveStateRef].[pos]=4 AND [slaveStateRef].[blink]=0"), "", nId), False)
             ' load productive index offstate
             SelectProductive(cboSlavesOffStateProductive, gDB.GetSqlResult(_C("SELECT [slaveDevice].[productiveOffState] FROM [slaveDevice] WHERE [slaveDevice].[id]=?"), "", nId), False)
             ' load productive index connectionerror
