@@ -70,6 +70,7 @@ Public Class SlaveConfigShiftPanel
         stringFormat.Alignment = System.Drawing.StringAlignment.Center
         stringFormat.LineAlignment = System.Drawing.StringAlignment.Center
         e.Graphics.DrawString(message, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), stringFormat)
+        stringFormat.Dispose()
     End Sub
 
 End Class
