@@ -113,6 +113,7 @@ Public Class TachoUserControl
                 If myInfoColor <> Value Then
                     myInfoColor = Value
                     Call OnPropertyChanged("InfoColor")
+                    Call OnPropertyChanged("ValueColor")
                 End If
             End Set
         End Property
@@ -128,6 +129,7 @@ Public Class TachoUserControl
                 If myWarnColor <> Value Then
                     myWarnColor = Value
                     Call OnPropertyChanged("WarningColor")
+                    Call OnPropertyChanged("ValueColor")
                 End If
             End Set
         End Property
@@ -143,6 +145,7 @@ Public Class TachoUserControl
                 If myFatalColor <> Value Then
                     myFatalColor = Value
                     Call OnPropertyChanged("AlarmColor")
+                    Call OnPropertyChanged("ValueColor")
                 End If
             End Set
         End Property
@@ -158,6 +161,7 @@ Public Class TachoUserControl
                 If value <> myWarnThreshold Then
                     myWarnThreshold = value
                     Call OnPropertyChanged("WarnBelow")
+                    Call OnPropertyChanged("ValueColor")
                 End If
             End Set
         End Property
@@ -173,6 +177,7 @@ Public Class TachoUserControl
                 If value <> myFatalThreshold Then
                     myFatalThreshold = value
                     Call OnPropertyChanged("AlarmBelow")
+                    Call OnPropertyChanged("ValueColor")
                 End If
             End Set
         End Property
@@ -213,8 +218,8 @@ Public Class TachoUserControl
         ' literal suffix, so 12.34 shows as "12.3 %" with the culture's decimal separator.
         ValueLabel.DataBindings.Add(New Binding("Text", Model, "Value", True, DataSourceUpdateMode.OnPropertyChanged, Translate._C("---"), Translate._C("0.0' %'")))
         ValueLabel.DataBindings.Add(New Binding("ForeColor", Model, "ValueColor"))
-        ' Binds to this control's ValueBackColor property rather than to the model.
-        ValueLabel.DataBindings.Add(New Binding("BackColor", Me, "ValueBackColor"))
+        ' Binds to the model's ValueBackColor property, which the control's ValueBackColor sets.
+        ValueLabel.DataBindings.Add(New Binding("BackColor", Model, "ValueBackColor"))
         ' Thousands separator and one decimal with a literal seconds suffix; 1234.56 shows as
         ' "1,234.6 s" under en-US.
         IstLabel.DataBindings.Add(New Binding("Text", Model, "Ist", True, DataSourceUpdateMode.OnPropertyChanged, Translate._C("---"), Translate._C("#,##0.0") & Translate._T("' s'")))
@@ -357,25 +362,37 @@ Public Class TachoUserControl
 
         Dim textSize As Size = TextRenderer.MeasureText(valueString, ValueLabel.Font)
         Dim factor As Single
-        While textSize.Width > ValueLabel.Width * 0.8
+        While textSize.Width > ValueLabel.Width * 0.8 AndAlso ValueLabel.Width > 0
             factor = CSng(ValueLabel.Width * 0.75 / CSng(textSize.Width))
-            ValueLabel.Font = New Font(ValueLabel.Font.FontFamily, ValueLabel.Font.Size * factor, ValueLabel.Font.Style)
+            Call SetValueFont(ValueLabel.Font.Size * factor)
             textSize = TextRenderer.MeasureText(valueString, ValueLabel.Font)
         End While
 
         Dim growFactor As Single
         While textSize.Width < ValueLabel.Width * 0.7
             growFactor = CSng(ValueLabel.Width * 0.75 / CSng(textSize.Width))
-            ValueLabel.Font = New Font(ValueLabel.Font.FontFamily, ValueLabel.Font.Size * growFactor, ValueLabel.Font.Style)
+            Call SetValueFont(ValueLabel.Font.Size * growFactor)
             textSize = TextRenderer.MeasureText(valueString, ValueLabel.Font)
         End While
 
         Dim vFactor As Single
-        While textSize.Height > ValueLabel.Height * 0.8
+        While textSize.Height > ValueLabel.Height * 0.8 AndAlso ValueLabel.Height > 0
             vFactor = CSng(ValueLabel.Height * 0.75 / CSng(textSize.Height))
-            ValueLabel.Font = New Font(ValueLabel.Font.FontFamily, ValueLabel.Font.Size * vFactor, ValueLabel.Font.Style)
+            Call SetValueFont(ValueLabel.Font.Size * vFactor)
             textSize = TextRenderer.MeasureText(valueString, ValueLabel.Font)
         End While
+    End Sub
+
+    ''' <summary>
+    ''' The font last created by SetValueFont; only this font is disposed when replaced.
+    ''' </summary>
+    Private myFittedFont As Font
+
+    Private Sub SetValueFont(size As Single)
+        Dim oldFont As Font = myFittedFont
+        myFittedFont = New Font(ValueLabel.Font.FontFamily, size, ValueLabel.Font.Style)
+        ValueLabel.Font = myFittedFont
+        If oldFont IsNot Nothing Then oldFont.Dispose()
     End Sub
 
     ''' <summary>
