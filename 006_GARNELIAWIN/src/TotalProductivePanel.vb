@@ -166,7 +166,9 @@ Public Class TotalProductivePanel
     ''' bottom edge. Child controls start at Left = 1 so the border stays visible.
     ''' </summary>
     Private Sub ProductivePanel_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
-        e.Graphics.DrawRectangle(New Pen(Color.DarkGray), 0, 0, Width - 1, Height - 1)
+        Using P As New Pen(Color.DarkGray)
+            e.Graphics.DrawRectangle(P, 0, 0, Width - 1, Height - 1)
+        End Using
     End Sub
 
     Public Sub New()
@@ -205,6 +207,8 @@ Public Class TotalProductivePanel
 
         e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         e.Graphics.DrawString(msSlaveName, F, B, 3, 2)
+        B.Dispose()
+        F.Dispose()
     End Sub
 
     ''' <summary>
