@@ -614,7 +614,9 @@ Public NotInheritable Class UtilOld
 		Dim hatchSpacing = CInt(6 * dpi / 96)
 		' The tile edge equals the line pitch (spacing plus width), so the 45 degree lines run on
 		' without a break into the neighbouring tiles.
-		Return New TextureBrush(GetHatchBackgroundImage(hatchSpacing + hatchWidth, hatchSpacing + hatchWidth, color, hatchWidth, hatchSpacing, style))
+		Using img As Image = GetHatchBackgroundImage(hatchSpacing + hatchWidth, hatchSpacing + hatchWidth, color, hatchWidth, hatchSpacing, style)
+			Return New TextureBrush(img)
+		End Using
 	End Function
 
 	''' <summary>
