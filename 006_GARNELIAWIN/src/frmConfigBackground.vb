@@ -121,6 +121,7 @@ Public Class frmConfigBackground
 
     Private Sub grpOk_Click(sender As Object, e As EventArgs) Handles grpOk.Click
         mSaveConfig()
+        If optCustomBackground.Checked AndAlso Not IO.File.Exists(txtBackgroundFile.Text) Then Exit Sub
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
