@@ -797,6 +797,12 @@ Public Class frmControlCenter
 
 	Private Sub ReloadBackgroundImage(ByVal viewInfo As ControlCenterViewInfo)
 		If msCurrentBackgroundImage <> viewInfo.ViewInfo.BackgroundImage Then
+			If panBackgroundImage.Image IsNot Nothing Then
+				Dim oldImage As Image = panBackgroundImage.Image
+				panBackgroundImage.Image = Nothing
+				oldImage.Dispose()
+			End If
+
 			If viewInfo.ViewInfo.BackgroundImage <> "" Then
 				Try
 					panBackgroundImage.Image = Image.FromFile(viewInfo.ViewInfo.BackgroundImage)
@@ -866,6 +872,8 @@ Public Class frmControlCenter
 				c.Parent = Nothing
 
 				mcPanels.Remove(nSlaveId)
+
+				c.Dispose()
 
 				panContent.Invalidate()
 			End If
@@ -1162,8 +1170,8 @@ Public Class frmControlCenter
 
 		If panBackgroundImage.Image IsNot Nothing Then
 			' Bildgröße berechnen
-			If panBackgroundImage.Right > sSize.Width Then sSize.Width = panBackgroundImage.Right + HScrollBar.Value
-			If panBackgroundImage.Bottom > sSize.Height Then sSize.Height = panBackgroundImage.Bottom + VScrollBar.Value
+			If panBackgroundImage.Right + HScrollBar.Value > sSize.Width Then sSize.Width = panBackgroundImage.Right + HScrollBar.Value
+			If panBackgroundImage.Bottom + VScrollBar.Value > sSize.Height Then sSize.Height = panBackgroundImage.Bottom + VScrollBar.Value
 		End If
 
 		Return sSize
@@ -1194,7 +1202,7 @@ Public Class frmControlCenter
 			panScrollBox.Left = VScrollBar.Left
 			panScrollBox.Top = HScrollBar.Top
 			panScrollBox.Height = HScrollBar.Height
-			panScrollBox.Width = HScrollBar.Width
+			panScrollBox.Width = VScrollBar.Width
 			panScrollBox.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
 
 			' Overrides the designer interval of 333.
@@ -1315,7 +1323,7 @@ Public Class frmControlCenter
 	Protected Overrides Function ProcessCmdKey(ByRef message As System.Windows.Forms.Message, keyData As System.Windows.Forms.Keys) As Boolean
 		' In fullscreen, Ctrl+F4 only leaves fullscreen, and returning True stops further
 		' processing of the key. Otherwise the key goes to the base handler.
-		If (keyData And Keys.F4) = Keys.F4 AndAlso (keyData And Keys.Control) = Keys.Control Then
+		If (keyData And Keys.KeyCode) = Keys.F4 AndAlso (keyData And Keys.Control) = Keys.Control Then
 
 			If mFullscreenMode Then
 				ExitFullScreenMode()
