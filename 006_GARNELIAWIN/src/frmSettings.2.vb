@@ -112,8 +112,8 @@ Partial Public Class frmSettings
 
         ' The move handlers index the neighbour at IndexOf ± 1. They depend on these buttons being
         ' disabled on the first and last row.
-        Page02MoveViewUpButton.Enabled = Not firstSelected
-        Page02MoveViewDownButton.Enabled = Not lastSelected
+        Page02MoveViewUpButton.Enabled = hasView AndAlso Not firstSelected
+        Page02MoveViewDownButton.Enabled = hasView AndAlso Not lastSelected
         Page02EditViewButton.Enabled = hasView
         Page02DeleteViewButton.Enabled = hasView
         Page02CopyViewButton.Enabled = hasView
@@ -143,7 +143,7 @@ Partial Public Class frmSettings
             Return
         End If
         If MsgBox(Translate._T("Möchten Sie wirklich den Eintrag '%1' löschen?", template.Name),
-                  MsgBoxStyle.Question + MsgBoxStyle.Critical + MsgBoxStyle.YesNo +
+                  MsgBoxStyle.Question + MsgBoxStyle.YesNo +
                   MsgBoxStyle.DefaultButton2, gsAppTitle) = MsgBoxResult.Yes Then
             gApp.BO.MarkerTemplate.Delete(template.Id.Value)
             ReloadMarkerTemplates(0)
@@ -245,10 +245,11 @@ Partial Public Class frmSettings
                 ' (1,048,576 bytes) are never loaded.
                 If fi.Length > 1 * 1024 * 1024 Then Throw New CompanyLogoFormatException
                 byteContent = IO.File.ReadAllBytes(sPath)
-                Dim img = Drawing.Util.ImageFromArray(byteContent)
-                ' Width is limited to 2000 pixels. A file of 1,048,576 bytes or less can still
-                ' fail this check.
-                If img.Width > 2000 Then Throw New CompanyLogoFormatException
+                Using img = Drawing.Util.ImageFromArray(byteContent)
+                    ' Width is limited to 2000 pixels. A file of 1,048,576 bytes or less can still
+                    ' fail this check.
+                    If img.Width > 2000 Then Throw New CompanyLogoFormatException
+                End Using
             Catch ex As UserMessageException
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, gsAppTitle)
                 Return
