@@ -557,6 +557,7 @@ Partial Public Class frmSetupAssistent
 
         ' This must follow the rescan, because it reads the device from txtMasterScanStatus.Tag.
         CheckFirmwareUpdate(deviceInfo.nDeviceType)
+        deviceInfo = CType(txtMasterScanStatus.Tag, DeviceComboEntry)
 
         ' Save master
         Dim master As MasterDevice = New MasterDevice
@@ -579,8 +580,9 @@ Partial Public Class frmSetupAssistent
             Catch ex As MasterNotFoundException
                 MsgBox(Translate._T("Bitte schließen Sie den %master% wieder an den PC an, damit die Konfiguration abgeschlossen werden kann."), MsgBoxStyle.Exclamation, gsAppTitle)
                 Return False
+            Finally
+                client.Close()
             End Try
-            client.Close()
 
             master.UseDHCP = ethernetConfig.UseDHCP
             master.IPAddress = ethernetConfig.IPAddress.ToString
@@ -648,7 +650,13 @@ Partial Public Class frmSetupAssistent
                         master.FWRevision = result.NewFwRevision
                         gService.SaveMasterDevice(master, False)
                     Catch ex As MasterNotFoundException
-
+                        If TypeOf txtMasterScanStatus.Tag Is DeviceComboEntry Then
+                            Dim entry As DeviceComboEntry = CType(txtMasterScanStatus.Tag, DeviceComboEntry)
+                            If entry.sMacId = result.MacId Then
+                                entry.nFirmwareRevision = result.NewFwRevision
+                                txtMasterScanStatus.Tag = entry
+                            End If
+                        End If
                     End Try
                 ElseIf Util.IsSlaveDevice(result.DeviceType) Then
                     SlaveConfig.SetFirmwareRevision(result.NewFwRevision)
@@ -669,10 +677,11 @@ Partial Public Class frmSetupAssistent
                 End Try
 
                 Try
-                    Dim wc = New System.Net.WebClient()
-                    ' The download is only a reachability check and its content is discarded.
-                    ' Whether it succeeded is passed to the replacement dialog.
-                    Dim str = wc.DownloadString(gfMain.UPDATE_XMLINFO_FILE)
+                    Using wc = New System.Net.WebClient()
+                        ' The download is only a reachability check and its content is discarded.
+                        ' Whether it succeeded is passed to the replacement dialog.
+                        Dim str = wc.DownloadString(gfMain.UPDATE_XMLINFO_FILE)
+                    End Using
                     requestSuccess = True
                 Catch ex As Exception When Not Util.IsThreadAbortException(ex)
                     requestSuccess = False
