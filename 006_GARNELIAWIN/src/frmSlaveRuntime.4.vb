@@ -99,6 +99,9 @@ Partial Public Class frmSlaveRuntime
             ' BeginInvoke does not wait, so the worker keeps running while the status panel
             ' updates on the UI thread.
             Me.BeginInvoke(New ProgressDelegate(AddressOf Progress), pos, count, tag, info, cancel)
+            ' The re-posted call cannot return its ByRef value, so the cancel request is
+            ' passed back to the worker here.
+            cancel = mbIsThreadCancelled
         Else
             ' Passes a cancel request back to the caller through the ByRef argument.
             cancel = mbIsThreadCancelled
