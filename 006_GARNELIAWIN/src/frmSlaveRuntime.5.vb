@@ -316,7 +316,7 @@ Partial Public Class frmSlaveRuntime
             Dim clickedSlave = TryCast(viewSlaves.GetRow(e.RowHandle), SlaveSelection)
 
             'Die anklickte slave zu der selektierten machen:
-            If lstSlaves.LongCount(Function(x) x.Selected) = 1 AndAlso lstSlaves.LongCount(Function(qItem) qItem.SlaveId = clickedSlave.SlaveId) = 1 Then
+            If lstSlaves.LongCount(Function(x) x.Selected) = 1 AndAlso lstSlaves.LongCount(Function(qItem) qItem.Selected AndAlso qItem.SlaveId = clickedSlave.SlaveId) = 1 Then
                 'Do NOTHING: Bereits auf angeklickter Slave selected
             Else
                 ' Every slave is cleared first so that exactly one, the clicked slave, stays
@@ -461,18 +461,22 @@ Partial Public Class frmSlaveRuntime
 
 #Region "FormEvents"
 
+    Private mIsUserResizing As Boolean
+
     Private Sub frmSlaveRuntime_ResizeBegin(sender As Object, e As EventArgs) Handles Me.ResizeBegin
         ' Auto refresh is paused while the user drags the window size.
+        mIsUserResizing = True
         AutoRefreshHandler.AutoRefreshAllowed = False
     End Sub
 
     Private Sub frmSlaveRuntime_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
+        mIsUserResizing = False
         AutoRefreshHandler.AutoRefreshAllowed = True
     End Sub
 
     Private Sub frmSlaveRuntime_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         ' Auto refresh stays off while the window is minimized.
-        AutoRefreshHandler.AutoRefreshAllowed = (Me.WindowState <> FormWindowState.Minimized)
+        AutoRefreshHandler.AutoRefreshAllowed = (Not mIsUserResizing AndAlso Me.WindowState <> FormWindowState.Minimized)
     End Sub
 
 #End Region
