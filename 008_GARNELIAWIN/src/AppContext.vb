@@ -292,6 +292,7 @@ Public Class AppContext
     Private Sub ReconnectHandler()
         Dim _tmpService As New WinServiceClient(Configuration.Language, New ServiceExceptionHandler(Translate._T("WIN Service")))
         Dim _tmpViewInfo = _tmpService.GetControlCenterViewInfo(0)
+        _tmpService.Close()
         Dim _states As IList(Of DTO.SlaveStateInfo) = _tmpViewInfo.SlaveStates
         For Each _info In _states
             PostEventNotifyInfoItem(Client.Events.EventId.Reconnected, _info)
@@ -303,6 +304,7 @@ Public Class AppContext
         Dim _info As DTO.SlaveStateInfo = Nothing
         ' The event carries only IDs, so the full slave state is fetched before posting.
         _info = _tmpService.GetSlaveState(slaveId)
+        _tmpService.Close()
         PostEventNotifyInfoItem(Client.Events.EventId.NewSlaveDetected, _info)
     End Sub
 
