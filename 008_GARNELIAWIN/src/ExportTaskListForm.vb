@@ -34,6 +34,8 @@ Public Class ExportTaskListForm
             Cache.TaskInfoItemCache.SaveCache(path)
             Me.Close()
         Catch ex As Exception
+            GlobalFunctions.MsgBox(Translate._T("Die Datei konnte nicht gespeichert werden.") & Environment.NewLine & ex.Message, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Hand, Me)
+            DialogResult = DialogResult.None
         End Try
     End Sub
 
