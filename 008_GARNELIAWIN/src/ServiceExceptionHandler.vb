@@ -30,13 +30,14 @@ Public Class ServiceExceptionHandler
         ReconnectDialogVisibleCounter += 1
       End SyncLock
 
-      Dim exceptionForm As New ServiceExceptionForm(ServerDisplayName, ex, retryCount)
-      ' This blocks the calling thread until the user closes the dialog. retry is only ever set
-      ' to True, so any other result leaves the caller's value unchanged.
-      Dim result = exceptionForm.ShowDialog()
-      If result = DialogResult.Retry Then
-        retry = True
-      End If
+      Using exceptionForm As New ServiceExceptionForm(ServerDisplayName, ex, retryCount)
+        ' This blocks the calling thread until the user closes the dialog. retry is only ever set
+        ' to True, so any other result leaves the caller's value unchanged.
+        Dim result = exceptionForm.ShowDialog()
+        If result = DialogResult.Retry Then
+          retry = True
+        End If
+      End Using
     Finally
       ' The Finally block makes the count go down even when the form throws.
       SyncLock LockObject
