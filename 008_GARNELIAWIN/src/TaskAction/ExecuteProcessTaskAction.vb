@@ -85,6 +85,8 @@ Namespace TaskAction
         ' rethrown.
         Log.Error(Translate._P("Fehler bei der Ausführung von Task %1 - %2", info.SlaveStateInfo.Config.Id.ToString(CultureInfo.InvariantCulture), info.SlaveStateInfo.Config.Name))
         TaskInfoItemCache.AddErrorMessageToTaskLog(info.TaskInfo.TaskConfig, Translate._T("Fehler bei der Ausführung von Prozess %1: %2", appInfo.FileName, ex.Message))
+      Finally
+        If startedProcess IsNot Nothing Then startedProcess.Dispose()
       End Try
 
     End Sub
