@@ -114,7 +114,9 @@ Namespace Tools
                     Timer.Stop()
                     oldDbInfos = LastDbConnectionInfo
                     newDbInfos = Configuration.GetDbConnectInfo()
-                    LastDbConnectionInfo = DirectCast(newDbInfos.Clone(), DbConnectionInfo)
+                    If newDbInfos IsNot Nothing Then
+                        LastDbConnectionInfo = DirectCast(newDbInfos.Clone(), DbConnectionInfo)
+                    End If
                     Timer.Start()
                 End SyncLock
 
