@@ -696,7 +696,7 @@ Partial Friend NotInheritable Class DevDiagToolBox
         Console.Write("Do you want to save the configuration to file? [y/N]")
 
         ' Only "y" or "Y" saves. Anything else, including empty input, skips saving.
-        If Console.ReadLine().ToUpperInvariant = "Y" Then
+        If (Console.ReadLine() & "").ToUpperInvariant = "Y" Then
             SaveConfigurationToFile(devInfo)
         End If
 
