@@ -199,7 +199,7 @@ Public Class EditShiftForm
             Return
         End If
         ' DefaultButton2 makes "No" the default answer, so pressing Enter does not delete.
-        If GlobalFunctions.MsgBox(Translate._T("Möchten Sie die ausgewählten Arbeitszeiten wirklich löschen?"), MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, MainModule.gsAppTitle) <> MsgBoxResult.Yes Then
+        If GlobalFunctions.MsgBox(Translate._T("Möchten Sie die ausgewählten Arbeitszeiten wirklich löschen?"), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, MainModule.gsAppTitle) <> MsgBoxResult.Yes Then
             Return
         End If
 

@@ -202,7 +202,7 @@ Partial Public Class SlaveConfig
 			If mOriginalCounterTier <> GetCounterTier() Then
 				If MsgBox(Translate._T("Achtung: Sie haben den Zählereingang verändert." & vbNewLine & vbNewLine _
 				& "Schließen Sie bitte diesen %performanceslave% an, um die neue Konfiguration auf das Gerät zu übertragen."), _
-				MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel Or MsgBoxStyle.Question,
+				MsgBoxStyle.OkCancel Or MsgBoxStyle.Question,
 				gsAppTitle) <> MsgBoxResult.Ok Then
 					Return False
 				End If

@@ -344,7 +344,7 @@ Public Class frmControlCenter
 		Else
 			If GlobalFunctions.MsgBox(
 				Translate._T("Sie haben die Zustandsübermittlung noch nicht konfiguriert." & vbNewLine & "Möchten Sie jetzt die Einstellungen öffnen?"),
-				MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question,
+				MsgBoxStyle.YesNo + MsgBoxStyle.Question,
 				MainModule.gsAppTitle
 				) = MsgBoxResult.Yes Then
 

@@ -194,7 +194,7 @@ Partial Public Class frmSettings
 
     Private Sub btnDeletePassword_Click(sender As Object, e As EventArgs) Handles btnDeletePassword.Click
         If MsgBox(Translate._T("Möchten Sie das Passwort wirklich löschen?"),
-             MsgBoxStyle.Question + MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, gsAppTitle) = MsgBoxResult.No Then Exit Sub
+             MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, gsAppTitle) = MsgBoxResult.No Then Exit Sub
         ConfigPassword = ""
         ConfigurationOld.SetConfigPassword(gDB, ConfigPassword)
         SetDialogState()
@@ -203,7 +203,7 @@ Partial Public Class frmSettings
     Private Sub btnDBAssistent_Click(sender As Object, e As EventArgs) Handles btnDBAssistent.Click
         If MsgBox(Translate._T("Um den Datenbankassistent auszuführen muss GARNELIA-WIN beendet werden." + vbNewLine + vbNewLine +
                                "Möchten Sie fortfahren?"),
-                  MsgBoxStyle.Question + MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2,
+                  MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2,
                   gsAppTitle) = MsgBoxResult.No Then
             Return
         End If

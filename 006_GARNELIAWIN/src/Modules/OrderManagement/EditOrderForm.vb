@@ -789,7 +789,7 @@ Public Class EditOrderForm
             End Select
 
         Catch ex As SlaveWorkingException When Configuration.UserPermission.CanStopOrder
-            If MsgBox(ex.Message & vbCrLf & vbCrLf & Translate._T("Möchten Sie den laufenden Auftrag beenden und diesen Auftrag starten?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, gsAppTitle) = MsgBoxResult.Yes Then
+            If MsgBox(ex.Message & vbCrLf & vbCrLf & Translate._T("Möchten Sie den laufenden Auftrag beenden und diesen Auftrag starten?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, gsAppTitle) = MsgBoxResult.Yes Then
                 MainModule.gService.StopOrder(ex.OrderId)
                 Return Me.SaveAndStartOrder()
             End If

@@ -102,7 +102,7 @@ Partial Public Class OrdersForm
                           Try
                               gService.StartOrder(o.Id.Value)
                           Catch ex As SlaveWorkingException When Configuration.UserPermission.CanStopOrder
-                              If GlobalFunctions.MsgBox(ex.Message & vbCrLf & vbCrLf & Translate._T("Möchten Sie den laufenden Auftrag beenden und diesen Auftrag starten?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, gsAppTitle) <> MsgBoxResult.Yes Then Return
+                              If GlobalFunctions.MsgBox(ex.Message & vbCrLf & vbCrLf & Translate._T("Möchten Sie den laufenden Auftrag beenden und diesen Auftrag starten?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, gsAppTitle) <> MsgBoxResult.Yes Then Return
                               gService.StopOrder(ex.OrderId)
                               gService.StartOrder(o.Id.Value)
                           End Try
