@@ -249,7 +249,7 @@ Public Class ChartLegend
         ' The frame starts at the title bottom; the -1 keeps its right and bottom edges inside the
         ' drawn area.
         rect = New Rectangle(0, nTopIndent, Me.ClientSize.Width - 1, mDrawInfo.nLegendHeight - 1 - nTopIndent)
-        g.DrawRectangle(New Pen(Brushes.DarkGray), rect)
+        g.DrawRectangle(Pens.DarkGray, rect)
     End Sub
 
     Private Sub PaintLegendItems(g As Graphics)
@@ -286,7 +286,10 @@ Public Class ChartLegend
             col = Color.FromArgb(255, CInt(it.Color.R * 0.8D), CInt(it.Color.G * 0.8D), CInt(it.Color.B * 0.8D))
 
             g.FillRectangle(br, itemRect.Left, itemRect.Top, itemRect.Width - 1, itemRect.Height - 1)
-            g.DrawRectangle(New Pen(New SolidBrush(col)), itemRect.Left, itemRect.Top, itemRect.Width - 1, itemRect.Height - 1)
+            br.Dispose()
+            Using outlinePen As New Pen(col)
+                g.DrawRectangle(outlinePen, itemRect.Left, itemRect.Top, itemRect.Width - 1, itemRect.Height - 1)
+            End Using
 
             'text
             Dim sDrawText As String

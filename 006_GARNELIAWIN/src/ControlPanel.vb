@@ -1000,6 +1000,9 @@ Public Class ControlPanel
 
         g.SmoothingMode = SmoothingMode.AntiAlias
         g.DrawString(msSlaveName, drawFontTitle, drawBrushTitle, rectTitle, formatTitle)
+        drawBrushTitle.Dispose()
+        drawFontTitle.Dispose()
+        formatTitle.Dispose()
     End Sub
 
     ''' <summary>
@@ -1023,6 +1026,8 @@ Public Class ControlPanel
 
         e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
         e.Graphics.DrawString(msSlaveName, drawFontTitle, drawBrushTitle, 3, posY)
+        drawBrushTitle.Dispose()
+        drawFontTitle.Dispose()
     End Sub
 
     Private Sub ControlPanel_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
@@ -1076,7 +1081,7 @@ Public Class ControlPanel
             End If
 
             If mnInternalDisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels Or mnInternalDisplayMode = SlaveDisplayMode.CounterSmallSize Or mnInternalDisplayMode = SlaveDisplayMode.StandardBigSizeTwoLevels Then
-                g.DrawRectangle(New Pen(Color.DarkGray), CType(0, Integer), CType(0, Integer), Me.Width - CType(1, Integer), Me.Height - CType(1, Integer))
+                g.DrawRectangle(Pens.DarkGray, CType(0, Integer), CType(0, Integer), Me.Width - CType(1, Integer), Me.Height - CType(1, Integer))
             End If
         Else
             ' Lines
@@ -1087,9 +1092,9 @@ Public Class ControlPanel
                 mDrawLine(e, 4)
 
                 ' Border
-                g.DrawRectangle(New Pen(Color.DarkGray), CType(0, Integer), CType(0, Integer), Me.Width - CType(1, Integer), Me.Height - CType(1, Integer))
+                g.DrawRectangle(Pens.DarkGray, CType(0, Integer), CType(0, Integer), Me.Width - CType(1, Integer), Me.Height - CType(1, Integer))
             ElseIf mnInternalDisplayMode = SlaveDisplayMode.CounterSmallSize Then
-                g.DrawRectangle(New Pen(Color.DarkGray), CType(0, Integer), CType(0, Integer), Me.Width - CType(1, Integer), Me.Height - CType(1, Integer))
+                g.DrawRectangle(Pens.DarkGray, CType(0, Integer), CType(0, Integer), Me.Width - CType(1, Integer), Me.Height - CType(1, Integer))
             ElseIf mnInternalDisplayMode = SlaveDisplayMode.ErrorSymbolSmallSize _
                 Or mnInternalDisplayMode = SlaveDisplayMode.StandardSmallSizeSingleLamp_MouseOver _
                 Or mnInternalDisplayMode = SlaveDisplayMode.StandardSmallSizeSingleLamp _
