@@ -343,6 +343,9 @@ Public Class ControlCenterTests
             Assert.False(cc.picClose.Visible)
             main.ControlCenterFullscreenMenuItem.PerformClick()
             Assert.True(cc.picClose.Visible)
+            ' Ctrl with another function key (F12 holds F4's bits) stays in full screen.
+            GetType(frmControlCenter).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cc, {New Message(), Keys.Control Or Keys.F12})
+            Assert.True(cc.picClose.Visible)
             GetType(frmControlCenter).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cc, {New Message(), Keys.Control Or Keys.F4})
             Assert.False(cc.picClose.Visible)
             cc.EnterFullscreenMode()

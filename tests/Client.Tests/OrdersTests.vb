@@ -244,7 +244,9 @@ Public Class OrdersTests
         Assert.IsType(Of InvalidSeperatorException)(check("JobNumber;Quantity,Machine"))
         Assert.IsType(Of NoValidHeaderException)(check("JobNumber;Menge"))
         Assert.IsType(Of DuplicateHeaderFieldException)(check("JobNumber;JobNumber"))
-        Assert.IsType(Of FieldCountException)(check("JobNumber;Quantity" & vbLf & "X-1"))
+        Assert.Contains("Anzahl der Felder", Assert.IsType(Of FieldCountException)(check("JobNumber;Quantity" & vbLf & "X-1")).Message)
+        ' A file saved with a byte order mark, as spreadsheets save it, keeps its header.
+        Assert.Single(DirectCast(check(ChrW(&HFEFF) & "JobNumber;Quantity" & vbLf & "B-1;5"), List(Of CSVOrderImportInfo)))
         Assert.IsType(Of UnknownSlaveException)(check("JobNumber;Machine" & vbLf & "X-1;Mill9"))
         Assert.IsType(Of NoCounterSlaveException)(check("JobNumber;Machine" & vbLf & "X-1;Saw2"))
     End Sub

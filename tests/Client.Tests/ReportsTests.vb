@@ -73,10 +73,13 @@ Public Class ReportsTests
     <Fact>
     Public Sub NotesReportListsTheCommentsAndExportsThemAsCsv()
         MainModule.gDB.Execute("INSERT INTO [slaveStateMarker] ([slaveId], [datStart], [datEnd], [text], [color]) VALUES (?, ?, ?, ?, ?)", 2, Now.AddHours(-2), Now.AddHours(-1), "Werkzeug gewechselt", "FF0000")
+        MainModule.gDB.Execute("INSERT INTO [slaveStateMarker] ([slaveId], [datStart], [datEnd], [text], [color]) VALUES (?, ?, ?, ?, ?)", 2, Now.AddHours(-3), Now.AddHours(-2), "Spindel geprüft" & vbLf & "Öl nachgefüllt", "00FF00")
         Dim texts = ShowReport(GetType(ISlaveRuntimeReport), Runtime(), "SlaveRuntimeNotesReport", PrintingSystemCommand.ExportCsv)
         Assert.StartsWith("Halle 1|Laufzeit - Kommentare|", texts)
         Assert.Contains("|Werkzeug gewechselt|", texts)
         Assert.Contains("Werkzeug gewechselt", File.ReadAllText(mFile & ".csv"))
+        ' A comment of two lines stays in its one record.
+        Assert.Contains("Spindel geprüft Öl nachgefüllt", File.ReadAllText(mFile & ".csv"))
     End Sub
 
     <Fact>

@@ -149,6 +149,10 @@ Public Class RuntimeTests
             Mouse(bar, "OnMouseUp", MouseButtons.Left, New Point(r.Left + r.Width \ 2, r.Top + 5))
             Assert.Equal(start.AddMinutes(30), Interval(form).Item1, TimeSpan.FromMinutes(2))
             Assert.Equal(start.AddMinutes(60), Interval(form).Item2, TimeSpan.FromMinutes(2))
+            ' A click on another slave's row in the list shows that slave instead.
+            Dim lathe = Enumerable.Range(0, form.viewSlaves.RowCount).Single(Function(h) DirectCast(form.viewSlaves.GetRow(h), SlaveSelection).SlaveName = "Lathe3")
+            GetType(DevExpress.XtraGrid.Views.Grid.GridView).GetMethod("ClickCell", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.viewSlaves, {lathe, form.colName, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+            Assert.Equal("Lathe3", Assert.Single(form.GetSelectedSlaves()).SlaveName)
         End Using
     End Sub
 
