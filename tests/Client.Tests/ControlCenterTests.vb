@@ -114,7 +114,10 @@ Public Class ControlCenterTests
             tcp.Client.Shutdown(Net.Sockets.SocketShutdown.Receive)
             Assert.True(WaitFor(Function() Application.OpenForms.OfType(Of ServiceExceptionForm).Any()))
             Dim dialog = Application.OpenForms.OfType(Of ServiceExceptionForm).Single()
-            dialog.BeginInvoke(New Action(Sub() dialog.cmdOK.PerformClick()))
+            ' Under Mono the event thread's dialog can miss the wake-up of a post until its next window event: the click is posted again until it closes.
+            Do
+                dialog.BeginInvoke(New Action(Sub() dialog.cmdOK.PerformClick()))
+            Loop Until WaitFor(Function() Not dialog.Visible, 3)
             Assert.True(WaitFor(Function() saw.Left = CInt(MainModule.gDB.GetSqlResult("SELECT [x] FROM [viewSlaves] WHERE [viewId]=0 AND [slaveId]=2", 0))))
         End Using
     End Sub
