@@ -1069,7 +1069,7 @@ Public Class ControlPanel
             Or mnInternalDisplayMode = SlaveDisplayMode.StandardBigSizeSingleLamp Then
                 Dim imgLamp As Image = GetSingleLampImage()
                 If Not imgLamp Is Nothing Then
-                    g.DrawImage(imgLamp, CInt(0), CInt(nTitleHeight))
+                    g.DrawImage(imgLamp, 0, nTitleHeight)
                 End If
             End If
             ' In the counter, error symbol and hover modes only the lamp image or border shows the
@@ -1081,7 +1081,7 @@ Public Class ControlPanel
             End If
 
             If mnInternalDisplayMode = SlaveDisplayMode.StandardSmallSizeTwoLevels Or mnInternalDisplayMode = SlaveDisplayMode.CounterSmallSize Or mnInternalDisplayMode = SlaveDisplayMode.StandardBigSizeTwoLevels Then
-                g.DrawRectangle(Pens.DarkGray, CType(0, Integer), CType(0, Integer), Me.Width - CType(1, Integer), Me.Height - CType(1, Integer))
+                g.DrawRectangle(Pens.DarkGray, 0, 0, Me.Width - 1, Me.Height - 1)
             End If
         Else
             ' Lines
@@ -1092,16 +1092,16 @@ Public Class ControlPanel
                 mDrawLine(e, 4)
 
                 ' Border
-                g.DrawRectangle(Pens.DarkGray, CType(0, Integer), CType(0, Integer), Me.Width - CType(1, Integer), Me.Height - CType(1, Integer))
+                g.DrawRectangle(Pens.DarkGray, 0, 0, Me.Width - 1, Me.Height - 1)
             ElseIf mnInternalDisplayMode = SlaveDisplayMode.CounterSmallSize Then
-                g.DrawRectangle(Pens.DarkGray, CType(0, Integer), CType(0, Integer), Me.Width - CType(1, Integer), Me.Height - CType(1, Integer))
+                g.DrawRectangle(Pens.DarkGray, 0, 0, Me.Width - 1, Me.Height - 1)
             ElseIf mnInternalDisplayMode = SlaveDisplayMode.ErrorSymbolSmallSize _
                 Or mnInternalDisplayMode = SlaveDisplayMode.StandardSmallSizeSingleLamp_MouseOver _
                 Or mnInternalDisplayMode = SlaveDisplayMode.StandardSmallSizeSingleLamp _
                 Or mnInternalDisplayMode = SlaveDisplayMode.StandardBigSizeSingleLamp Then
                 Dim imgLamp As Image = GetSingleLampImage()
                 If imgLamp IsNot Nothing Then
-                    g.DrawImage(imgLamp, CInt(0), CInt(nTitleHeight))
+                    g.DrawImage(imgLamp, 0, nTitleHeight)
                 End If
             End If
         End If
