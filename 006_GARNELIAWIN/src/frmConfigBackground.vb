@@ -120,20 +120,19 @@ Public Class frmConfigBackground
     End Sub
 
     Private Sub grpOk_Click(sender As Object, e As EventArgs) Handles grpOk.Click
-        mSaveConfig()
-        If optCustomBackground.Checked AndAlso Not IO.File.Exists(txtBackgroundFile.Text) Then Exit Sub
+        If Not mSaveConfig() Then Exit Sub
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
 
-    Private Sub mSaveConfig()
+    Private Function mSaveConfig() As Boolean
         Dim viewInfo As DTO.ViewInfo = gService.GetViewById(mnViewId)
 
         If optCustomBackground.Checked Then
             ' If the file is missing, nothing is saved, not even the scale.
             If Not IO.File.Exists(txtBackgroundFile.Text) Then
                 GlobalFunctions.MsgBox(Translate._T("Das eingegebene Hintergrundbild wurde nicht gefunden."), MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, Me)
-                Exit Sub
+                Return False
             End If
 
             viewInfo.BackgroundImage = txtBackgroundFile.Text
@@ -148,7 +147,8 @@ Public Class frmConfigBackground
         End If
 
         gService.SaveView(viewInfo, SaveDTOMode.UpdateOnly, False)
-    End Sub
+        Return True
+    End Function
 
     Private Sub btnSearchBackgroundFile_Click(sender As Object, e As EventArgs) Handles btnSearchBackgroundFile.Click
         Dim ofd As New OpenFileDialog
