@@ -276,10 +276,7 @@ Public Class CSVImportForm
 
         Catch ex As CSVException
             e.Result = ex
-            If Not importInfo.DB Is Nothing Then
-                importInfo.DB.Close()
-                importInfo.DB = Nothing
-            End If
+            Call CloseDatabase(importInfo)
         End Try
     End Sub
 
@@ -306,10 +303,7 @@ Public Class CSVImportForm
         Me.prgImport.Value = Me.prgImport.Maximum
 
         If Not Me.DuplicationCheck(importInfo) Then
-            If Not importInfo.DB Is Nothing Then
-                importInfo.DB.Close()
-                importInfo.DB = Nothing
-            End If
+            Call CloseDatabase(importInfo)
             Me.CloseImport(False)
             Exit Sub
         End If
@@ -351,11 +345,16 @@ Public Class CSVImportForm
             End If
 
             ' The database object opened in StartImport is closed here, after the import.
-            If Not importInfo.DB Is Nothing Then
-                importInfo.DB.Close()
-                importInfo.DB = Nothing
-            End If
+            Call CloseDatabase(importInfo)
         End Try
+    End Sub
+
+    ''' <summary>Closes the database object opened in StartImport, once: after the import, or where the import does not start.</summary>
+    Private Shared Sub CloseDatabase(importInfo As CSVImportInfo)
+        If Not importInfo.DB Is Nothing Then
+            importInfo.DB.Close()
+            importInfo.DB = Nothing
+        End If
     End Sub
 
     Private Sub bgImport_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bgImport.ProgressChanged
