@@ -346,10 +346,11 @@ Public Class ControlCenterTests
             Assert.False(cc.picClose.Visible)
             main.ControlCenterFullscreenMenuItem.PerformClick()
             Assert.True(cc.picClose.Visible)
+            Dim cmdKey = Sub(keys As Keys) GetType(frmControlCenter).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cc, {New Message(), keys})
             ' Ctrl with another function key (F12 holds F4's bits) stays in full screen.
-            GetType(frmControlCenter).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cc, {New Message(), Keys.Control Or Keys.F12})
+            cmdKey(Keys.Control Or Keys.F12)
             Assert.True(cc.picClose.Visible)
-            GetType(frmControlCenter).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cc, {New Message(), Keys.Control Or Keys.F4})
+            cmdKey(Keys.Control Or Keys.F4)
             Assert.False(cc.picClose.Visible)
             cc.EnterFullscreenMode()
             Raise(cc.picClose, "OnClick", EventArgs.Empty)

@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.Reflection
-Imports DevExpress.XtraGrid.Views.Grid
 Imports GARNELIA.WIN.DB.DTO
 Imports GARNELIA.WIN.DB.DTO.CSV
 Imports GARNELIA.WIN.DTO
@@ -114,7 +112,7 @@ Public Class OrdersTests
         Assert.True(row.ScheduleEnabled)
         Assert.Equal(6, form.viewOrders.RowCount)
         ' A click on the schedule switch of the row saves the series order.
-        GetType(GridView).GetMethod("ClickCell", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.viewOrderTemplate, {0, form.colTemplateActive, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        ClickCell(form.viewOrderTemplate, 0, form.colTemplateActive)
         Assert.False(MainModule.gService.GetOrderTemplateById(row.Id).ScheduleEnabled)
         form.grdOrderTemplate.Focus()
         Assert.Equal("S-1", form.GetSelectedOrderTemplate().Reference)

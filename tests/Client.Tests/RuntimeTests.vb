@@ -151,7 +151,7 @@ Public Class RuntimeTests
             Assert.Equal(start.AddMinutes(60), Interval(form).Item2, TimeSpan.FromMinutes(2))
             ' A click on another slave's row in the list shows that slave instead.
             Dim lathe = Enumerable.Range(0, form.viewSlaves.RowCount).Single(Function(h) DirectCast(form.viewSlaves.GetRow(h), SlaveSelection).SlaveName = "Lathe3")
-            GetType(DevExpress.XtraGrid.Views.Grid.GridView).GetMethod("ClickCell", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.viewSlaves, {lathe, form.colName, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+            ClickCell(form.viewSlaves, lathe, form.colName)
             Assert.Equal("Lathe3", Assert.Single(form.GetSelectedSlaves()).SlaveName)
         End Using
     End Sub

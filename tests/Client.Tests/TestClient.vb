@@ -114,6 +114,11 @@ Friend Module TestClient
         Return condition()
     End Function
 
+    ''' <summary>A left click on the grid cell, as the stand-in grid handles one (focus, RowCellClick, check box toggle).</summary>
+    Friend Sub ClickCell(view As DevExpress.XtraGrid.Views.Grid.GridView, rowHandle As Integer, column As DevExpress.XtraGrid.Columns.GridColumn)
+        GetType(DevExpress.XtraGrid.Views.Grid.GridView).GetMethod("ClickCell", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(view, {rowHandle, column, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+    End Sub
+
     Friend Function FindButton(parent As Control, text As String) As Button
         For Each c As Control In parent.Controls
             ' A button of the Softwork command panels carries its caption on the panel.
