@@ -36,12 +36,12 @@ Module MainModule
         'Culture für das Thema setzen, damit die Übersetzung funktioniert
         Try
             Dim languages As New List(Of String)
-            languages.Add(Configuration.Language)
+            languages.Add(Startup.Language)
 
             Translation.InitAssemblyFrom(_C("WIN.Core.dll"), languages)
             Translation.InitAssemblyFrom(_C("WIN.Core.Types.dll"), languages)
             Translation.InitAssemblyFrom(_C("ErrorReport.exe"), languages)
-            Translation.SetThreadLanguage(Configuration.Language)
+            Translation.SetThreadLanguage(Startup.Language)
         Catch
             'In case of an error, continue anyhow
         End Try
