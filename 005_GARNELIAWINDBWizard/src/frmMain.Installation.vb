@@ -62,7 +62,7 @@ Partial Public Class frmMain
         Catch ex As Exception When Not Util.IsThreadAbortException(ex)
 
             If setupLog Is Nothing Then
-                setupLog = CType(New StreamWriter(options.SetupLogFileName, True), ISetupLog)
+                setupLog = New SetupLogWriter(options.SetupLogFileName)
             End If
             InstallToolbox.WriteSqlSetupLogException(setupLog, Me.GetType().Name, ex)
             InstallToolbox.WriteSqlSetupLog(setupLog, Me.GetType().Name, Translate._T("Installationsprozess fehlgeschlagen"))
