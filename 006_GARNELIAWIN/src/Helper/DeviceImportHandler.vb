@@ -261,7 +261,7 @@ Namespace Helper
             For Each stateRefNode In statesRefList
                 Dim refEntry As New StateRefImportEntry
 
-                refEntry.Blink = IIf(stateRefNode.Attribute(Translate._C("blink")), Val(stateRefNode.Attribute(Translate._C("blink")).Value), FieldDefinitions.BlinkDefaultBoolValue)
+                refEntry.Blink = If(stateRefNode.Attribute(Translate._C("blink")) IsNot Nothing, Val(stateRefNode.Attribute(Translate._C("blink")).Value), FieldDefinitions.BlinkDefaultBoolValue)
                 refEntry.Color = FixImportColor(stateRefNode.Attribute(Translate._C("color")).Value)
                 refEntry.Pos = CInt(stateRefNode.Attribute(Translate._C("pos")).Value)
                 refEntry.Productive = GetProductiveValue(stateRefNode.Attribute(Translate._C("productive"))?.Value, FieldDefinitions.ProductiveStateDefaultValue)

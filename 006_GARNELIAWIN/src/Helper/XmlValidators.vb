@@ -56,7 +56,7 @@ Namespace Helper
     Public Class SlaveStateRefXmlValidator
         Inherits XmlElementValidator
         Public Sub New()
-            MyBase.New("slaveStateRef", "slaveid", "pos", "blink", "stateid")
+            MyBase.New("slaveStateRef", "slaveid", "pos", "stateid")
         End Sub
     End Class
 
