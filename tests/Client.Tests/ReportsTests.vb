@@ -273,6 +273,9 @@ Public Class ReportsTests
         MainModule.gService.StartOrder(MainModule.gDB.GetSqlResult("SELECT MAX([id]) FROM [order]", 0))
         Dim texts = ShowReport(GetType(IControlCenterReport), New ControlCenterDataSourceArgument(0), "ControlCenterOrderReport")
         Assert.Contains("|4714|Wellen|Welle 16|" & MainModule.gService.GetSlaveConfigById(4).Name & "|", texts)
+        ' The target amount (the XLSX column) is the order's target by now, here 0 (no time per signal), not its total.
+        Dim row = DirectCast(New ControlCenterOrderReportProvider().GetCurrentData(MainModule.gApp, 0, Nothing), List(Of ControlCenterOrderDataRow)).First(Function(r) r.Description = "Wellen")
+        Assert.Equal({60D, 0D}, {row.TotalAmount, row.TargetAmount})
     End Sub
 
 End Class

@@ -128,13 +128,15 @@ Namespace Reporting
             Dim row As Integer = 0
             ' Only Hubcontrol devices are listed. The progress counter also counts devices that
             ' end up without a row.
-            For Each slaveInfo In viewInfo.SlaveStates.Where(Function(qItem) qItem.Config.DeviceType = DeviceTypeEnum.PerformanceSlave)
-                Progress.Report(progressInfo, 0, 0, Nothing, _T("Verarbeite Datensatz %1", CStr(row + 1)))
+            If viewInfo IsNot Nothing Then
+                For Each slaveInfo In viewInfo.SlaveStates.Where(Function(qItem) qItem.Config.DeviceType = DeviceTypeEnum.PerformanceSlave)
+                    Progress.Report(progressInfo, 0, 0, Nothing, _T("Verarbeite Datensatz %1", CStr(row + 1)))
 
-                Dim dataRow = FromDataRow(app, viewInfo.ViewInfo.NameWithoutHotkey, slaveInfo)
-                If dataRow.HaveOrder Then result.Add(dataRow)
-                row += 1
-            Next
+                    Dim dataRow = FromDataRow(app, viewInfo.ViewInfo.NameWithoutHotkey, slaveInfo)
+                    If dataRow.HaveOrder Then result.Add(dataRow)
+                    row += 1
+                Next
+            End If
 
             ' One extra row with IsDataRow False is always added to carry the view name. Its
             ' SlaveName stays Nothing, and the default string ordering puts Nothing first, so this
@@ -176,7 +178,7 @@ Namespace Reporting
             dataRow.AmountDecimals = order.AmountDecimals
             dataRow.CurrentAmount = order.RealCurrentAmount
             dataRow.TotalAmount = order.TargetTotalAmount
-            dataRow.TargetAmount = order.TargetTotalAmount
+            dataRow.TargetAmount = order.TargetCurrentAmount
             dataRow.TargetTimePerSignal = order.TargetTimePerSignal
             dataRow.RealTimePerSignal = order.RealCurrentTimePerSignal
             ' Remaining amount is clamped at zero, so an overproduced order shows 0 rather than a
