@@ -282,8 +282,8 @@ Namespace Cache
         ''' Refreshes an existing cached item in place and keeps its log. The configuration is
         ''' swapped, runtime infos missing from the cache are created, and notified flags are
         ''' re-armed where the new configuration raised a threshold or duration. Without a cached
-        ''' item with the same Id, it falls through to AddNewTask. The service calls run while
-        ''' LockObject is not held.
+        ''' item with the same Id, it falls through to AddNewTask. The item is refreshed, service
+        ''' calls included, while LockObject is held, so a slave event cannot change it meanwhile.
         ''' </summary>
         Public Shared Sub UpdateTask(ByVal task As DTO.Task, ByVal serviceClient As WinServiceClient)
             If (task Is Nothing) Then
@@ -305,159 +305,159 @@ Namespace Cache
             SyncLock (LockObject)
                 Log.Debug("TaskInfoItemCache->UpdateTask: TaskInfoItem auch Cache auslesen")
                 infoItem = TaskItems.FirstOrDefault(Function(t) t.TaskConfig.Id = task.Id)
-            End SyncLock
 
-            If (infoItem IsNot Nothing) Then
-                Log.Debug("TaskInfoItemCache->UpdateTask: Task austauschen")
-                ' The new configuration replaces the old one before the loop. Runtime infos of
-                ' slaves no longer listed in task.Slaves stay in SlaveRuntimeInfo.
-                infoItem.TaskConfig = task
+                If (infoItem IsNot Nothing) Then
+                    Log.Debug("TaskInfoItemCache->UpdateTask: Task austauschen")
+                    ' The new configuration replaces the old one before the loop. Runtime infos of
+                    ' slaves no longer listed in task.Slaves stay in SlaveRuntimeInfo.
+                    infoItem.TaskConfig = task
 
-                For Each configSlave In task.Slaves
+                    For Each configSlave In task.Slaves
 
-                    Log.Debug("TaskInfoItemCache->UpdateTask: TaskSlaveRuntimeInfos aktualisieren")
-                    ' Runtime infos are matched by MacId here, while the other methods match by
-                    ' Config.Id.
-                    Dim slaveRuntimeInfo = infoItem.SlaveRuntimeInfo.FirstOrDefault(Function(s) s.SlaveStateInfo.Config.MacId = configSlave.MacId)
-                    If (slaveRuntimeInfo Is Nothing) Then
-                        'Slave nicht in Task vorhanden => neuanlage nach Lesen der Infos
-                        Log.Debug("TaskInfoItemCache->UpdateTask: SlaveRuntimeInfo nicht gefunden => neu anlegen")
+                        Log.Debug("TaskInfoItemCache->UpdateTask: TaskSlaveRuntimeInfos aktualisieren")
+                        ' Runtime infos are matched by MacId here, while the other methods match by
+                        ' Config.Id.
+                        Dim slaveRuntimeInfo = infoItem.SlaveRuntimeInfo.FirstOrDefault(Function(s) s.SlaveStateInfo.Config.MacId = configSlave.MacId)
+                        If (slaveRuntimeInfo Is Nothing) Then
+                            'Slave nicht in Task vorhanden => neuanlage nach Lesen der Infos
+                            Log.Debug("TaskInfoItemCache->UpdateTask: SlaveRuntimeInfo nicht gefunden => neu anlegen")
 
-                        ' A slave the service returns no config for is only logged and gets no
-                        ' runtime info.
-                        Dim slaveConfig As SlaveInfo = serviceClient.GetSlaveConfigByMacId(configSlave.MacId)
-                        If (slaveConfig IsNot Nothing) Then
-                            Dim stateInfo As SlaveStateInfo = serviceClient.GetSlaveState(slaveConfig.Id)
-                            ' If GetSlaveState returns Nothing, CreateNewTaskSlaveRuntimeInfo
-                            ' throws ArgumentNullException and UpdateTask stops there.
-                            Dim slaveRuntimeInfoNew As TaskSlaveRuntimeInfo = CreateNewTaskSlaveRuntimeInfo(configSlave, stateInfo)
+                            ' A slave the service returns no config for is only logged and gets no
+                            ' runtime info.
+                            Dim slaveConfig As SlaveInfo = serviceClient.GetSlaveConfigByMacId(configSlave.MacId)
+                            If (slaveConfig IsNot Nothing) Then
+                                Dim stateInfo As SlaveStateInfo = serviceClient.GetSlaveState(slaveConfig.Id)
+                                ' If GetSlaveState returns Nothing, CreateNewTaskSlaveRuntimeInfo
+                                ' throws ArgumentNullException and UpdateTask stops there.
+                                Dim slaveRuntimeInfoNew As TaskSlaveRuntimeInfo = CreateNewTaskSlaveRuntimeInfo(configSlave, stateInfo)
 
-                            infoItem.SlaveRuntimeInfo.Add(slaveRuntimeInfoNew)
+                                infoItem.SlaveRuntimeInfo.Add(slaveRuntimeInfoNew)
+                            Else
+                                Log.Debug("TaskInfoItemCache->UpdateTask: GetSlaveConfigByMacId returns Nothing")
+                            End If
+
                         Else
-                            Log.Debug("TaskInfoItemCache->UpdateTask: GetSlaveConfigByMacId returns Nothing")
-                        End If
+                            Log.Debug("TaskInfoItemCache->UpdateTask: bestehende SlaveRuntimeInfo korrigieren")
 
-                    Else
-                        Log.Debug("TaskInfoItemCache->UpdateTask: bestehende SlaveRuntimeInfo korrigieren")
+                            'wurde CounterWert per Config erhöht, so darf die Notifikation erneut erfolgen
+                            If (configSlave.CounterValue > slaveRuntimeInfo.CounterValue) Then
+                                ' A threshold raised above the stored counter re-arms the
+                                ' notification. Example: a stored 80 with a new threshold of 100 is
+                                ' re-armed.
+                                slaveRuntimeInfo.CounterValueNotified = False
+                            End If
 
-                        'wurde CounterWert per Config erhöht, so darf die Notifikation erneut erfolgen
-                        If (configSlave.CounterValue > slaveRuntimeInfo.CounterValue) Then
-                            ' A threshold raised above the stored counter re-arms the
-                            ' notification. Example: a stored 80 with a new threshold of 100 is
-                            ' re-armed.
-                            slaveRuntimeInfo.CounterValueNotified = False
-                        End If
+                            'wurde OrderProgression per Config erhöht, so darf die Notifikation erneut erfolgen
+                            If (configSlave.OrderProgression > slaveRuntimeInfo.OrderProgression) Then
+                                slaveRuntimeInfo.OrderProgressionNotified = False
+                            End If
 
-                        'wurde OrderProgression per Config erhöht, so darf die Notifikation erneut erfolgen
-                        If (configSlave.OrderProgression > slaveRuntimeInfo.OrderProgression) Then
-                            slaveRuntimeInfo.OrderProgressionNotified = False
-                        End If
+                            'wurde das Durchlaufen von Tier1/Tier2/Tier3/Tier4 per Config aktiviert, so darf die Notifikation erneut erfolgen (falls noch nicht erfolgt).
+                            If (configSlave.RunOnTier1Changed) Then
+                                ' The same re-arm check follows for tiers 2 to 4. Each uses its own
+                                ' RunOnTierNChanged flag, TierStateN and TierNDuration.
+                                Log.Debug("TaskInfoItemCache->UpdateTask: Duration für Tier1 prüfen, wenn nicht erreicht und notified auf true, dann zurücksetzen (=> Duration wurde erhoeht)")
 
-                        'wurde das Durchlaufen von Tier1/Tier2/Tier3/Tier4 per Config aktiviert, so darf die Notifikation erneut erfolgen (falls noch nicht erfolgt).
-                        If (configSlave.RunOnTier1Changed) Then
-                            ' The same re-arm check follows for tiers 2 to 4. Each uses its own
-                            ' RunOnTierNChanged flag, TierStateN and TierNDuration.
-                            Log.Debug("TaskInfoItemCache->UpdateTask: Duration für Tier1 prüfen, wenn nicht erreicht und notified auf true, dann zurücksetzen (=> Duration wurde erhoeht)")
+                                'Ermittlung, ob Duration aktuell bereits erreicht wurde
+                                If (slaveRuntimeInfo.TierState1.IsNotified) Then
+                                    ' ReceivedTime is subtracted from DateTime.UtcNow, so it must hold
+                                    ' UTC. A local time would shift the elapsed seconds by the UTC
+                                    ' offset.
+                                    Dim diff As TimeSpan = DateTime.UtcNow.Subtract(slaveRuntimeInfo.TierState1.ReceivedTime)
+                                    ' Tier durations are compared in seconds, and Math.Abs makes a
+                                    ' ReceivedTime in the future count like one in the past. Example:
+                                    ' a tier received 12 s ago with Tier1Duration 20 is re-armed,
+                                    ' while one received 25 s ago stays notified.
+                                    If (Math.Abs(diff.TotalSeconds) < configSlave.Tier1Duration) Then
+                                        'Duration noch nicht erreicht => Notified zurücksetzen
+                                        slaveRuntimeInfo.TierState1.IsNotified = False
+                                    End If
+                                End If
+                            End If
 
-                            'Ermittlung, ob Duration aktuell bereits erreicht wurde
-                            If (slaveRuntimeInfo.TierState1.IsNotified) Then
-                                ' ReceivedTime is subtracted from DateTime.UtcNow, so it must hold
-                                ' UTC. A local time would shift the elapsed seconds by the UTC
-                                ' offset.
-                                Dim diff As TimeSpan = DateTime.UtcNow.Subtract(slaveRuntimeInfo.TierState1.ReceivedTime)
-                                ' Tier durations are compared in seconds, and Math.Abs makes a
-                                ' ReceivedTime in the future count like one in the past. Example:
-                                ' a tier received 12 s ago with Tier1Duration 20 is re-armed,
-                                ' while one received 25 s ago stays notified.
-                                If (Math.Abs(diff.TotalSeconds) < configSlave.Tier1Duration) Then
-                                    'Duration noch nicht erreicht => Notified zurücksetzen
-                                    slaveRuntimeInfo.TierState1.IsNotified = False
+                            If (configSlave.RunOnTier2Changed) Then
+                                Log.Debug("TaskInfoItemCache->UpdateTask: Duration für Tier2 prüfen, wenn nicht erreicht und notified auf true, dann zurücksetzen (=> Duration wurde erhoeht)")
+
+                                'Ermittlung, ob Duration aktuell bereits erreicht wurde
+                                If (slaveRuntimeInfo.TierState2.IsNotified) Then
+                                    Dim diff As TimeSpan = DateTime.UtcNow.Subtract(slaveRuntimeInfo.TierState2.ReceivedTime)
+                                    If (Math.Abs(diff.TotalSeconds) < configSlave.Tier2Duration) Then
+                                        'Duration noch nicht erreicht => Notified zurücksetzen
+                                        slaveRuntimeInfo.TierState2.IsNotified = False
+                                    End If
+                                End If
+                            End If
+
+                            If (configSlave.RunOnTier3Changed) Then
+                                Log.Debug("TaskInfoItemCache->UpdateTask: Duration für Tier3 prüfen, wenn nicht erreicht und notified auf true, dann zurücksetzen (=> Duration wurde erhoeht)")
+
+                                'Ermittlung, ob Duration aktuell bereits erreicht wurde
+                                If (slaveRuntimeInfo.TierState3.IsNotified) Then
+                                    Dim diff As TimeSpan = DateTime.UtcNow.Subtract(slaveRuntimeInfo.TierState3.ReceivedTime)
+                                    If (Math.Abs(diff.TotalSeconds) < configSlave.Tier3Duration) Then
+                                        'Duration noch nicht erreicht => Notified zurücksetzen
+                                        slaveRuntimeInfo.TierState3.IsNotified = False
+                                    End If
+                                End If
+                            End If
+
+                            If (configSlave.RunOnTier4Changed) Then
+                                Log.Debug("TaskInfoItemCache->UpdateTask: Duration für Tier1 prüfen, wenn nicht erreicht und notified auf true, dann zurücksetzen (=> Duration wurde erhoeht)")
+
+                                'Ermittlung, ob Duration aktuell bereits erreicht wurde
+                                If (slaveRuntimeInfo.TierState4.IsNotified) Then
+                                    Dim diff As TimeSpan = DateTime.UtcNow.Subtract(slaveRuntimeInfo.TierState4.ReceivedTime)
+                                    If (Math.Abs(diff.TotalSeconds) < configSlave.Tier4Duration) Then
+                                        'Duration noch nicht erreicht => Notified zurücksetzen
+                                        slaveRuntimeInfo.TierState4.IsNotified = False
+                                    End If
+                                End If
+                            End If
+
+                            'Werden CounterValue oder OrderProgression (zurückgesetzt), so wird erwartet, dass die CounterValue
+                            'auf 0 gesetzt wurde und bei 0 kein Notified erfolgen darf. Daher entsprechende Ereignisse nicht reaktivieren,
+                            'da sie durch das Counter/Order-Reset schon notified wurden
+                            'CounterValueNotified aktualisieren
+                            If (configSlave.CounterValue > 0) Then
+                                ' Example: with threshold 100 and a notified stored counter of 60, the
+                                ' flag is cleared. A stored 100 stays notified.
+                                Log.Debug("TaskInfoItemCache->UpdateTask: CounterValue prüfen, wenn noch nicht erreicht und notfied auf true, dann zurücksetzen (=> CounterValue wurde erhoeht)")
+                                If (slaveRuntimeInfo.CounterValueNotified) Then
+                                    'Pruefen, ob CounerValue bereits erreicht
+                                    If (slaveRuntimeInfo.CounterValue < configSlave.CounterValue) Then
+                                        'CounterValue noch nicht erreicht => Notified-Info entfernen
+                                        slaveRuntimeInfo.CounterValueNotified = False
+                                    End If
+                                End If
+                            End If
+
+                            'OrderProgressionNotified aktualisieren
+                            If (configSlave.OrderProgression > 0) Then
+                                ' Example: with threshold 50 and a notified stored progression of 30,
+                                ' the flag is cleared. A stored 50 stays notified.
+                                Log.Debug("TaskInfoItemCache->UpdateTask: OrderProgression prüfen, wenn noch nicht erreicht und notfied auf true, dann zurücksetzen (=> OrderProgression wurde erhoeht)")
+                                If (slaveRuntimeInfo.OrderProgressionNotified) Then
+                                    'Pruefen, ob OrderProgression bereits erreicht
+                                    If (slaveRuntimeInfo.OrderProgression < configSlave.OrderProgression) Then
+                                        'OrderProgression noch nicht erreicht => Notified-Info entfernen
+                                        slaveRuntimeInfo.OrderProgressionNotified = False
+                                    End If
                                 End If
                             End If
                         End If
+                    Next
 
-                        If (configSlave.RunOnTier2Changed) Then
-                            Log.Debug("TaskInfoItemCache->UpdateTask: Duration für Tier2 prüfen, wenn nicht erreicht und notified auf true, dann zurücksetzen (=> Duration wurde erhoeht)")
-
-                            'Ermittlung, ob Duration aktuell bereits erreicht wurde
-                            If (slaveRuntimeInfo.TierState2.IsNotified) Then
-                                Dim diff As TimeSpan = DateTime.UtcNow.Subtract(slaveRuntimeInfo.TierState2.ReceivedTime)
-                                If (Math.Abs(diff.TotalSeconds) < configSlave.Tier2Duration) Then
-                                    'Duration noch nicht erreicht => Notified zurücksetzen
-                                    slaveRuntimeInfo.TierState2.IsNotified = False
-                                End If
-                            End If
-                        End If
-
-                        If (configSlave.RunOnTier3Changed) Then
-                            Log.Debug("TaskInfoItemCache->UpdateTask: Duration für Tier3 prüfen, wenn nicht erreicht und notified auf true, dann zurücksetzen (=> Duration wurde erhoeht)")
-
-                            'Ermittlung, ob Duration aktuell bereits erreicht wurde
-                            If (slaveRuntimeInfo.TierState3.IsNotified) Then
-                                Dim diff As TimeSpan = DateTime.UtcNow.Subtract(slaveRuntimeInfo.TierState3.ReceivedTime)
-                                If (Math.Abs(diff.TotalSeconds) < configSlave.Tier3Duration) Then
-                                    'Duration noch nicht erreicht => Notified zurücksetzen
-                                    slaveRuntimeInfo.TierState3.IsNotified = False
-                                End If
-                            End If
-                        End If
-
-                        If (configSlave.RunOnTier4Changed) Then
-                            Log.Debug("TaskInfoItemCache->UpdateTask: Duration für Tier1 prüfen, wenn nicht erreicht und notified auf true, dann zurücksetzen (=> Duration wurde erhoeht)")
-
-                            'Ermittlung, ob Duration aktuell bereits erreicht wurde
-                            If (slaveRuntimeInfo.TierState4.IsNotified) Then
-                                Dim diff As TimeSpan = DateTime.UtcNow.Subtract(slaveRuntimeInfo.TierState4.ReceivedTime)
-                                If (Math.Abs(diff.TotalSeconds) < configSlave.Tier4Duration) Then
-                                    'Duration noch nicht erreicht => Notified zurücksetzen
-                                    slaveRuntimeInfo.TierState4.IsNotified = False
-                                End If
-                            End If
-                        End If
-
-                        'Werden CounterValue oder OrderProgression (zurückgesetzt), so wird erwartet, dass die CounterValue
-                        'auf 0 gesetzt wurde und bei 0 kein Notified erfolgen darf. Daher entsprechende Ereignisse nicht reaktivieren,
-                        'da sie durch das Counter/Order-Reset schon notified wurden
-                        'CounterValueNotified aktualisieren
-                        If (configSlave.CounterValue > 0) Then
-                            ' Example: with threshold 100 and a notified stored counter of 60, the
-                            ' flag is cleared. A stored 100 stays notified.
-                            Log.Debug("TaskInfoItemCache->UpdateTask: CounterValue prüfen, wenn noch nicht erreicht und notfied auf true, dann zurücksetzen (=> CounterValue wurde erhoeht)")
-                            If (slaveRuntimeInfo.CounterValueNotified) Then
-                                'Pruefen, ob CounerValue bereits erreicht
-                                If (slaveRuntimeInfo.CounterValue < configSlave.CounterValue) Then
-                                    'CounterValue noch nicht erreicht => Notified-Info entfernen
-                                    slaveRuntimeInfo.CounterValueNotified = False
-                                End If
-                            End If
-                        End If
-
-                        'OrderProgressionNotified aktualisieren
-                        If (configSlave.OrderProgression > 0) Then
-                            ' Example: with threshold 50 and a notified stored progression of 30,
-                            ' the flag is cleared. A stored 50 stays notified.
-                            Log.Debug("TaskInfoItemCache->UpdateTask: OrderProgression prüfen, wenn noch nicht erreicht und notfied auf true, dann zurücksetzen (=> OrderProgression wurde erhoeht)")
-                            If (slaveRuntimeInfo.OrderProgressionNotified) Then
-                                'Pruefen, ob OrderProgression bereits erreicht
-                                If (slaveRuntimeInfo.OrderProgression < configSlave.OrderProgression) Then
-                                    'OrderProgression noch nicht erreicht => Notified-Info entfernen
-                                    slaveRuntimeInfo.OrderProgressionNotified = False
-                                End If
-                            End If
-                        End If
-                    End If
-                Next
-
-                SyncLock (LockObject)
-                    Log.Debug("TaskInfoItemCache->UpdateTask: Aktualisiertes TaskInfoItem im Cache aktualisieren")
-                    TaskItems.RemoveAll(Function(t) t.TaskConfig.Id = task.Id)
-                    ' RemoveAll before Add keeps a single entry per task Id, and the updated item
-                    ' moves to the end of the list.
-                    TaskItems.Add(infoItem)
-                End SyncLock
-            Else
-                taskInfoItemNotFound = True
-            End If
+                    SyncLock (LockObject)
+                        Log.Debug("TaskInfoItemCache->UpdateTask: Aktualisiertes TaskInfoItem im Cache aktualisieren")
+                        TaskItems.RemoveAll(Function(t) t.TaskConfig.Id = task.Id)
+                        ' RemoveAll before Add keeps a single entry per task Id, and the updated item
+                        ' moves to the end of the list.
+                        TaskItems.Add(infoItem)
+                    End SyncLock
+                Else
+                    taskInfoItemNotFound = True
+                End If
+            End SyncLock
 
             'Ggf. neue Task hinzufügen
             If (taskInfoItemNotFound = True) Then
