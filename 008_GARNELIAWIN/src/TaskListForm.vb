@@ -338,11 +338,12 @@ Public Class TaskListForm
     End Sub
 
     Private Sub menuHandbuch_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles menuHandbuch.ItemClick
+        Dim url As String = MANUAL_WEBSITE.Replace(Translate._C("{VERSION}"), Util.GetAppVersion()).Replace(Translate._C("{LANG}"), Util.GetHyperlinkLanguage())
         Try
-            Process.Start(MANUAL_WEBSITE)
+            Process.Start(url)
         Catch ex As Exception
             'is only thrown if the browser couldn't be opened
-            GlobalFunctions.MsgBox(Translate._T("Die Anleitung befindet sich auf der folgenden Seite: %1", MANUAL_WEBSITE), MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, Me)
+            GlobalFunctions.MsgBox(Translate._T("Die Anleitung befindet sich auf der folgenden Seite: %1", url), MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, Me)
         End Try
     End Sub
 

@@ -119,6 +119,19 @@ Public Class AppTests
 
             Assert.False(TaskInfoItemCache.GetAll().Single().TaskConfig.IsActive)
             Assert.Contains("<IsActive>false</IsActive>", File.ReadAllText(TaskFile()))
+            ' Saving no list fails and leaves the saved tasks in place.
+            Assert.ThrowsAny(Of Exception)(Sub() TaskListSerializer.SaveTaskListConfiguration(Nothing))
+            Assert.Contains("<IsActive>false</IsActive>", File.ReadAllText(TaskFile()))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ManualMenuNamesTheManualOfThisVersion()
+        ' No web browser is installed here, so the menu ends in its message with the address.
+        Using list As TaskListForm = NewTaskList(Reset())
+            Dim asked As List(Of String) = AnswerMessageBox("OK")
+            list.menuHandbuch.PerformClick()
+            Assert.Equal({"Die Anleitung befindet sich auf der folgenden Seite: http://www.vendor.example/win/manual/v_" & Util.GetAppVersion() & "/l_de/"}, asked)
         End Using
     End Sub
 

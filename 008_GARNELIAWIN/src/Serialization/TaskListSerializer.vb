@@ -142,17 +142,17 @@ Namespace Serialization
 
       Log.Debug(Translate._P("TaskListSerializer->SaveTaskListConfiguration: Tasks und TaskSlaves speichern unter %1", fileName))
 
-      ' The old file is deleted before the new content is built and validated, so if validation
-      ' throws, no file is left on disk.
-      If File.Exists(fileName) Then
-        File.Delete(fileName)
-      End If
-
       document = ConvertTaskListToXDocument(taskList)
 
       ' An empty list is saved without schema validation.
       If taskList.Any() AndAlso Not ValidateXDocument(document) Then
         Throw New InvalidDataException(Translate._T("Die Datei besitzt ein ungültiges Format bzw. beinhaltet ungültige Daten"))
+      End If
+
+      ' The old file is deleted only once the new content is built and validated, so a list
+      ' that fails (or none) leaves it in place.
+      If File.Exists(fileName) Then
+        File.Delete(fileName)
       End If
 
       document.Save(fileName)
