@@ -141,18 +141,19 @@ Public Class Order
         If orderTableName Is Nothing Then orderTableName = Translate._C("order")
         orderTableName = Translate._C("[") & orderTableName & Translate._C("]")
 
-        ' A mask reduced to "%" matches everything, so no condition is added for it.
-        If numberMask <> Translate._C("%") Then
+        ' A mask reduced to "%" matches everything and an empty one sets no filter (as in the XPO
+        ' version), so no condition is added for either.
+        If numberMask <> Translate._C("%") AndAlso numberMask <> "" Then
             qres.Add(orderTableName & Translate._C(".[number] LIKE ?"))
             p.Add(DB.CreateParameter(numberMask))
         End If
 
-        If referenceMask <> Translate._C("%") Then
+        If referenceMask <> Translate._C("%") AndAlso referenceMask <> "" Then
             qres.Add(orderTableName & Translate._C(".[reference] LIKE ?"))
             p.Add(DB.CreateParameter(referenceMask))
         End If
 
-        If descriptionMask <> Translate._C("%") Then
+        If descriptionMask <> Translate._C("%") AndAlso descriptionMask <> "" Then
             qres.Add(orderTableName & Translate._C(".[description] LIKE ?"))
             p.Add(DB.CreateParameter(descriptionMask))
         End If
