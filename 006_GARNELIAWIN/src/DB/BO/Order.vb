@@ -141,19 +141,18 @@ Public Class Order
         If orderTableName Is Nothing Then orderTableName = Translate._C("order")
         orderTableName = Translate._C("[") & orderTableName & Translate._C("]")
 
-        ' A mask reduced to "%" matches everything and an empty one sets no filter (as in the XPO
-        ' version), so no condition is added for either.
-        If numberMask <> Translate._C("%") AndAlso numberMask <> "" Then
+        ' A mask reduced to "%" matches everything, so no condition is added for it.
+        If numberMask <> Translate._C("%") Then
             qres.Add(orderTableName & Translate._C(".[number] LIKE ?"))
             p.Add(DB.CreateParameter(numberMask))
         End If
 
-        If referenceMask <> Translate._C("%") AndAlso referenceMask <> "" Then
+        If referenceMask <> Translate._C("%") Then
             qres.Add(orderTableName & Translate._C(".[reference] LIKE ?"))
             p.Add(DB.CreateParameter(referenceMask))
         End If
 
-        If descriptionMask <> Translate._C("%") AndAlso descriptionMask <> "" Then
+        If descriptionMask <> Translate._C("%") Then
             qres.Add(orderTableName & Translate._C(".[description] LIKE ?"))
             p.Add(DB.CreateParameter(descriptionMask))
         End If
@@ -199,7 +198,7 @@ Public Class Order
 
     ''' <summary>
     ''' Turns "*" wildcards into "%" and collapses runs. For example "A**B" becomes "A%B", and "**"
-    ''' becomes "%", which then counts as no filter.
+    ''' becomes "%", which then counts as no filter; so does an empty mask, as in the XPO version.
     ''' </summary>
     Private Function PrepareSqlLikeFilterText(text As String) As String
         text = text.Replace("*", Translate._C("%"))
@@ -207,6 +206,7 @@ Public Class Order
         Do While text.Contains(Translate._C("%%"))
             text = text.Replace(Translate._C("%%"), Translate._C("%"))
         Loop
+        If text = "" Then text = Translate._C("%")
 
         Return text
     End Function
