@@ -447,13 +447,11 @@ Namespace Cache
                         End If
                     Next
 
-                    SyncLock (LockObject)
-                        Log.Debug("TaskInfoItemCache->UpdateTask: Aktualisiertes TaskInfoItem im Cache aktualisieren")
-                        TaskItems.RemoveAll(Function(t) t.TaskConfig.Id = task.Id)
-                        ' RemoveAll before Add keeps a single entry per task Id, and the updated item
-                        ' moves to the end of the list.
-                        TaskItems.Add(infoItem)
-                    End SyncLock
+                    Log.Debug("TaskInfoItemCache->UpdateTask: Aktualisiertes TaskInfoItem im Cache aktualisieren")
+                    TaskItems.RemoveAll(Function(t) t.TaskConfig.Id = task.Id)
+                    ' RemoveAll before Add keeps a single entry per task Id, and the updated item
+                    ' moves to the end of the list.
+                    TaskItems.Add(infoItem)
                 Else
                     taskInfoItemNotFound = True
                 End If
